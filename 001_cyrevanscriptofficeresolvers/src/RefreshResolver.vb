@@ -1,0 +1,92 @@
+Imports System.ComponentModel.Composition
+Imports cyrevan.script.common
+
+''' <summary>
+''' The MEF export under IElementResolver is what lets a catalog discover this resolver.
+''' </summary>
+<Export(GetType(IElementResolver))>
+Public Class RefreshResolver
+    Inherits AbstractOfficeResolver
+
+    ' Methods
+    Protected Overrides Sub InitializeMetadata()
+        ' One action, for shared workspace subjects only. RemoveDocumentResolver takes the
+        ' same subject type.
+        MyClass._actions.Add(New action_sharedworkspace_refresh(ResolverActionAttributes.None))
+    End Sub
+
+
+    ' Properties
+    Public Overrides ReadOnly Property Name As String
+        Get
+            Return "Refresh"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property SubjectTypeIds As String
+        Get
+            Return OfficeSharedWorkspaceType.Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ResultTypeIds As String
+        Get
+            ' Empty result: Refresh gives the script nothing to chain on.
+            Return EmptyType.Id
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Shadows hides any base Id. TypeId returns this value so the shared and instance ids
+    ''' match.
+    ''' </summary>
+    Public Shared Shadows ReadOnly Property Id As String
+        Get
+            Return "office.refresh"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property TypeId As String
+        Get
+            Return RefreshResolver.Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ImageKeys As String
+        Get
+            Return "refresh"
+        End Get
+    End Property
+
+    ' Nested Types
+    Public Class action_sharedworkspace_refresh
+        Inherits ElementResolverAction
+        ' Methods
+        Public Sub New(ByVal attributes As ResolverActionAttributes)
+            MyBase.New("sharedworkspace", attributes, OfficeSharedWorkspaceType.Id, EmptyType.Id)
+        End Sub
+
+        Public Overrides Function CanHandle(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Boolean
+            ' Only the type id of the previous step's result decides; the object is not
+            ' checked.
+            If (accessor.prev.result.TypeId = OfficeSharedWorkspaceType.Id) Then
+                Return True
+            End If
+            Return False
+        End Function
+
+        Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
+            Dim subject As Object = accessor.prev.result.Obj
+            ' Late-bound call on an Object. A failure here propagates before result or
+            ' resolved is set.
+            Call subject.Refresh()
+
+            accessor.result = EmptyType.Result()
+            accessor.resolved = True
+
+            Return accessor.result
+        End Function
+
+    End Class
+
+End Class

@@ -1,0 +1,2 @@
+Imports System.ComponentModel.Composition
+Imports cyrevan.script.common

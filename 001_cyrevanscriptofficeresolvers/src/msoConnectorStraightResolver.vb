@@ -1,0 +1,74 @@
+Imports cyrevan.script.common
+Imports System.ComponentModel.Composition
+
+''' <summary>
+''' MEF discovers this resolver through the IElementResolver export.
+''' </summary>
+<Export(GetType(IElementResolver))>
+Public Class msoConnectorStraightResolver
+    Inherits AbstractOfficeResolver
+
+    Protected Overrides Sub InitializeMetadata()
+        ' Constant marks a fixed value; the group resolver is flagged None.
+        Dim a0 = New action_noparam(ResolverActionAttributes.Constant) : _actions.Add(a0)
+    End Sub
+
+    Public Overrides ReadOnly Property Name As String
+        Get
+            Return "msoConnectorStraight"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ResultTypeIds As String
+        Get
+            Return IntegerType.Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property SubjectTypeIds As String
+        Get
+            Return OfficeMsoConnectorTypeType.Id
+        End Get
+    End Property
+
+    Public Shared ReadOnly Property Id As String
+        Get
+            ' Group Id plus a dot and the lowercased Name; the prefix ties the member to
+            ' MsoConnectorTypeResolver.
+            Return "office.msoconnectortype.msoconnectorstraight"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property TypeId As String
+        Get
+            Return Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ImageKeys As String
+        Get
+            Return "constant"
+        End Get
+    End Property
+
+    Class action_noparam
+        Inherits ElementResolverAction
+
+        Sub New(attributes As ResolverActionAttributes)
+            MyBase.New("noparam", attributes, OfficeMsoConnectorTypeType.Id, IntegerType.Id)
+        End Sub
+
+        Public Overrides Function CanHandle(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Boolean
+            ' A reference with arguments is not handled.
+            Return If(accessor.Has0Params, True, False)
+        End Function
+
+        Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
+            ' Value 1, the lowest positive value in this group; Elbow is 2 and Curve 3.
+            Dim result = IntegerType.Result(1)
+            accessor.Result = result
+            accessor.Resolved = True
+            Return accessor.Result
+        End Function
+    End Class
+End Class

@@ -1,0 +1,75 @@
+Imports System.ComponentModel.Composition
+Imports cyrevan.script.common
+
+''' <summary>
+''' MEF discovers this class as an IElementResolver through the Export attribute. Without it,
+''' the constant is not registered.
+''' </summary>
+<Export(GetType(cyrevan.script.common.IElementResolver))>
+Public Class msoLightingLeftResolver
+	Inherits AbstractOfficeResolver
+	Protected Overrides Sub InitializeMetadata()
+		Dim noparamAction As New action_noparam(ResolverActionAttributes.Iterator)
+		_actions.Add(noparamAction)
+	End Sub
+	Public Overrides ReadOnly Property Name() As String
+		Get
+			Return "msoLightingLeft"
+		End Get
+	End Property
+	Public Overrides ReadOnly Property ResultTypeIds() As String
+		Get
+			Return IntegerType.Id
+		End Get
+	End Property
+	Public Overrides ReadOnly Property SubjectTypeIds() As String
+		Get
+			Return OfficeMsoPresetLightingDirectionType.Id
+		End Get
+	End Property
+#Region "  Codified Members  "
+	'Public property TypeId
+	Public Shared ReadOnly Property Id() As String
+		Get
+			' The lowercased name is appended to the office.msopresetlightingdirection prefix.
+			Return "office.msopresetlightingdirection.msolightingleft"
+		End Get
+	End Property
+	Public Overrides ReadOnly Property TypeId() As String
+		Get
+			Return Id
+		End Get
+	End Property
+	Public Overrides ReadOnly Property ImageKeys() As String
+		Get
+			Return "constant"
+		End Get
+	End Property
+#End Region
+	Public Class action_noparam
+		Inherits ElementResolverAction
+
+		Public Sub New(attributes As ResolverActionAttributes)
+			' The subject and result type ids must match SubjectTypeIds and ResultTypeIds of
+			' the enclosing resolver.
+			MyBase.New("noparam", attributes, OfficeMsoPresetLightingDirectionType.Id, IntegerType.Id)
+		End Sub
+		Public Overrides Function CanHandle(resolver As common.IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Boolean
+			' Only a bare reference is accepted. Arguments make this action decline.
+			If accessor.Has0Params Then
+				Return True
+			Else
+				Return False
+			End If
+		End Function
+
+		Public Overrides Function Execute(resolver As common.IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
+			' Always yields 4 for msoLightingLeft. No input is consulted.
+			Dim r = IntegerType.Result(4)
+			accessor.result = r
+			' The result goes onto the accessor and is marked resolved before the return.
+			accessor.resolved = True
+			Return accessor.result
+		End Function
+	End Class
+End Class

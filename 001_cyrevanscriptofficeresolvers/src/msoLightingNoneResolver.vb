@@ -1,0 +1,75 @@
+Imports System.ComponentModel.Composition
+Imports cyrevan.script.common
+
+''' <summary>
+''' MEF composes this class as an IElementResolver through the Export attribute.
+''' </summary>
+<Export(GetType(cyrevan.script.common.IElementResolver))>
+Public Class msoLightingNoneResolver
+	Inherits AbstractOfficeResolver
+	Protected Overrides Sub InitializeMetadata()
+		Dim noparamAction As New action_noparam(ResolverActionAttributes.Iterator)
+		_actions.Add(noparamAction)
+	End Sub
+	Public Overrides ReadOnly Property Name() As String
+		Get
+			Return "msoLightingNone"
+		End Get
+	End Property
+	Public Overrides ReadOnly Property ResultTypeIds() As String
+		Get
+			Return IntegerType.Id
+		End Get
+	End Property
+	Public Overrides ReadOnly Property SubjectTypeIds() As String
+		Get
+			Return OfficeMsoPresetLightingDirectionType.Id
+		End Get
+	End Property
+#Region "  Codified Members  "
+	'Public property TypeId
+	Public Shared ReadOnly Property Id() As String
+		Get
+			' The lowercased name sits under the office.msopresetlightingdirection prefix.
+			Return "office.msopresetlightingdirection.msolightingnone"
+		End Get
+	End Property
+	Public Overrides ReadOnly Property TypeId() As String
+		Get
+			Return Id
+		End Get
+	End Property
+	Public Overrides ReadOnly Property ImageKeys() As String
+		Get
+			Return "constant"
+		End Get
+	End Property
+#End Region
+	Public Class action_noparam
+		Inherits ElementResolverAction
+
+		Public Sub New(attributes As ResolverActionAttributes)
+			' The subject and result type ids have to agree with SubjectTypeIds and
+			' ResultTypeIds above.
+			MyBase.New("noparam", attributes, OfficeMsoPresetLightingDirectionType.Id, IntegerType.Id)
+		End Sub
+		Public Overrides Function CanHandle(resolver As common.IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Boolean
+			' Only a reference without arguments is handled. Any arguments decline.
+			If accessor.Has0Params Then
+				Return True
+			Else
+				Return False
+			End If
+		End Function
+
+		Public Overrides Function Execute(resolver As common.IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
+			' Always yields 5 for msoLightingNone. Although the name means no lighting, the
+			' value is not zero.
+			Dim r = IntegerType.Result(5)
+			accessor.result = r
+			' The result is stored on the accessor and flagged resolved before it is returned.
+			accessor.resolved = True
+			Return accessor.result
+		End Function
+	End Class
+End Class

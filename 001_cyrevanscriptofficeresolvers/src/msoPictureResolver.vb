@@ -1,0 +1,97 @@
+Imports System.ComponentModel.Composition
+Imports cyrevan.script
+Imports cyrevan.script.common
+
+''' <summary>
+'''  Represents the Microsoft Office msoPicture object in the script object model.
+''' </summary>
+<ComponentModel.Composition.Export(GetType(cyrevan.script.common.IElementResolver))>
+  Public Class msoPictureResolver
+	Inherits AbstractOfficeResolver
+
+	''' <summary>
+	''' Exported through MEF. It answers the msoPicture member of an MsoShapeType object with a
+	''' fixed integer.
+	''' </summary>
+	Protected Overrides Sub InitializeMetadata()
+
+		Dim actionPi As New action_noparam(128)
+		_actions.Add(actionPi)
+		
+	End Sub
+
+	'[1] Invariant name of the resolver/type defined by this instance.
+	Public Overrides ReadOnly Property Name As String
+		Get
+			Return "msoPicture"
+		End Get
+	End Property
+
+	'[2] One or more invariant type names separated by a vertical line '|' (such as the one returned by Name
+	'property) describing exhaustively the type names which this resolver considers result types or invalid for
+	'its actions.
+	Public Overrides ReadOnly Property ResultTypeIds As String
+		Get
+			Return IntegerType.Id
+		End Get
+	End Property
+
+	'[3] One or more invariant type names separated by a vertical line '|' (such as the one returned by Name
+	'property) describing exhaustively the type names which this resolver works on. "All" fro all types.
+	Public Overrides ReadOnly Property SubjectTypeIds As String
+		Get
+			' Restricts this constant to the MsoShapeType object, not to Office objects in
+			' general.
+			Return OfficeMsoShapeTypeType.Id
+		End Get
+	End Property
+	Public Shared ReadOnly Property Id As String
+		Get
+			' The parent's id, a dot, then the member name in lower case.
+			Return "office.msoshapetype.msopicture"
+		End Get
+	End Property
+	Public Overrides ReadOnly Property TypeId As String
+		Get
+			Return Id
+		End Get
+	End Property
+
+	'Moments after a resolver is selected from the list of available resolvers, this property determines what
+	'is shown to the user. It typically is a common set of icons that are used to composite an image that is
+	'shown to the user. It is objects in the palette that represent resolvers. Optional.
+	Public Overrides ReadOnly Property ImageKeys As String
+		Get
+			Return "constant"
+		End Get
+	End Property
+
+	'<action_noparam>
+	Public Class action_noparam
+		Inherits ElementResolverAction
+
+		Public Sub New(attributes As ResolverActionAttributes)
+			' Repeats the subject and result type ids declared by the resolver. Keep both in
+			' agreement.
+			MyBase.New("noparam", attributes, OfficeMsoShapeTypeType.Id, IntegerType.Id)
+		End Sub
+
+		Public Overrides Function CanHandle(resolver As common.IElementResolver, scope As common.Scope, context As common.ElementContext, accessor As common.ElementAccessor) As Boolean
+			' Accepts only access with no arguments.
+			If accessor.Has0Params = True Then
+				Return True
+			End If
+			Return False
+		End Function
+
+		Public Overrides Function Execute(resolver As common.IElementResolver, scope As Scope, context As common.ElementContext, accessor As common.ElementAccessor) As Object
+			' Fixed value 13, returned the same way on every call.
+			Dim result = IntegerType.Result(13)
+			accessor.result = result
+			accessor.resolved = True
+			Return accessor.result
+		End Function
+	End Class
+	'</action_noparam>
+
+End Class

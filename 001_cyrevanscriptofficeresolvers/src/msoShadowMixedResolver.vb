@@ -1,0 +1,77 @@
+Imports cyrevan.script.common
+
+''' <summary>
+''' MEF exports this class as an IElementResolver. Without the attribute the engine never
+''' composes it, and scripts cannot reach msoShadowMixed.
+''' </summary>
+<System.ComponentModel.Composition.Export(GetType(IElementResolver))>
+Public Class msoShadowMixedResolver
+    Inherits AbstractOfficeResolver
+
+    Protected Overrides Sub InitializeMetadata()
+        '1. noparam
+        Dim resolver_action As New action_noparam(ResolverActionAttributes.ResolvedSubject)
+        _actions.Add(resolver_action)
+    End Sub
+    Public Overrides ReadOnly Property Name As String
+        Get
+            Return "msoShadowMixed"
+        End Get
+    End Property
+    Public Overrides ReadOnly Property ResultTypeIds As String
+        Get
+            Return IntegerType.Id
+        End Get
+    End Property
+    Public Overrides ReadOnly Property SubjectTypeIds As String
+        Get
+            ' This must match the subject id passed to the action constructor. It is the same
+            ' group type id that MsoShadowTypeResolver returns.
+            Return OfficeMsoShadowTypeType.Id
+        End Get
+    End Property
+    Public Shared ReadOnly Property Id As String
+        Get
+            Return "office.msoshadowtype.msoshadowmixed"
+        End Get
+    End Property
+    Public Overrides ReadOnly Property TypeId As String
+        Get
+            Return Id
+        End Get
+    End Property
+    Public Overrides ReadOnly Property ImageKeys As String
+        Get
+            Return "constant"
+        End Get
+    End Property
+
+
+    '1. no param
+    Public Class action_noparam
+        Inherits ElementResolverAction
+        Public Sub New(ByVal attributes As ResolverActionAttributes)
+            MyBase.New("noparam", attributes, OfficeMsoShadowTypeType.Id, IntegerType.Id)
+        End Sub
+
+        Public Overrides Function CanHandle(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Boolean
+            ' Only a bare access with no arguments matches. A call with arguments is not
+            ' handled by this resolver.
+            If accessor.Has0Params Then
+                Return True
+            End If
+            Return False
+        End Function
+
+        Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
+            ' -2 lies outside the 3 to 9 range of the numbered shadow constants, so it never
+            ' collides with one of them.
+            Dim result = IntegerType.Result(-2)
+            accessor.result = result
+            accessor.resolved = True
+            Return accessor.result
+        End Function
+    End Class
+
+
+End Class

@@ -1,0 +1,86 @@
+Imports System.ComponentModel.Composition
+Imports cyrevan.script.common.logging
+
+
+<Export(GetType(cyrevan.script.common.IElementResolver))> _
+Public Class msoSyncStatusSuspendedResolver
+    Inherits AbstractOfficeResolver
+
+
+    Protected Overrides Sub InitializeMetadata()
+
+        ' IsConstants marks a fixed member value. The enumeration resolver passes None instead.
+        Dim a As New action_noparam(common.ResolverActionAttributes.IsConstants)
+        _actions.Add(a)
+
+    End Sub
+
+    Public Overrides ReadOnly Property Name As String
+        Get
+            Return "msoSyncStatusSuspended"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ResultTypeIds As String
+        Get
+            Return common.IntegerType.Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property SubjectTypeIds As String
+        Get
+            Return OfficeMsoSyncStatusTypeType.Id
+        End Get
+    End Property
+
+
+    Public Shared ReadOnly Property Id As String
+        Get
+            ' MsoSyncStatusTypeResolver.Id, a dot, then the lower-cased Name.
+            Return "office.msosyncstatustype.msosyncstatussuspended"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property TypeId As String
+        Get
+            Return Id
+        End Get
+    End Property
+
+
+    Public Overrides ReadOnly Property ImageKeys As String
+        Get
+            Return "constant"
+        End Get
+    End Property
+
+
+    Public Class action_noparam
+        Inherits common.ElementResolverAction
+
+        Public Sub New(ByVal attributes As common.ResolverActionAttributes)
+            ' Subject and result ids, in the same order and with the same values as SubjectTypeIds
+            ' and ResultTypeIds. Change both together.
+            MyBase.New("noparam", attributes, OfficeMsoSyncStatusTypeType.Id, common.IntegerType.Id)
+        End Sub
+
+        Public Overrides Function CanHandle(ByVal resolver As common.IElementResolver, ByVal scope As common.Scope, ByVal context As common.ElementContext, ByVal accessor As common.ElementAccessor) As Boolean
+            If accessor.Has0Params = False Then Return False
+            Return True
+        End Function
+
+        Public Overrides Function Execute(ByVal resolver As common.IElementResolver, ByVal scope As common.Scope, ByVal context As common.ElementContext, ByVal accessor As common.ElementAccessor) As Object
+
+            Dim result As common.Result
+            ' Always 5. The other sync status constants here use 0, 1, 2 and 3.
+            result = common.IntegerType.Result(5)
+
+            accessor.result = result
+            accessor.resolved = True
+            Return accessor.result
+        End Function
+
+
+    End Class
+
+End Class

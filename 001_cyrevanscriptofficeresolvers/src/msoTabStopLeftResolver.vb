@@ -1,0 +1,89 @@
+Imports System.ComponentModel.Composition
+Imports cyrevan.script.common.logging
+
+
+<Export(GetType(cyrevan.script.common.IElementResolver))> _
+Public Class msoTabStopLeftResolver
+    Inherits AbstractOfficeResolver
+
+
+    Protected Overrides Sub InitializeMetadata()
+
+        ' IsConstants marks this resolver's single action as a fixed value.
+        Dim a As New action_noparam(common.ResolverActionAttributes.IsConstants)
+        _actions.Add(a)
+
+    End Sub
+
+    Public Overrides ReadOnly Property Name As String
+        Get
+            Return "msoTabStopLeft"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ResultTypeIds As String
+        Get
+            Return common.IntegerType.Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property SubjectTypeIds As String
+        Get
+            Return OfficeMsoTabStopTypeType.Id
+        End Get
+    End Property
+
+
+    Public Shared ReadOnly Property Id As String
+        Get
+            ' The enumeration Id with the lower-cased constant name appended.
+            Return "office.msotabstoptype.msotabstopleft"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property TypeId As String
+        Get
+            Return Id
+        End Get
+    End Property
+
+
+    Public Overrides ReadOnly Property ImageKeys As String
+        Get
+            Return "constant"
+        End Get
+    End Property
+
+
+    Public Class action_noparam
+        Inherits common.ElementResolverAction
+
+        Public Sub New(ByVal attributes As common.ResolverActionAttributes)
+            ' Same ids and order as SubjectTypeIds and ResultTypeIds. Keep them aligned.
+            MyBase.New("noparam", attributes, OfficeMsoTabStopTypeType.Id, common.IntegerType.Id)
+
+        End Sub
+
+        Public Overrides Function CanHandle(ByVal resolver As common.IElementResolver, ByVal scope As common.Scope, ByVal context As common.ElementContext, ByVal accessor As common.ElementAccessor) As Boolean
+            ' Only the bare name is accepted, and arguments make this return False.
+            If accessor.Has0Params = False Then Return False
+            Return True
+        End Function
+
+        Public Overrides Function Execute(ByVal resolver As common.IElementResolver, ByVal scope As common.Scope, ByVal context As common.ElementContext, ByVal accessor As common.ElementAccessor) As Object
+
+            Dim result As common.Result
+            ' Left is 1, the lowest positive tab stop value. msoSyncStatusLatest and
+            ' msoSyncVersionServer also use 1.
+            result = common.IntegerType.Result(1)
+
+            accessor.result = result
+            accessor.resolved = True
+            Return accessor.result
+        End Function
+
+
+    End Class
+
+
+End Class

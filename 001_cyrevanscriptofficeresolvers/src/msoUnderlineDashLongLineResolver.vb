@@ -1,0 +1,84 @@
+Imports System.ComponentModel.Composition
+Imports cyrevan.script.common
+
+''' <summary>
+''' The MEF export as IElementResolver lets the composition container load this constant
+''' alongside the other underline styles.
+''' </summary>
+<Export(GetType(IElementResolver))>
+Public Class msoUnderlineDashLongLineResolver
+    Inherits AbstractOfficeResolver
+
+    ''' <summary>
+    ''' Only one action is registered, and it accepts no parameters, so there is no overload to
+    ''' choose between.
+    ''' </summary>
+    Protected Overrides Sub InitializeMetadata()
+        Dim act0 = New action_noparam(ResolverActionAttributes.ALL)
+        _actions.Add(act0)
+    End Sub
+
+    Public Overrides ReadOnly Property Name() As String
+        Get
+            Return "msoUnderlineDashLongLine"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ResultTypeIds() As String
+        Get
+            Return IntegerType.Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property SubjectTypeIds() As String
+        Get
+            Return OfficeMsoTextUnderlineTypeType.Id
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Shared, so no instance is needed to read it. TypeId hands back this same lowercase
+    ''' string.
+    ''' </summary>
+    Public Shared ReadOnly Property Id() As String
+        Get
+            Return "office.msotextunderlinetype.msounderlinedashlongline"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property TypeId() As String
+        Get
+            Return Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ImageKeys() As String
+        Get
+            Return "constant"
+        End Get
+    End Property
+
+    Public Class action_noparam
+        Inherits ElementResolverAction
+
+        Public Sub New(attributes As ResolverActionAttributes)
+            MyBase.New("noparam", attributes, OfficeMsoTextUnderlineTypeType.Id, IntegerType.Id)
+        End Sub
+
+        Overrides Function CanHandle(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Boolean
+            ' A call with arguments is refused here, so msoUnderlineDashLongLine works only
+            ' when used bare.
+            If Not accessor.Has0Params Then Return False
+            Return True
+        End Function
+
+        Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
+            ' Always yields the fixed value 9. Nothing passed in can change it.
+            Dim r As Result = IntegerType.Result(DirectCast(9, Integer))
+            accessor.result = r
+            accessor.resolved = True
+            Return accessor.result
+        End Function
+
+    End Class
+End Class

@@ -1,0 +1,4 @@
+#If Not Excel_Bindings Then
+
+
+#End If

@@ -1,0 +1,8 @@
+Imports System.ComponentModel.Composition
+Imports cyrevan.script.common
+
+<Export(GetType(IElementResolver))>
+Partial Public Class ApplicationResolver
+    Inherits AbstractExcelResolver
+
+End Class

@@ -1,0 +1,97 @@
+Imports System.ComponentModel.Composition
+Imports cyrevan.script.common
+
+
+''' <summary>
+''' Exported as IElementResolver so MEF composition finds this resolver.
+''' </summary>
+<Export(GetType(IElementResolver))>
+Public Class BevelTopDepthResolver
+    Inherits AbstractExcelResolver
+
+    ''' <summary>
+    ''' No parameters are registered. The action only reads or assigns the property.
+    ''' </summary>
+    Protected Overrides Sub InitializeMetadata()
+
+        'threedformat
+        Dim action_threedformat_beveltopdepth = New action_threedformat_beveltopdepth(0)
+        _actions.Add(action_threedformat_beveltopdepth)
+
+
+    End Sub
+
+    Public Overrides ReadOnly Property Name As String
+        Get
+            Return "BevelTopDepth"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property SubjectTypeIds As String
+        Get
+            Return ExcelThreeDFormatType.Id
+        End Get
+    End Property
+    Public Overrides ReadOnly Property ResultTypeIds As String
+        Get
+            Return DoubleType.Id
+        End Get
+    End Property
+    Public Shared ReadOnly Property Id As String
+        Get
+            Return "excel.beveltopdepth"
+        End Get
+    End Property
+    Public Overrides ReadOnly Property TypeId As String
+        Get
+            Return Id
+        End Get
+    End Property
+    Public Overrides ReadOnly Property ImageKeys As String
+        Get
+            Return "beveltopdepth"
+        End Get
+    End Property
+
+
+    Class action_threedformat_beveltopdepth
+        Inherits ElementResolverAction
+
+        Public Sub New(ByVal attributes As ResolverActionAttributes)
+            MyBase.New("threedformat", attributes, ExcelThreeDFormatType.Id, DoubleType.Id)
+        End Sub
+        Public Overrides Function CanHandle(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Boolean
+
+            ' Accepts only a ThreeDFormat result from the previous step. accessor.prev and its
+            ' result are read unguarded.
+            If accessor.prev.result.TypeId = ExcelThreeDFormatType.Id Then
+                Return True
+            End If
+            Return False
+        End Function
+
+        Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
+
+            If accessor.isSettingValue Then
+                ' CStr formats the Double with the current culture, so 2.5 becomes "2.5" or
+                ' "2,5" depending on it. The property is assigned that text.
+                Dim param = ScriptUtils.UndoubleQuotes(CStr(accessor.value.DoubleVal))
+                Dim owner = accessor.prev.result.Obj
+                owner.BevelTopDepth = param
+                ' An assignment returns the ThreeDFormat object rather than the value, so
+                ' chained access stays on that object.
+                accessor.result = accessor.prev.result
+                accessor.resolved = True
+            Else
+                Dim owner = accessor.prev.result.Obj
+                Dim result = owner.BevelTopDepth
+                ' The read value is wrapped as DoubleType to agree with ResultTypeIds.
+                accessor.result = DoubleType.Result(result)
+                accessor.resolved = True
+            End If
+
+            Return accessor.result
+        End Function
+    End Class
+
+End Class

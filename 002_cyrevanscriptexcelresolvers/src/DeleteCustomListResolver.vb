@@ -1,0 +1,92 @@
+Imports System.ComponentModel.Composition
+Imports cyrevan.script.common
+
+''' <summary>
+''' Exported through MEF, so the host finds this resolver as an IElementResolver.
+''' </summary>
+<Export(GetType(IElementResolver))>
+Public Class DeleteCustomListResolver
+    Inherits AbstractExcelResolver
+
+    Public Sub New()
+    End Sub
+
+    Protected Overrides Sub InitializeMetadata()
+        Dim action1 As New action_application_deletecustomlist(Nothing)
+        ' ListNum is declared as an integer and selects the custom list to remove.
+        Dim param1 = New ElementResolverParameter("ListNum", IntegerType.Id, False)
+        action1.Add(param1)
+
+        Me._actions.Add(action1)
+
+    End Sub
+
+    Public Overrides ReadOnly Property Name As String
+        Get
+            Return "DeleteCustomList"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property SubjectTypeIds As String
+        Get
+            Return ExcelApplicationType.Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ResultTypeIds As String
+        Get
+            Return EmptyType.Id
+        End Get
+    End Property
+
+
+    Public Shared ReadOnly Property Id As String
+        Get
+            Return "excel.deletecustomlist"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property TypeId As String
+        Get
+            Return Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ImageKeys As String
+        Get
+            Return "deletecustomlist"
+        End Get
+    End Property
+
+    Public Class action_application_deletecustomlist
+        Inherits ElementResolverAction
+
+        Public Sub New(attributes As ResolverActionAttributes)
+            MyBase.New("application", attributes, ExcelApplicationType.Id, EmptyType.Id)
+
+        End Sub
+
+        Public Overrides Function CanHandle(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Boolean
+            ' Matches only when the previous step produced the Application object.
+            If accessor.prev.result.TypeId = ExcelApplicationType.Id Then
+                Return True
+            End If
+            Return False
+        End Function
+
+        Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
+            Dim obj1 As Object = accessor.prev.result.Obj
+            ' No range check happens here, so an invalid number fails inside Excel and the
+            ' error propagates uncaught.
+            Dim a1 As Object = ScriptUtils.ParseAccessorParam(accessor.param1)
+
+            ' Late-bound call on Application; nothing comes back, so the result is Empty.
+            obj1.DeleteCustomList(a1)
+
+            accessor.result = EmptyType.Result()
+            accessor.resolved = True
+            Return accessor.result
+        End Function
+    End Class
+
+End Class

@@ -1,0 +1,107 @@
+Imports System.ComponentModel.Composition
+Imports cyrevan.script.common
+
+''' <summary>
+''' MEF exports this class as an IElementResolver, so the host discovers it at runtime without
+''' explicit registration.
+''' </summary>
+<Export(GetType(IElementResolver))> _
+Public Class DisplayInsertOptionsResolver
+    Inherits AbstractExcelResolver
+
+    Public Sub New()
+    End Sub
+
+    ''' <summary>
+    ''' A single action, built with no attributes.
+    ''' </summary>
+    Protected Overrides Sub InitializeMetadata()
+        Dim a1 = New action_application_displayinsertoptions(Nothing)
+        _actions.Add(a1)
+    End Sub
+
+    Public Overrides ReadOnly Property Name() As String
+        Get
+            Return "DisplayInsertOptions"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property SubjectTypeIds() As String
+        Get
+            Return ExcelApplicationType.Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ResultTypeIds() As String
+        Get
+            Return BooleanType.Id
+        End Get
+    End Property
+
+    Public Shared ReadOnly Property Id() As String
+        Get
+            Return "excel.displayinsertoptions"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property TypeId() As String
+        Get
+            Return Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ImageKeys() As String
+        Get
+            Return "displayinsertoptions"
+        End Get
+    End Property
+
+
+    ' --------------------------------------------------------------------------
+    ' ACTIONS
+    ' --------------------------------------------------------------------------
+
+    Class action_application_displayinsertoptions
+        Inherits ElementResolverAction
+        Public Sub New(ByVal attributes As ResolverActionAttributes)
+            MyBase.New("application", attributes, ExcelApplicationType.Id, BooleanType.Id)
+        End Sub
+
+        ' overrides
+        Public Overrides Function CanHandle(resolver as IElementResolver, scope as Scope, _
+            context as ElementContext, accessor as ElementAccessor) as boolean
+            ' Only a previous result typed as the application is handled; any other subject is
+            ' declined.
+            If accessor.prev.result.TypeId = ExcelApplicationType.Id Then
+                Return true
+            Else
+                Return false
+            End If
+        End Function
+
+        ' overrides
+        Public Overrides Function Execute(resolver as IElementResolver, scope as Scope, _
+            context as ElementContext, accessor as ElementAccessor) as Object
+            If accessor.isSettingValue Then 
+                Dim v as string = ScriptUtils.UndoubleQuotes(accessor.value.BooleanVal)
+                Dim obj as Object = accessor.prev.result.Obj
+                ' Late-bound assignment: the member is looked up on the runtime object, so a
+                ' missing member fails only when this line runs.
+                obj.DisplayInsertOptions = v
+                ' A set yields the subject, not the new value, so a following step acts on the
+                ' same application.
+                accessor.result = accessor.prev.result
+                accessor.resolved = true
+            Else 
+                Dim obj as Object = accessor.prev.result.Obj
+                Dim v as Object = obj.DisplayInsertOptions
+                ' A read wraps the raw value as a boolean result.
+                accessor.result = BooleanType.Result(v)
+                accessor.resolved = true
+            End If
+            Return accessor.result
+        End Function
+
+    End Class
+
+End Class

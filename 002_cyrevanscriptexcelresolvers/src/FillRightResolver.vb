@@ -1,0 +1,76 @@
+Imports System.ComponentModel.Composition
+Imports cyrevan.script.common
+
+''' <summary>
+''' Exposes the range FillRight command to scripts. It is a call without arguments and has no
+''' assignment path.
+''' </summary>
+<Export(GetType(IElementResolver))>
+Public Class FillRightResolver
+    Inherits AbstractExcelResolver
+
+    Public Class action_range_fillright : Inherits ElementResolverAction
+
+        Public Sub New(ByVal attributes As ResolverActionAttributes)
+            MyBase.New("range", attributes, ExcelRangeType.Id, ObjectType.Id)
+        End Sub
+
+        Public Overrides Function CanHandle(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Boolean
+            ' Range results only. Keep this check and SubjectTypeIds in agreement.
+            If accessor.prev.result.TypeId = ExcelRangeType.Id Then Return True
+            Return False
+        End Function
+
+        Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
+            Dim prevValue = accessor.prev.result.Obj
+            ' The return value is passed on untyped as a script object, matching the declared
+            ' ObjectType result.
+            Dim value = prevValue.FillRight()
+            accessor.result = ObjectType.Result(value)
+            accessor.resolved = True
+            Return accessor.result
+        End Function
+    End Class
+
+    Protected Overrides Sub InitializeMetadata()
+        ' Methods
+        _actions.Add(New action_range_fillright(ResolverActionAttributes.None))
+    End Sub
+
+    Public Overrides ReadOnly Property Name As String
+        Get
+            Return "FillRight"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property SubjectTypeIds As String
+        Get
+            Return ExcelRangeType.Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ResultTypeIds As String
+        Get
+            Return ObjectType.Id
+        End Get
+    End Property
+
+    Public Shared ReadOnly Property Id As String
+        Get
+            Return "excel.fillright"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property TypeId As String
+        Get
+            Return Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ImageKeys As String
+        Get
+            Return "fillright"
+        End Get
+    End Property
+
+End Class

@@ -1,0 +1,84 @@
+Imports System.ComponentModel.Composition
+Imports cyrevan.script.common
+Imports cyrevan.script.office
+
+<Export(GetType(IElementResolver))>
+Public Class InsideHeightResolver : Inherits AbstractExcelResolver
+    ''' <summary>
+    ''' The single action is registered without parameters. When setting, the new value comes
+    ''' from accessor.value instead.
+    ''' </summary>
+    Protected Overrides Sub InitializeMetadata()
+        Dim action = New action_plotarea_insideheight(0)
+        _actions.Add(action)
+    End Sub
+
+    Public Overrides ReadOnly Property Name As String
+        Get
+            Return "InsideHeight"
+        End Get
+    End Property
+    Public Overrides ReadOnly Property SubjectTypeIds As String
+        Get
+            Return ExcelPlotAreaType.Id
+        End Get
+    End Property
+    Public Overrides ReadOnly Property ResultTypeIds As String
+        Get
+            Return DoubleType.Id
+        End Get
+    End Property
+
+    Public Shared ReadOnly Property Id As String
+        Get
+            Return "excel.insideheight"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property TypeId As String
+        Get
+            Return Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ImageKeys As String
+        Get
+            Return "insideheight"
+        End Get
+    End Property
+
+    Public Class action_plotarea_insideheight : Inherits ElementResolverAction
+        Public Sub New(attributes As ResolverActionAttributes)
+            MyBase.New("plotarea", attributes, ExcelPlotAreaType.Id, DoubleType.Id)
+        End Sub
+        Public Overrides Function CanHandle(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Boolean
+            If accessor.prev.result.TypeId = ExcelPlotAreaType.Id Then
+                Return True
+            Else
+                Return False
+            End If
+        End Function
+        Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
+            ' One action serves both read and write, and isSettingValue picks the assignment
+            ' path.
+            If accessor.isSettingValue Then
+                ' The double becomes text via CStr, which formats with the current culture.
+                ' For example, 150.5 gives "150.5" where '.' is the decimal separator.
+                Dim value As String = ScriptUtils.UndoubleQuotes(CStr(accessor.value.DoubleVal))
+                Dim nativeSubject = accessor.prev.result.Obj
+                nativeSubject.InsideHeight = value
+                ' A set returns the plot area itself rather than the new value, so further
+                ' steps chain on the same subject.
+                accessor.result = accessor.prev.result
+                accessor.resolved = True
+            Else
+                Dim nativeSubject = accessor.prev.result.Obj
+                Dim nativeResult = nativeSubject.InsideHeight
+                ' A read wraps the native value as DoubleType, matching ResultTypeIds.
+                accessor.result = DoubleType.Result(nativeResult)
+                accessor.resolved = True
+            End If
+            Return accessor.result
+        End Function
+    End Class
+End Class

@@ -1,0 +1,86 @@
+Imports System.ComponentModel.Composition
+Imports cyrevan.script.common
+
+''' <summary>
+''' Exported through MEF as IElementResolver so the engine discovers it; removing the attribute
+''' drops the resolver.
+''' </summary>
+<Export(GetType(IElementResolver))>
+Public Class IsLogicalResolver
+    Inherits AbstractExcelResolver
+
+
+    Public Class action_worksheetfunction_islogical
+        Inherits ElementResolverAction
+
+        Sub New(ByVal attributes As ResolverActionAttributes)
+            MyBase.New("worksheetfunction", attributes, ExcelWorksheetFunctionType.Id, BooleanType.Id)
+        End Sub
+
+        Public Overrides Function CanHandle(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Boolean
+            ' Accepts only a WorksheetFunction result from the previous step; every other type
+            ' id gives False.
+            If accessor.prev.result.TypeId = ExcelWorksheetFunctionType.Id Then Return True
+            Return False
+        End Function
+
+        Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
+            Dim Obj As Object = accessor.prev.result.Obj
+            ' Only param1 is read, matching the single Arg1 registered in InitializeMetadata.
+            Dim Arg1 As Object = ScriptUtils.ParseAccessorParam(accessor.param1)
+            ' Late-bound call. Obj is Object, so IsLogical is resolved by name at run time,
+            ' and a subject without it throws.
+            Dim Result As Object = Obj.IsLogical(Arg1)
+            accessor.result = BooleanType.Result(Result)
+            accessor.resolved = True
+            Return accessor.result
+        End Function
+
+
+    End Class
+
+    Protected Overrides Sub InitializeMetadata()
+        Dim action_worksheetfunction_islogical As New action_worksheetfunction_islogical(ResolverActionAttributes.None)
+        ' IsLogical accepts a value of any kind, so Arg1 is declared as ObjectType.
+        action_worksheetfunction_islogical.Add(New ElementResolverParameter("Arg1", ObjectType.Id, False))
+        _actions.Add(action_worksheetfunction_islogical)
+    End Sub
+
+    Public Overrides ReadOnly Property Name() As String
+        Get
+            Return "IsLogical"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property SubjectTypeIds() As String
+        Get
+            Return ExcelWorksheetFunctionType.Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ResultTypeIds() As String
+        Get
+            Return BooleanType.Id
+        End Get
+    End Property
+
+    Public Shared ReadOnly Property Id() As String
+        Get
+            Return "excel.islogical"
+        End Get
+    End Property
+
+
+    Public Overrides ReadOnly Property TypeId() As String
+        Get
+            Return Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ImageKeys() As String
+        Get
+            Return "islogical"
+        End Get
+    End Property
+
+End Class

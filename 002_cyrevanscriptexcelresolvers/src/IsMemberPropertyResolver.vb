@@ -1,0 +1,87 @@
+Imports System.ComponentModel.Composition
+Imports cyrevan.script.common
+
+''' <summary>
+''' Exported through MEF as IElementResolver; removing the attribute drops this resolver from
+''' composition.
+''' </summary>
+<Export(GetType(IElementResolver))>
+Public Class IsMemberPropertyResolver
+    Inherits AbstractExcelResolver
+
+
+    Public Class action_pivotfield_ismemberproperty
+        Inherits ElementResolverAction
+
+        Sub New(ByVal attributes As ResolverActionAttributes)
+            MyBase.New("pivotfield", attributes, ExcelPivotFieldType.Id, BooleanType.Id)
+        End Sub
+
+        Public Overrides Function CanHandle(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Boolean
+            ' Only a pivot field result is accepted; any other type id yields False.
+            If accessor.prev.result.TypeId = ExcelPivotFieldType.Id Then Return True
+            Return False
+        End Function
+
+        Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
+            Dim Obj As Object = accessor.prev.result.Obj
+            ' Late-bound property read. Obj is Object, so IsMemberProperty is found by name at
+            ' run time, and a subject without it throws.
+            Dim Result As Object = Obj.IsMemberProperty
+            accessor.result = BooleanType.Result(Result)
+            accessor.resolved = True
+            Return accessor.result
+        End Function
+
+
+    End Class
+
+    ''' <summary>
+    ''' Registers one parameterless action, since this is a property read rather than a call.
+    ''' </summary>
+    Protected Overrides Sub InitializeMetadata()
+        Dim action_pivotfield_ismemberproperty As New action_pivotfield_ismemberproperty(ResolverActionAttributes.None)
+        _actions.Add(action_pivotfield_ismemberproperty)
+    End Sub
+
+    Public Overrides ReadOnly Property Name() As String
+        Get
+            Return "IsMemberProperty"
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Keep equal to the type ids passed to the action constructor.
+    ''' </summary>
+    Public Overrides ReadOnly Property SubjectTypeIds() As String
+        Get
+            Return ExcelPivotFieldType.Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ResultTypeIds() As String
+        Get
+            Return BooleanType.Id
+        End Get
+    End Property
+
+    Public Shared ReadOnly Property Id() As String
+        Get
+            Return "excel.ismemberproperty"
+        End Get
+    End Property
+
+
+    Public Overrides ReadOnly Property TypeId() As String
+        Get
+            Return Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ImageKeys() As String
+        Get
+            Return "ismemberproperty"
+        End Get
+    End Property
+
+End Class

@@ -1,0 +1,138 @@
+Imports cyrevan.script.common
+Imports Microsoft.Office.Interop
+Imports Microsoft.Office.Interop.Excel
+Imports System.ComponentModel.Composition
+
+'''<summary> MarginBottomResolver </summary>
+<Export(GetType(IElementResolver))>
+Public Class MarginBottomResolver
+    Inherits AbstractExcelResolver
+
+    ''' <summary>
+    ''' Two actions, one per subject type: TextFrame and TextFrame2. Both read and write the
+    ''' same margin, so SubjectTypeIds lists both ids.
+    ''' </summary>
+    Protected Overrides Sub InitializeMetadata()
+        Dim action_textframe_marginbottom = New action_textframe_marginbottom(0)
+        _actions.Add(action_textframe_marginbottom)
+        Dim action_textframe2_marginbottom = New action_textframe2_marginbottom(0)
+        _actions.Add(action_textframe2_marginbottom)
+    End Sub
+
+    Public Overrides ReadOnly Property Name As String
+        Get
+            Return "MarginBottom"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property SubjectTypeIds As String
+        Get
+            ' Comma-separated list of the subject type ids this resolver accepts, one for each
+            ' action registered above.
+            Return ExcelTextFrameType.Id & "," & ExcelTextFrame2Type.Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ResultTypeIds As String
+        Get
+            Return DoubleType.Id
+        End Get
+    End Property
+
+    Public Shared ReadOnly Property Id As String
+        Get
+            Return "excel.marginbottom"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property TypeId As String
+        Get
+            Return Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ImageKeys As String
+        Get
+            Return "marginbottom"
+        End Get
+    End Property
+
+
+    ''' <summary>
+    ''' Bottom inner margin of a TextFrame, in points, read or set on the previous step's
+    ''' object.
+    ''' </summary>
+    Public Class action_textframe_marginbottom
+        Inherits ElementResolverAction
+        Public Sub New(attributes As ResolverActionAttributes)
+            MyBase.New("textframe", attributes, ExcelTextFrameType.Id, DoubleType.Id)
+        End Sub
+
+        Public Overrides Function CanHandle(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Boolean
+            ' Declines TextFrame2 subjects; those are matched by
+            ' action_textframe2_marginbottom instead.
+            If accessor.prev.result.TypeId = ExcelTextFrameType.Id Then Return True
+
+            Return False
+        End Function
+
+        Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
+            If accessor.isSettingValue Then
+                Dim doubleVal = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim obj = accessor.prev.result.Obj
+                obj.MarginBottom = doubleVal
+                ' A set returns the frame, not the new margin, as the step's result.
+                accessor.result = accessor.prev.result
+                accessor.resolved = True
+            Else
+                Dim obj = accessor.prev.result.Obj
+                Dim value = obj.MarginBottom
+
+                accessor.result = DoubleType.Result(value)
+
+                accessor.resolved = True
+            End If
+            Return accessor.result
+        End Function
+
+    End Class
+
+    ''' <summary>
+    ''' Same member on TextFrame2, kept as a separate action so each subject type id maps to
+    ''' exactly one action.
+    ''' </summary>
+    Public Class action_textframe2_marginbottom
+        Inherits ElementResolverAction
+        Public Sub New(attributes As ResolverActionAttributes)
+            MyBase.New("textframe2", attributes, ExcelTextFrame2Type.Id, DoubleType.Id)
+        End Sub
+
+        Public Overrides Function CanHandle(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Boolean
+            ' Only the TextFrame2 id passes; plain TextFrame subjects go to the action above.
+            If accessor.prev.result.TypeId = ExcelTextFrame2Type.Id Then Return True
+
+            Return False
+        End Function
+
+        Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
+            If accessor.isSettingValue Then
+                Dim doubleVal = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim obj = accessor.prev.result.Obj
+                obj.MarginBottom = doubleVal
+                ' As in the TextFrame action, a set yields the frame rather than the double.
+                accessor.result = accessor.prev.result
+                accessor.resolved = True
+            Else
+                Dim obj = accessor.prev.result.Obj
+                Dim value = obj.MarginBottom
+
+                accessor.result = DoubleType.Result(value)
+
+                accessor.resolved = True
+            End If
+            Return accessor.result
+        End Function
+
+    End Class
+
+End Class

@@ -1,0 +1,140 @@
+Imports cyrevan.script.common
+Imports Microsoft.Office.Interop
+Imports Microsoft.Office.Interop.Excel
+Imports System.ComponentModel.Composition
+
+'''<summary> MarginTopResolver </summary>
+<Export(GetType(IElementResolver))>
+Public Class MarginTopResolver
+    Inherits AbstractExcelResolver
+
+    ''' <summary>
+    ''' Registers one action per frame type, TextFrame and TextFrame2, both exposing MarginTop,
+    ''' so SubjectTypeIds names both ids.
+    ''' </summary>
+    Protected Overrides Sub InitializeMetadata()
+        Dim action_textframe_margintop = New action_textframe_margintop(0)
+        _actions.Add(action_textframe_margintop)
+        Dim action_textframe2_margintop = New action_textframe2_margintop(0)
+        _actions.Add(action_textframe2_margintop)
+    End Sub
+
+    Public Overrides ReadOnly Property Name As String
+        Get
+            Return "MarginTop"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property SubjectTypeIds As String
+        Get
+            ' Comma-separated subject type ids; each entry matches one action registered
+            ' above.
+            Return ExcelTextFrameType.Id & "," & ExcelTextFrame2Type.Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ResultTypeIds As String
+        Get
+            Return DoubleType.Id
+        End Get
+    End Property
+
+    Public Shared ReadOnly Property Id As String
+        Get
+            Return "excel.margintop"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property TypeId As String
+        Get
+            Return Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ImageKeys As String
+        Get
+            Return "margintop"
+        End Get
+    End Property
+
+
+    ''' <summary>
+    ''' Top inner margin of a TextFrame, in points, read or set on the object from the previous
+    ''' step.
+    ''' </summary>
+    Public Class action_textframe_margintop
+        Inherits ElementResolverAction
+        Public Sub New(attributes As ResolverActionAttributes)
+            MyBase.New("textframe", attributes, ExcelTextFrameType.Id, DoubleType.Id)
+        End Sub
+
+        Public Overrides Function CanHandle(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Boolean
+            ' TextFrame2 subjects are declined here and matched by
+            ' action_textframe2_margintop.
+            If accessor.prev.result.TypeId = ExcelTextFrameType.Id Then Return True
+
+            Return False
+        End Function
+
+        Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
+            If accessor.isSettingValue Then
+                Dim doubleVal = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim obj = accessor.prev.result.Obj
+                obj.MarginTop = doubleVal
+                ' After a set, the step's result is the frame itself, not the assigned margin.
+                accessor.result = accessor.prev.result
+                accessor.resolved = True
+            Else
+                Dim obj = accessor.prev.result.Obj
+                Dim value = obj.MarginTop
+
+                accessor.result = DoubleType.Result(value)
+
+                accessor.resolved = True
+            End If
+            Return accessor.result
+        End Function
+
+    End Class
+
+    ''' <summary>
+    ''' Same property on TextFrame2, split into its own action so each subject type id has
+    ''' exactly one handler.
+    ''' </summary>
+    Public Class action_textframe2_margintop
+        Inherits ElementResolverAction
+        Public Sub New(attributes As ResolverActionAttributes)
+            MyBase.New("textframe2", attributes, ExcelTextFrame2Type.Id, DoubleType.Id)
+        End Sub
+
+        Public Overrides Function CanHandle(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Boolean
+            ' Accepts only the TextFrame2 id; plain TextFrame subjects are handled by the
+            ' action above.
+            If accessor.prev.result.TypeId = ExcelTextFrame2Type.Id Then Return True
+
+            Return False
+        End Function
+
+        Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
+            If accessor.isSettingValue Then
+                Dim doubleVal = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim obj = accessor.prev.result.Obj
+                obj.MarginTop = doubleVal
+                ' Mirrors the TextFrame action: a set returns the frame rather than the
+                ' double.
+                accessor.result = accessor.prev.result
+                accessor.resolved = True
+            Else
+                Dim obj = accessor.prev.result.Obj
+                Dim value = obj.MarginTop
+
+                accessor.result = DoubleType.Result(value)
+
+                accessor.resolved = True
+            End If
+            Return accessor.result
+        End Function
+
+    End Class
+
+End Class

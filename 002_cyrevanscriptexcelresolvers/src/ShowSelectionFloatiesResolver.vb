@@ -1,0 +1,112 @@
+Imports System
+Imports System.ComponentModel.Composition
+Imports cyrevan.script.common
+Imports UIAOffice
+Imports namei = cyrevan.core.Name
+
+''' <summary>
+''' 显示或设置是否显示“新悬浮工具栏选择”。
+''' </summary>
+<Export(GetType(IElementResolver))> _
+Public Class ShowSelectionFloatiesResolver
+    Inherits AbstractExcelResolver
+
+    ''' <summary>
+    ''' One action, built with 0 as its attributes. It covers the only subject type listed in
+    ''' SubjectTypeIds.
+    ''' </summary>
+    Protected Overrides Sub InitializeMetadata()
+        Dim action = New action_application_showselectionfloaties(0)
+        _actions.Add(action)
+    End Sub
+
+    Public Overrides ReadOnly Property Name As String
+        Get
+            Return "ShowSelectionFloaties"
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Must stay in step with the actions added in InitializeMetadata, which here is only the
+    ''' Application.
+    ''' </summary>
+    Public Overrides ReadOnly Property SubjectTypeIds As String
+        Get
+            Return ExcelApplicationType.Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ResultTypeIds As String
+        Get
+            Return BooleanType.Id
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Shared, so it can be read without an instance. TypeId returns the same string.
+    ''' </summary>
+    Public Shared ReadOnly Property Id As String
+        Get
+            Return "excel.showselectionfloaties"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property TypeId As String
+        Get
+            Return Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ImageKeys As String
+        Get
+            Return "showselectionfloaties"
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' 呈现为文字的 ShowSelectionFloaties 。
+    ''' </summary>
+    Public Class action_application_showselectionfloaties
+        Inherits ElementResolverAction
+
+        Public Sub New(ByVal attributes As ResolverActionAttributes)
+            MyBase.New("application", attributes, ExcelApplicationType.Id, BooleanType.Id)
+        End Sub
+
+        Public Overrides Function CanHandle(ByVal resolver As IElementResolver, _
+                        ByVal scope As Scope, _
+                        ByVal context As ElementContext, _
+                        ByVal accessor As ElementAccessor) As Boolean
+            ' Only the Application from the previous step is accepted; any other type returns
+            ' False.
+            If accessor.prev.result.TypeId = ExcelApplicationType.Id Then
+                Return True
+            End If
+            Return False
+        End Function
+        Public Overrides Function Execute(ByVal resolver As IElementResolver,
+                                        ByVal scope As Scope,
+                                        ByVal context As ElementContext,
+                                        ByVal accessor As ElementAccessor) As Object
+            ' A set stores the flag and returns the Application itself, not the new value, so
+            ' a chained step keeps working on the same object. A get wraps the flag as a
+            ' Boolean.
+            If (accessor.isSettingValue) Then
+                ' The Boolean value goes through UndoubleQuotes and is held as a String when
+                ' it is assigned.
+                Dim value As String = ScriptUtils.UndoubleQuotes(accessor.value.BooleanVal())
+                Dim xvalue = accessor.prev.result.Obj
+                xvalue.ShowSelectionFloaties = value
+                accessor.result = accessor.prev.result
+                accessor.resolved = True
+            Else
+                Dim xvalue = accessor.prev.result.Obj
+                Dim r = xvalue.ShowSelectionFloaties
+                accessor.result = BooleanType.Result(r)
+                accessor.resolved = True
+            End If
+            Return accessor.result
+        End Function
+    End Class
+
+End Class

@@ -1,0 +1,98 @@
+Imports cyrevan.script.common
+Imports System.ComponentModel.Composition
+
+''' <summary>
+''' Exported through MEF so the engine can discover it as an IElementResolver.
+''' </summary>
+<Export(GetType(IElementResolver))> _
+Public Class SplitHorizontalResolver
+    Inherits AbstractExcelResolver
+
+#Region "工厂方法"
+    Protected Overrides Sub InitializeMetadata()
+        Dim action_window_splithorizontal As New action_window_splithorizontal(0)
+        _actions.Add(action_window_splithorizontal)
+    End Sub
+#End Region
+#Region "EXCEL META DATA"
+    Public Overrides ReadOnly Property Name As String
+        Get
+            Return "SplitHorizontal"
+        End Get
+    End Property
+    Public Overrides ReadOnly Property SubjectTypeIds As String
+        Get
+            Return ExcelWindowType.Id
+        End Get
+    End Property
+    Public Overrides ReadOnly Property ResultTypeIds As String
+        Get
+            ' Double result. Both the metadata and Execute use DoubleType, and they must stay in
+            ' step.
+            Return DoubleType.Id
+        End Get
+    End Property
+    Public Shared ReadOnly Property Id As String
+        Get
+            Return "excel.splithorizontal"
+        End Get
+    End Property
+    Public Overrides ReadOnly Property TypeId As String
+        Get
+            Return Id
+        End Get
+    End Property
+
+
+    Public Overrides ReadOnly Property ImageKeys As String
+        Get
+            Return "splithorizontal"
+        End Get
+    End Property
+#End Region
+
+#Region "ACTIONS"
+    Public Class action_window_splithorizontal
+        Inherits ElementResolverAction
+
+        Public Sub New(ByVal attributes As ResolverActionAttributes)
+            MyBase.New("window", attributes, ExcelWindowType.Id, DoubleType.Id)
+        End Sub
+
+        Public Overrides Function CanHandle(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Boolean
+            ' Only a window from the previous step is handled. In DEBUG builds a rejection is
+            ' written to the debug output.
+            If accessor.prev.result.TypeId = ExcelWindowType.Id Then
+                Return True
+#If DEBUG Then
+            Else
+                Debug.WriteLine(String.Format("{0}.can_handle={1}", Name, False))
+#End If
+            End If
+            Return False
+        End Function
+
+        Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
+            ' isSettingValue selects between assigning SplitHorizontal and reading it.
+            If accessor.isSettingValue Then
+                ' The double form of the script value is used, matching the declared DoubleType.
+                Dim v = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim window = accessor.prev.result.Obj
+                window.SplitHorizontal = v
+                ' Assignment yields the window as the result rather than the assigned number.
+                accessor.result = accessor.prev.result
+                accessor.resolved = True
+            Else
+                Dim window = accessor.prev.result.Obj
+                ' Late-bound read, checked only at run time.
+                Dim res = window.SplitHorizontal()
+
+                accessor.result = DoubleType.Result(res)
+                accessor.resolved = True
+            End If
+
+            Return accessor.result
+        End Function
+    End Class
+#End Region
+End Class

@@ -1,0 +1,92 @@
+Imports System.ComponentModel.Composition
+Imports cyrevan.script.common
+
+''' <summary>
+''' MEF exports this class, which is how it becomes available as an IElementResolver.
+''' </summary>
+<Export(GetType(IElementResolver))>
+Public Class TextFilePlatformResolver
+	Inherits AbstractExcelResolver
+#Region "Metadata"
+	''' <summary>
+	''' One action handles both reading and writing TextFilePlatform.
+	''' </summary>
+	Protected Overrides Sub InitializeMetadata()
+        Dim action_0 As New action_querytable_textfileplatform(ResolverActionAttributes.None)
+		_actions.Add(action_0)
+	End Sub
+    Public Overrides ReadOnly Property Name As String
+        Get
+            Return "TextFilePlatform"
+        End Get
+    End Property
+	Public Overrides ReadOnly Property SubjectTypeIds As String
+		Get
+			Return ExcelQueryTableType.Id
+		End Get
+	End Property
+	''' <summary>
+	''' IntegerType must agree with the result type id passed to the action constructor below.
+	''' </summary>
+	Public Overrides ReadOnly Property ResultTypeIds As String
+		Get
+			Return IntegerType.Id
+		End Get
+	End Property
+	Public Shared ReadOnly Property Id As String
+		Get
+			Return "excel.textfileplatform"
+		End Get
+	End Property
+	Public Overrides ReadOnly Property TypeId As String
+		Get
+			Return Id
+		End Get
+	End Property
+	Public Overrides ReadOnly Property ImageKeys As String
+		Get
+			Return "textfileplatform"
+		End Get
+	End Property
+#End Region
+#Region "Actions"
+    Public Class action_querytable_textfileplatform
+        Inherits ElementResolverAction
+        Public Sub New(attributes As ResolverActionAttributes)
+            MyBase.New("querytable", attributes, ExcelQueryTableType.Id, IntegerType.Id)
+        End Sub
+        Public Overrides Function CanHandle(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Boolean
+            ' This refuses any previous result that is not a query table, so the member never
+            ' reaches other objects.
+            If Not accessor.prev.result.TypeId = ExcelQueryTableType.Id Then
+                Return False
+            Else
+                Return True
+            End If
+        End Function
+
+        Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
+            If accessor.isSettingValue Then '.name =
+                ' IntegerVal passes through UndoubleQuotes, so the number is held as a String when
+                ' it is assigned.
+                Dim sValue As String = ScriptUtils.UndoubleQuotes(accessor.value.IntegerVal)
+                With accessor.prev.result.Obj
+                    .TextFilePlatform = sValue
+                End With
+                ' A set leaves the query table as the result, so the script keeps working on the
+                ' same table.
+                accessor.result = accessor.prev.result
+                accessor.resolved = True
+            Else '= .name
+                With accessor.prev.result.Obj
+                    Dim value = .TextFilePlatform()
+                    ' The read value is wrapped as IntegerType to match ResultTypeIds.
+                    accessor.result = IntegerType.Result(value)
+                    accessor.resolved = True
+                End With
+            End If
+            Return accessor.result
+        End Function
+    End Class
+#End Region
+End Class

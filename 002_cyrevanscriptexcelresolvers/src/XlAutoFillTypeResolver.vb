@@ -1,0 +1,97 @@
+Imports System.ComponentModel.Composition
+Imports cyrevan.script.common
+
+''' <summary>
+''' Exported through MEF as an IElementResolver. With no explicit constructor, the implicit
+''' parameterless one is what composition uses.
+''' </summary>
+<Export(GetType(IElementResolver))> _
+Public Class XlAutoFillTypeResolver
+    Inherits AbstractExcelResolver
+
+    Protected Overrides Sub InitializeMetadata()
+        ' None here, while each autofill member constant is registered with Hide.
+        Dim def As New action_noparam(ResolverActionAttributes.None)
+        _actions.Add(def)
+
+    End Sub
+
+    Class action_noparam
+        Inherits ElementResolverAction
+
+        Public Sub New(ByVal attributes As ResolverActionAttributes)
+            ' Takes an ExcelType subject and yields the autofill group type. Both ids must
+            ' match SubjectTypeIds and ResultTypeIds below.
+            MyBase.New("noparam", attributes, ExcelType.Id, ExcelXlAutoFillTypeType.Id)
+        End Sub
+
+        Public Overrides Function CanHandle(ByVal resolver As cyrevan.script.common.IElementResolver, _
+                          ByVal scope As cyrevan.script.common.Scope, _
+                          ByVal context As cyrevan.script.common.ElementContext, ByVal accessor As cyrevan.script.common.ElementAccessor) As Boolean
+
+            ' Accepts only a reference with zero parameters.
+            If accessor.Has0Params Then
+                Return True
+            End If
+            Return False
+        End Function
+
+        Public Overrides Function Execute(ByVal resolver As cyrevan.script.common.IElementResolver, _
+                         ByVal scope As cyrevan.script.common.Scope, _
+                         ByVal context As cyrevan.script.common.ElementContext, ByVal accessor As cyrevan.script.common.ElementAccessor) As Object
+
+            ' The result holds no value, only a TypeId. That id is the subject type every
+            ' autofill member requires, so it is what lets a script reach xlFillDays and the
+            ' others.
+            Dim r As New Result()
+            r.TypeId = ExcelXlAutoFillTypeType.Id
+            accessor.result = r
+
+            ' Resolved is set only after result is stored, so the accessor is never marked
+            ' resolved without a result.
+            accessor.resolved = True
+            Return accessor.result
+        End Function
+
+    End Class
+
+#Region "Meta"
+    Public Overrides ReadOnly Property Name() As String
+        Get
+            Return "XlAutoFillType"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ResultTypeIds() As String
+        Get
+            Return ExcelXlAutoFillTypeType.Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property SubjectTypeIds() As String
+        Get
+            Return ExcelType.Id
+        End Get
+    End Property
+
+    Public Shared ReadOnly Property Id() As String
+        Get
+            ' Member ids extend this string, for example "excel.xlautofilltype.xlfillcopy".
+            Return "excel.xlautofilltype"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property TypeId() As String
+        Get
+            Return Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ImageKeys() As String
+        Get
+            Return "xlautofilltype"
+        End Get
+    End Property
+#End Region 'Meta
+
+End Class

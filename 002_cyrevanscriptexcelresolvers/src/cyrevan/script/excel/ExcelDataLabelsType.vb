@@ -1,0 +1,70 @@
+Imports cyrevan.script.excel.resolvers
+Imports System.ComponentModel.Composition
+Imports cyrevan.script.common
+Namespace Global.cyrevan.script.excel
+''' <summary>
+''' Exported as IResultType so MEF composition can discover it.
+''' </summary>
+<Export(GetType(IResultType))>
+Public Class ExcelDataLabelsType
+        Inherits AbstractExcelResultType
+
+        Public Overrides ReadOnly Property TypeId As String
+            Get
+                Return Id
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property IsReferenceType As Boolean
+            Get
+                Return True
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' Shared so Result can stamp it without an instance; TypeId returns the same string.
+        ''' </summary>
+        Public Shared ReadOnly Property Id As String
+            Get
+                Return "excel.datalabels"
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property Name As String
+            Get
+                Return "Excel DataLabels"
+            End Get
+
+        End Property
+
+        ''' <summary>
+        ''' Stepping into items goes through excel.item, and DefaultMemberType gives
+        ''' ExcelDataLabelType.Id as their type.
+        ''' </summary>
+        Public Overrides ReadOnly Property DefaultMember As String
+            Get
+                Return "excel.item"
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property DefaultMemberType As String
+            Get
+                Return ExcelDataLabelType.Id
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' Wraps o as given, without calling IsTypeFor.
+        ''' </summary>
+        Public Shared Function Result(o As Object) As Result
+            Dim r = New Result(o)
+            r.TypeId = Id
+            Return r
+        End Function
+
+
+        Public Overrides Function IsTypeFor(obj As Object) As Boolean
+            Return MyBase.IsTypeFor(obj)
+        End Function
+    End Class
+End Namespace

@@ -1,0 +1,54 @@
+Imports cyrevan.script.excel.resolvers
+Imports System.ComponentModel.Composition
+Imports cyrevan.script.common
+Namespace Global.cyrevan.script.excel
+''' <summary>
+''' Exported as IResultType so MEF composition can discover it.
+''' </summary>
+<Export(GetType(IResultType))>
+Public Class ExcelFormatColorType
+        Inherits AbstractExcelResultType
+
+        Public Overrides ReadOnly Property TypeId As String
+            Get
+                Return Id
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property IsReferenceType As Boolean
+            Get
+                Return True
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' Shared so Result can stamp it without an instance; TypeId returns the same string.
+        ''' </summary>
+        Public Shared ReadOnly Property Id As String
+            Get
+                Return "excel.formatcolor"
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property Name As String
+            Get
+                Return "Excel FormatColor"
+            End Get
+
+        End Property
+
+        ''' <summary>
+        ''' Wraps o as given, without calling IsTypeFor, so the caller decides the type.
+        ''' </summary>
+        Public Shared Function Result(o As Object) As Result
+            Dim r = New Result(o)
+            r.TypeId = Id
+            Return r
+        End Function
+
+
+        Public Overrides Function IsTypeFor(obj As Object) As Boolean
+            Return MyBase.IsTypeFor(obj)
+        End Function
+    End Class
+End Namespace

@@ -1,0 +1,70 @@
+Imports cyrevan.script.excel.resolvers
+Imports cyrevan.script.common
+Imports System.ComponentModel.Composition
+
+Namespace Global.cyrevan.script.excel
+    ''' <summary>
+    ''' Exported as IResultType so MEF composition can discover it.
+    ''' </summary>
+    <Export(GetType(IResultType))>
+    Public Class ExcelHPageBreaksType
+        Inherits AbstractExcelResultType
+        Public Overrides ReadOnly Property TypeId As String
+            Get
+                Return ExcelHPageBreaksType.Id
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property IsReferenceType As Boolean
+            Get
+                Return True
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' Shared so Result can stamp it without an instance; TypeId returns the same string.
+        ''' </summary>
+        Public Shared ReadOnly Property Id As String
+            Get
+                Return "excel.hpagebreaks"
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property Name As String
+            Get
+                Return "Excel HPageBreaks"
+            End Get
+
+        End Property
+
+        ''' <summary>
+        ''' Stepping into items goes through excel.item, and DefaultMemberType gives
+        ''' ExcelHPageBreakType.Id as their type.
+        ''' </summary>
+        Public Overrides ReadOnly Property DefaultMember As String
+            Get
+                Return "excel.item"
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property DefaultMemberType As String
+            Get
+                Return ExcelHPageBreakType.Id
+            End Get
+        End Property
+
+
+        ''' <summary>
+        ''' Wraps o as given, without calling IsTypeFor.
+        ''' </summary>
+        Public Shared Function Result(o As Object) As Result
+            Dim r = New Result(o)
+            r.TypeId = Id
+            Return r
+        End Function
+
+        Public Overrides Function IsTypeFor(obj As Object) As Boolean
+            Return MyBase.IsTypeFor(obj)
+        End Function
+    End Class
+End Namespace

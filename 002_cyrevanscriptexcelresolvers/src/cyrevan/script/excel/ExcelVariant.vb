@@ -1,0 +1,7 @@
+Imports cyrevan.script.excel.resolvers
+Imports cyrevan.script.common
+
+Namespace Global.cyrevan.script.excel
+
+
+End Namespace

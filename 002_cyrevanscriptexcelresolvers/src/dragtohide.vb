@@ -1,0 +1,163 @@
+Imports cyrevan.script.common
+Imports System.ComponentModel.Composition
+
+
+''' <summary>
+''' Exported through MEF. Exposes DragToHide as a read/write Boolean on cube fields and pivot
+''' fields, with a separate action per subject type.
+''' </summary>
+<Export(GetType(IElementResolver))> _
+    Public Class DragToHideResolver
+    Inherits AbstractExcelResolver
+
+
+    Protected Overrides Sub InitializeMetadata()
+        ' Neither action declares parameters. A value to set is supplied through
+        ' accessor.value.
+        Dim action As New action_cubefield_dragtohide(False)
+
+
+        _actions.Add(action)
+
+
+        Dim action1 As New action_pivotfield_dragtohide(False)
+
+
+        _actions.Add(action1)
+
+    End Sub
+
+
+    Public Overrides ReadOnly Property Name As String
+        Get
+            Return "DragToHide"
+        End Get
+    End Property
+
+    'Returns the subject type of the resolver.
+    Public Overrides ReadOnly Property SubjectTypeIds As String
+        Get
+            ' The subject ids are joined with a comma, cube field first, so both actions are
+            ' listed.
+            Dim result = ExcelCubeFieldType.Id
+            result = result + "," + ExcelPivotFieldType.Id
+
+            Return result
+        End Get
+    End Property
+
+    'Returns the result type of the resolver.
+    Public Overrides ReadOnly Property ResultTypeIds As String
+        Get
+            Return BooleanType.Id
+        End Get
+    End Property
+
+    '''<Summary>
+    ''' Gets a value that identify this resolver
+    '''</Summary>
+    Public Shared ReadOnly Property Id As String
+        Get
+            Return "excel.dragtohide"
+        End Get
+    End Property
+
+    'Gets the type info of this resolver
+    Public Overrides ReadOnly Property TypeId As String
+        Get
+            Return Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ImageKeys As String
+        Get
+            Return "dragtohide"
+        End Get
+    End Property
+
+
+    Public Class action_cubefield_dragtohide
+        Inherits ElementResolverAction
+
+        Public Sub New(ByVal attributes As ResolverActionAttributes)
+            MyBase.New("cubefield", attributes, ExcelCubeFieldType.Id, BooleanType.Id)
+        End Sub
+
+
+        'Detects if the action can handle the type of subject on the 
+        'given scope and context with the parameters provided
+        Public Overrides Function CanHandle(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Boolean
+            ' Accepts cube fields only, so at most one of the two actions matches a given
+            ' subject.
+            If accessor.prev.result.TypeId = ExcelCubeFieldType.Id Then
+                Return True
+            Else
+                Return False
+            End If
+        End Function
+
+        Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
+            ' When isSettingValue is set the value is assigned; otherwise the current value is
+            ' read.
+            If accessor.isSettingValue Then
+                ' The new value is taken from BooleanVal and passed through UndoubleQuotes
+                ' before assignment.
+                Dim str = ScriptUtils.UndoubleQuotes(accessor.value.BooleanVal)
+                Dim xsubject = accessor.prev.result.Obj
+                xsubject.DragToHide = str
+                ' A set returns the field itself instead of a Boolean, so chained access
+                ' continues on the same field.
+                accessor.result = accessor.prev.result
+                accessor.resolved = True
+            Else
+                Dim xsubject = accessor.prev.result.Obj
+                Dim result_obj = xsubject.DragToHide
+                ' A read is wrapped as BooleanType, which matches ResultTypeIds.
+                accessor.result = BooleanType.Result(result_obj)
+                accessor.resolved = True
+            End If
+
+            Return accessor.result
+        End Function
+    End Class
+
+    ''' <summary>
+    ''' Same logic as the cube field action except for the accepted type id. Edits should go to
+    ''' both.
+    ''' </summary>
+    Public Class action_pivotfield_dragtohide
+        Inherits ElementResolverAction
+
+        Public Sub New(ByVal attributes As ResolverActionAttributes)
+            MyBase.New("pivotfield", attributes, ExcelPivotFieldType.Id, BooleanType.Id)
+        End Sub
+
+
+        'Detects if the action can handle the type of subject on the 
+        'given scope and context with the parameters provided
+        Public Overrides Function CanHandle(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Boolean
+            If accessor.prev.result.TypeId = ExcelPivotFieldType.Id Then
+                Return True
+            Else
+                Return False
+            End If
+        End Function
+
+        Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
+            If accessor.isSettingValue Then
+                Dim str = ScriptUtils.UndoubleQuotes(accessor.value.BooleanVal)
+                Dim xsubject = accessor.prev.result.Obj
+                xsubject.DragToHide = str
+                accessor.result = accessor.prev.result
+                accessor.resolved = True
+            Else
+                Dim xsubject = accessor.prev.result.Obj
+                Dim result_obj = xsubject.DragToHide
+                accessor.result = BooleanType.Result(result_obj)
+                accessor.resolved = True
+            End If
+
+            Return accessor.result
+        End Function
+    End Class
+End Class

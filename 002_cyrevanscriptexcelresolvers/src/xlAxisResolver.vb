@@ -1,0 +1,82 @@
+Imports System.ComponentModel.Composition
+Imports cyrevan.script.common
+
+''' <summary>
+''' Exported through MEF as an IElementResolver. It yields the chart-item constant 21.
+''' </summary>
+<Export(GetType(IElementResolver))>
+Public Class xlAxisResolver
+    Inherits AbstractExcelResolver
+
+    Protected Overrides Sub InitializeMetadata()
+        ' Flagged Constant. Execute reads nothing from scope or context and always gives the
+        ' same value.
+        Dim a0 As New action_noparam(ResolverActionAttributes.Constant)
+        _actions.Add(a0)
+    End Sub
+
+    Public Overrides ReadOnly Property Name As String
+        Get
+            Return "xlAxis"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ResultTypeIds As String
+        Get
+            Return IntegerType.Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property SubjectTypeIds As String
+        Get
+            ' This equals the TypeId that XlChartItemResolver puts on its result, which ties
+            ' this constant to the chart-item group.
+            Return ExcelXlChartItemType.Id
+        End Get
+    End Property
+
+    Public Shared ReadOnly Property Id As String
+        Get
+            ' The group Id "excel.xlchartitem", a dot, then the Name in lower case.
+            Return "excel.xlchartitem.xlaxis"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property TypeId As String
+        Get
+            Return Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ImageKeys As String
+        Get
+            Return "constant"
+        End Get
+    End Property
+
+    Public Class action_noparam
+        Inherits ElementResolverAction
+
+        Public Sub New(attributes As ResolverActionAttributes)
+            ' Repeats SubjectTypeIds and ResultTypeIds above; keep the two in step.
+            MyBase.New("noparam", attributes, ExcelXlChartItemType.Id, IntegerType.Id)
+        End Sub
+
+        Public Overrides Function CanHandle(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Boolean
+            ' Any parameter makes the only registered action decline.
+            If accessor.Has0Params Then Return True
+
+            Return False
+        End Function
+
+        Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
+            ' xlBuiltIn in the gallery group also returns 21, so values repeat across groups
+            ' but not among chart items.
+            Dim result = IntegerType.Result(21)
+            accessor.result = result
+            accessor.resolved = True
+            Return accessor.result
+        End Function
+
+    End Class
+End Class

@@ -1,0 +1,87 @@
+Imports System.ComponentModel.Composition
+Imports cyrevan.script.common
+
+''' <summary>
+''' Exported through MEF as an IElementResolver. The value is fixed, so every resolve yields the
+''' same integer.
+''' </summary>
+<Export(GetType(IElementResolver))> _
+Public Class xlButtonOnlyResolver
+    Inherits AbstractExcelResolver
+
+    Protected Overrides Sub InitializeMetadata()
+        ' Marked Constant, unlike the option-set resolvers, which pass None.
+        Dim action_noparam As New action_noparam(ResolverActionAttributes.Constant)
+        _actions.Add(action_noparam)
+    End Sub
+
+    Public Overrides ReadOnly Property Name() As String
+        Get
+            Return "xlButtonOnly"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ResultTypeIds() As String
+        Get
+            Return IntegerType.Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property SubjectTypeIds() As String
+        Get
+            Return ExcelXlSmartTagDisplayModeType.Id
+        End Get
+    End Property
+
+    Public Shared ReadOnly Property Id() As String
+        Get
+            ' This is the option-set resolver Id plus the lowercased Name:
+            ' "excel.xlsmarttagdisplaymode" + ".xlbuttononly".
+            Return "excel.xlsmarttagdisplaymode.xlbuttononly"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property TypeId() As String
+        Get
+            Return Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ImageKeys() As String
+        Get
+            Return "constant"
+        End Get
+    End Property
+
+    Public Class action_noparam
+        Inherits ElementResolverAction
+
+        Sub New(ByVal attributes As ResolverActionAttributes)
+            ' The subject and result ids passed here must match SubjectTypeIds and
+            ' ResultTypeIds, so change them together.
+            MyBase.New("noparam", attributes, ExcelXlSmartTagDisplayModeType.Id, IntegerType.Id)
+        End Sub
+
+        Overrides Function CanHandle(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Boolean
+            ' Only a bare name is accepted. Any argument makes this action decline.
+            If accessor.Has0Params Then Return True
+            Return False
+        End Function
+
+        Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
+
+            '------- create result
+            Dim result As Result = IntegerType.Result(2)
+
+            '------- set result for further resolver and processor usage
+            accessor.result = result
+            ' The result is a new IntegerType result holding 2. Setting resolved hands it on
+            ' to later resolvers and processors.
+            accessor.resolved = True
+            Return accessor.result
+
+        End Function
+
+    End Class
+
+End Class

@@ -1,0 +1,90 @@
+Imports System.ComponentModel.Composition
+Imports cyrevan.script.common
+
+''' <summary>
+''' MEF composes this class through the IElementResolver export. Without the attribute it is
+''' never created by a container.
+''' </summary>
+<Export(GetType(IElementResolver))>
+Public Class xlCenterResolver
+    Inherits AbstractExcelResolver
+
+#Region "Resolver Metadata"
+    ''' <summary>
+    ''' There is only one action. CanHandle narrows it to calls without arguments.
+    ''' </summary>
+    Protected Overrides Sub InitializeMetadata()
+        Dim a As New action_noparam(ResolverActionAttributes.ResultValue Or ResolverActionAttributes.ReturnsNewMember)
+        _actions.Add(a)
+    End Sub
+
+    Public Overrides ReadOnly Property Name As String
+        Get
+            Return "xlCenter"
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Has to match the IntegerType result built in Execute and the result type passed to the
+    ''' action constructor.
+    ''' </summary>
+    Public Overrides ReadOnly Property ResultTypeIds As String
+        Get
+            Return cyrevan.script.common.IntegerType.Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property SubjectTypeIds As String
+        Get
+            Return ExcelConstantsType.Id
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' This is the Name lower-cased under the excel.constants prefix, so "xlCenter" becomes
+    ''' "excel.constants.xlcenter".
+    ''' </summary>
+    Public Shared ReadOnly Property Id As String
+        Get
+            Return "excel.constants.xlcenter"
+        End Get
+    End Property
+    Public Overrides ReadOnly Property TypeId As String
+        Get
+            Return Id
+        End Get
+    End Property
+    Public Overrides ReadOnly Property ImageKeys As String
+        Get
+            Return "constant"
+        End Get
+    End Property
+#End Region
+#Region "Actions"
+    Public Class action_noparam
+        Inherits ElementResolverAction
+        Public Sub New(attributes As ResolverActionAttributes)
+            MyBase.New("noparam",
+                attributes,
+                ExcelConstantsType.Id,
+                cyrevan.script.common.IntegerType.Id)
+        End Sub
+
+        Public Overrides Function CanHandle(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Boolean
+            ' Calls with arguments are refused, so xlCenter(0) is not handled by this action.
+            If accessor.Has0Params Then Return True
+            Return False
+        End Function
+
+        Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
+            ' This negative literal sits next to xlBottom's -4107 and differs from it by one.
+            ' Editing one should not disturb the other.
+            Const constantValue As Object = -4108
+            Dim r As Result = cyrevan.script.common.IntegerType.Result(constantValue)
+            accessor.result = r
+            accessor.resolved = True
+            Return accessor.result
+        End Function
+    End Class
+#End Region
+End Class

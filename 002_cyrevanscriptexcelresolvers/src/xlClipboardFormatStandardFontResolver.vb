@@ -1,0 +1,76 @@
+Imports System.ComponentModel.Composition
+Imports cyrevan.script.common
+''' <summary>
+''' MEF discovers this resolver only through its IElementResolver export, so without it the name
+''' is never offered.
+''' </summary>
+<Export(GetType(IElementResolver))> _
+Public Class xlClipboardFormatStandardFontResolver
+   Inherits AbstractExcelResolver
+    Protected Overrides Sub InitializeMetadata()
+        _actions.Add(New action_noparam(ResolverActionAttributes.ExcelCalculated))
+    End Sub
+
+    Public Overrides ReadOnly Property Name As String
+        Get
+            Return "xlClipboardFormatStandardFont"
+        End Get
+    End Property
+    Public Overrides ReadOnly Property ResultTypeIds As String
+        Get
+            Return cyrevan.script.common.IntegerType.Id
+
+        End Get
+    End Property
+    Public Overrides ReadOnly Property SubjectTypeIds As String
+        Get
+            Return ExcelXlClipboardFormatType.Id
+        End Get
+    End Property
+    ''' <summary>
+    ''' This is the group prefix plus ".xlclipboardformatstandardfont", which is Name in lower
+    ''' case. TypeId hands back the same value.
+    ''' </summary>
+    Public Shared Shadows ReadOnly Property Id As String
+        Get
+            Return "excel.xlclipboardformat.xlclipboardformatstandardfont"
+        End Get
+    End Property
+    
+    Public Overrides ReadOnly Property TypeId() As String
+        Get
+            Return Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ImageKeys() As String
+        Get
+            Return "constant"
+        End Get
+    End Property
+
+    Public Class action_noparam
+    Inherits cyrevan.script.common.ElementResolverAction
+        Public Sub New(attributes As ResolverActionAttributes)
+            ' Subject and result Ids must mirror SubjectTypeIds and ResultTypeIds.
+            MyBase.New("noparam", attributes, ExcelXlClipboardFormatType.Id, IntegerType.Id)
+        End Sub
+
+        Public Overrides Function CanHandle(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Boolean
+            ' A call carrying parameters makes this action decline.
+            If accessor.Has0Params Then Return True
+            Return False
+        End Function
+
+        Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
+            ' Always fixed code 28. It is written to the accessor with resolved set, and that
+            ' stored result is returned.
+            Dim accessorResult = IntegerType.Result(28)
+            accessor.result = accessorResult
+            accessor.resolved = True
+            Return accessor.result
+
+        End Function
+    End Class
+    
+End Class

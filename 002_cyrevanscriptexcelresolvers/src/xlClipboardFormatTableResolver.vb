@@ -1,0 +1,77 @@
+Imports System.ComponentModel.Composition
+
+Imports cyrevan.script.common
+
+<Export(GetType(IElementResolver))> _
+Public Class xlClipboardFormatTableResolver
+    Inherits AbstractExcelResolver
+
+    Protected Overrides Sub InitializeMetadata()
+        'For Constant
+        Dim noparam As New action_noparam(128UI)
+        _actions.Add(noparam)
+    End Sub
+
+    Public Overrides ReadOnly Property Name As String
+        Get
+            Return "xlClipboardFormatTable"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ResultTypeIds As String
+        Get
+            Return IntegerType.Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property SubjectTypeIds As String
+        Get
+            ' Reached only from a value typed as the clipboard format group.
+            Return ExcelXlClipboardFormatType.Id
+        End Get
+    End Property
+
+    Public Shared ReadOnly Property Id As String
+        Get
+            ' The group id plus the lowercased name. TypeId returns the same string.
+            Return "excel.xlclipboardformat.xlclipboardformattable"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property TypeId As String
+        Get
+            Return Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ImageKeys As String
+        Get
+            Return "constant"
+        End Get
+    End Property
+
+    Public Class action_noparam
+        Inherits ElementResolverAction
+        Public Sub New(ByVal attributes As ResolverActionAttributes)
+            ' Keep these ids equal to SubjectTypeIds and ResultTypeIds.
+            MyBase.New("noparam", attributes, ExcelXlClipboardFormatType.Id, IntegerType.Id)
+        End Sub
+
+        Public Overrides Function CanHandle(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Boolean
+            ' Declines when arguments are given.
+            If accessor.Has0Params Then
+                Return True
+            End If
+            Return False
+        End Function
+
+        Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
+            ' Returns 16 as a plain integer. Name, not the class name, is what scripts write
+            ' to get it.
+            Dim result As Result = IntegerType.Result(16)
+            accessor.result = result
+            accessor.resolved = True
+            Return accessor.result
+        End Function
+    End Class
+End Class

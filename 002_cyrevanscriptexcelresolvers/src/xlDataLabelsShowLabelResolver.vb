@@ -1,0 +1,84 @@
+Imports System.ComponentModel.Composition
+Imports cyrevan.script.common
+Imports cyrevan.script
+
+
+''' <summary>
+''' Exported so the container registers it as an IElementResolver.
+''' </summary>
+<Export(GetType(IElementResolver))> _
+Public Class xlDataLabelsShowLabelResolver
+    Inherits AbstractExcelResolver
+
+    Protected Overrides Sub InitializeMetadata()
+        Dim act As New action_noparam(ResolverActionAttributes.ready)
+        _actions.Add(act)
+    End Sub
+
+    Public Overrides ReadOnly Property Name() As String
+        Get
+            Return "xlDataLabelsShowLabel"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ResultTypeIds() As String
+        Get
+            ' Integer result, in step with IntegerType.Result in Execute.
+            Return IntegerType.Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property SubjectTypeIds() As String
+        Get
+            ' A member of XlDataLabelsType; equal to the subject id in the action constructor.
+            Return ExcelXlDataLabelsTypeType.Id
+        End Get
+    End Property
+
+    Public Overloads Shared ReadOnly Property Id() As String
+        Get
+            ' Parent id "excel.xldatalabelstype" plus the lowercase constant name.
+            Return "excel.xldatalabelstype.xldatalabelsshowlabel"
+        End Get
+    End Property
+
+
+    Public Overrides ReadOnly Property TypeId() As String
+        Get
+            Return Id
+        End Get
+    End Property
+    
+    Public Overrides ReadOnly Property ImageKeys As String
+        Get
+            ' Shares the "constant" image key.
+            Return "constant"
+        End Get
+    End Property
+
+
+    Public Class action_noparam
+        Inherits ElementResolverAction
+        Public Sub New(ByVal attributes As ResolverActionAttributes)
+            MyBase.New("noparam", attributes, ExcelXlDataLabelsTypeType.Id, IntegerType.Id)
+        End Sub
+
+        Public Overrides Function CanHandle(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Boolean
+            ' Only a parameterless reference is handled.
+            If accessor.Has0Params Then
+                Return True
+            End If
+            Return False
+        End Function
+
+        Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
+            ' 4 is the application's own value and sits between ShowPercent (3) and
+            ' ShowLabelAndPercent (5); renumbering would collide with a sibling.
+            Dim result = IntegerType.Result(4)
+            accessor.result = result
+            ' Resolved is set after the value is stored.
+            accessor.resolved = true
+            Return accessor.result
+        End Function
+    End Class
+End Class

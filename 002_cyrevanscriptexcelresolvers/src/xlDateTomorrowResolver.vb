@@ -1,0 +1,96 @@
+Imports System.ComponentModel.Composition
+Imports cyrevan.script.common
+
+
+''' <summary>
+''' Exported through MEF as an IElementResolver, so the container creates it through the public
+''' parameterless constructor below.
+''' </summary>
+<Export(GetType(IElementResolver))>
+Public Class xlDateTomorrowResolver
+    Inherits AbstractExcelResolver
+
+    Public Sub New()
+    End Sub
+
+
+    Protected Overrides Sub InitializeMetadata()
+        ' Constant fits because Execute returns 37 on every call and ignores scope, context
+        ' and accessor.
+        Dim _action_noparam = New action_noparam(ResolverActionAttributes.Constant)
+        _actions.Add(_action_noparam)
+    End Sub
+
+
+    ' xlDateTomorrow
+    Public Class action_noparam
+        Inherits ElementResolverAction
+        Public Sub New(ByVal attributes As ResolverActionAttributes)
+            ' The subject is the type XlPivotFilterTypeResolver returns, so this member is
+            ' reached through it; the result is an integer.
+            MyBase.New("noparam", attributes, ExcelXlPivotFilterTypeType.Id, IntegerType.Id)
+        End Sub
+
+        Public Overrides Function CanHandle(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Boolean
+            If accessor.Has0Params() Then
+                Return True
+            End If
+            Return False
+        End Function
+
+        ''' <summary>
+        ''' 37 must equal Excel's XlPivotFilterType value for xlDateTomorrow; a wrong number
+        ''' selects another filter kind and raises no error here.
+        ''' </summary>
+        Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
+            ' 37
+            Dim actionResult As Result = IntegerType.Result(37)
+            accessor.result = actionResult
+            accessor.resolved = True
+
+            Return accessor.result
+        End Function
+    End Class
+
+
+    Public Overrides ReadOnly Property Name() As String
+        Get
+            Return "xlDateTomorrow"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ResultTypeIds() As String
+        Get
+            Return IntegerType.Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property SubjectTypeIds() As String
+        Get
+            Return ExcelXlPivotFilterTypeType.Id
+        End Get
+    End Property
+
+
+    Public Shared ReadOnly Property Id() As String
+        Get
+            ' The parent resolver's id plus the lower-cased Name.
+            Return "excel.xlpivotfiltertype.xldatetomorrow"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property TypeId() As String
+        Get
+            Return Id
+        End Get
+    End Property
+
+
+    Public Overrides ReadOnly Property ImageKeys() As String
+        Get
+            Return "constant"
+        End Get
+    End Property
+
+
+End Class '/ xlDateTomorrowResolver

@@ -1,0 +1,89 @@
+Imports System.ComponentModel.Composition
+Imports cyrevan.script.common
+
+
+''' <summary>
+''' Exported under the IElementResolver contract, so MEF composition collects it with the other
+''' resolvers.
+''' </summary>
+<Export(GetType(IElementResolver))>
+Public Class xlDescendingResolver
+	Inherits AbstractExcelResolver
+	
+	Protected Overrides Sub InitializeMetadata() 
+	
+		'PUBLIC CONSTANT xlDescending As XlSortOrder = 2
+		Dim action_noparam As action_noparam = _
+			New action_noparam(ResolverActionAttributes.Constant)
+		_actions.Add(action_noparam)
+
+	End Sub
+
+	Public Overrides ReadOnly Property Name() As String
+		Get
+			Return "xlDescending"
+		End Get
+	End Property
+
+	Public Overrides ReadOnly Property ResultTypeIds() As String
+		Get
+			Return IntegerType.Id
+		End Get
+	End Property
+
+	Public Overrides ReadOnly Property SubjectTypeIds() As String
+		Get
+			Return ExcelXlSortOrderType.Id
+		End Get
+	End Property
+
+	Public Shared ReadOnly Property [Id]() As String
+		Get
+			' Child of "excel.xlsortorder", the Id of XlSortOrderResolver, and kept lower-case
+			' like its siblings.
+			Return "excel.xlsortorder.xldescending"
+		End Get
+	End Property
+
+	Public Overrides ReadOnly Property [TypeId]() As String
+		Get
+			Return [Id]
+		End Get
+	End Property
+
+	Public Overrides ReadOnly Property ImageKeys() As String
+		Get
+			Return "constant"
+		End Get
+	End Property
+
+	'PUBLIC CONSTANT xlDescending As XlSortOrder = 2
+	Public Class action_noparam
+		Inherits ElementResolverAction
+
+		Public Sub New(ByVal attributes As ResolverActionAttributes)
+			MyBase.New("noparam", attributes, ExcelXlSortOrderType.Id, IntegerType.Id)
+		End Sub
+
+		Public Overrides Function CanHandle(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Boolean
+			' A bare name resolves here. Passing any arguments leaves this action unmatched.
+			If accessor.Has0Params Then
+				Return True
+			End If
+			Return False
+		End Function
+
+		Public Overrides Function Execute(ByVal resolver As cyrevan.script.common.IElementResolver, ByVal scope As cyrevan.script.common.Scope, ByVal context As cyrevan.script.common.ElementContext, ByVal accessor As cyrevan.script.common.ElementAccessor) As Object
+
+			' Must stay 2, as in the constant comment. xlSortRows also yields 2, but under the
+			' XlSortOrientation subject.
+			Dim res As Result = IntegerType.Result(2)
+			accessor.result = res
+			accessor.resolved = True
+			Return accessor.result
+
+		End Function
+
+	End Class
+
+End Class

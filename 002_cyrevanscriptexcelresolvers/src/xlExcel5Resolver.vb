@@ -1,0 +1,75 @@
+Imports System.ComponentModel.Composition
+Imports cyrevan.script.common
+
+''' <summary>
+''' MEF discovers this class as an IElementResolver. Removing the export hides xlExcel5 from
+''' scripts.
+''' </summary>
+<Export(GetType(IElementResolver))>
+Public Class xlExcel5Resolver
+  Inherits AbstractExcelResolver
+  Protected Overrides Sub InitializeMetadata()
+    Dim action_noparam As New action_noparam(ResolverActionAttributes.Getter)
+    _actions.Add(action_noparam)
+  End Sub
+  Public Overrides ReadOnly Property Name As String
+    Get
+      Return "xlExcel5"
+    End Get
+  End Property
+  Public Overrides ReadOnly Property ResultTypeIds As String
+    Get
+      Return IntegerType.Id
+    End Get
+  End Property
+  Public Overrides ReadOnly Property SubjectTypeIds As String
+    Get
+      Return ExcelXlFileFormatType.Id
+    End Get
+  End Property
+  ''' <summary>
+  ''' This is a lowercase dotted path under excel.xlfileformat. TypeId returns this same string,
+  ''' so the two cannot drift apart.
+  ''' </summary>
+  Public Shared ReadOnly Property Id As String
+    Get
+      Return "excel.xlfileformat.xlexcel5"
+    End Get
+  End Property
+  Public Overrides ReadOnly Property TypeId As String
+    Get
+      Return Id
+    End Get
+  End Property
+  Public Overrides ReadOnly Property ImageKeys As String
+    Get
+      Return "constant"
+    End Get
+  End Property
+  Public Class action_noparam
+    Inherits ElementResolverAction
+    Public Sub New(attributes As ResolverActionAttributes)
+      MyBase.New("noparam", attributes, ExcelXlFileFormatType.Id, IntegerType.Id)
+    End Sub
+    ''' <summary>
+    ''' Only a reference with zero parameters is handled. Any call that passes arguments is
+    ''' declined.
+    ''' </summary>
+    Public Overrides Function CanHandle(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Boolean
+      If accessor.Has0Params Then
+        Return True
+      Else
+        Return False
+      End If
+    End Function
+    Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
+      ' xlExcel5 yields 39, the same code that xlExcel7 returns, so the number alone does not
+      ' tell the two names apart.
+      Dim data As Object = CType(39, Object)
+      Dim _result As Result = IntegerType.Result(data)
+      accessor.result = _result
+      accessor.resolved = True
+      Return accessor.result
+    End Function
+  End Class
+End Class

@@ -1,0 +1,83 @@
+Imports System
+Imports System.ComponentModel.Composition
+
+Imports cyrevan.script.common
+
+''' <summary>
+''' Constant under the text orientation type. It answers only argument-free calls, always with
+''' the same integer. Export lets the composition container pick it up.
+''' </summary>
+<Export(GetType(IElementResolver))> _
+Public Class xlHorizontalResolver
+    Inherits AbstractExcelResolver
+
+    Public Class action_noparam
+        Inherits ElementResolverAction
+        Public Sub New(attributes As ResolverActionAttributes)
+            ' Keep these ids equal to SubjectTypeIds and ResultTypeIds below.
+            MyBase.New("noparam", attributes, ExcelXlOrientationType.Id, IntegerType.Id)
+        End Sub
+
+        Public Overrides Function CanHandle(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Boolean
+            ' A call with arguments is declined.
+            If accessor.Has0Params() Then
+                Return True
+            End If
+            Return False
+        End Function
+
+        Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
+            Dim res As Result
+            ' This value must stay distinct from the other orientation values (-4170, -4171,
+            ' -4166). Every call returns the same number, consistent with the Immutable mark
+            ' in InitializeMetadata.
+            res = IntegerType.Result(-4128)
+            accessor.result = res
+            accessor.resolved = True
+            Return accessor.result
+        End Function
+
+    End Class
+
+    Protected Overrides Sub InitializeMetadata()
+        Dim a0 As New action_noparam(ResolverActionAttributes.Immutable)
+        _actions.Add(a0)
+    End Sub
+
+    Public Overrides ReadOnly Property Name() As String
+        Get
+            Return "xlHorizontal"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ResultTypeIds() As String
+        Get
+            Return IntegerType.Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property SubjectTypeIds() As String
+        Get
+            Return ExcelXlOrientationType.Id
+        End Get
+    End Property
+
+    Public Shared ReadOnly Property Id() As String
+        Get
+            ' The prefix must equal XlOrientationResolver.Id.
+            Return "excel.xlorientation.xlhorizontal"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property TypeId() As String
+        Get
+            Return Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ImageKeys() As String
+        Get
+            Return "constant"
+        End Get
+    End Property
+End Class

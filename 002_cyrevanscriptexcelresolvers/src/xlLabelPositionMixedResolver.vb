@@ -1,0 +1,86 @@
+Imports System.ComponentModel.Composition
+Imports cyrevan.script.common
+Imports cyrevan.script
+
+
+''' <summary>
+''' Exported so the container registers it as an IElementResolver.
+''' </summary>
+<Export(GetType(IElementResolver))> _
+Public Class xlLabelPositionMixedResolver
+    Inherits AbstractExcelResolver
+
+    Protected Overrides Sub InitializeMetadata()
+        Dim act As New action_noparam(ResolverActionAttributes.ready)
+        _actions.Add(act)
+    End Sub
+
+    Public Overrides ReadOnly Property Name() As String
+        Get
+            Return "xlLabelPositionMixed"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ResultTypeIds() As String
+        Get
+            ' Integer result, matching IntegerType.Result in Execute.
+            Return IntegerType.Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property SubjectTypeIds() As String
+        Get
+            ' A member of the data label position type; equal to the subject id in the action
+            ' constructor.
+            Return ExcelXlDataLabelPositionType.Id
+        End Get
+    End Property
+
+    Public Overloads Shared ReadOnly Property Id() As String
+        Get
+            ' Parent id "excel.xldatalabelposition" plus the lowercase constant name.
+            Return "excel.xldatalabelposition.xllabelpositionmixed"
+        End Get
+    End Property
+
+
+    Public Overrides ReadOnly Property TypeId() As String
+        Get
+            Return Id
+        End Get
+    End Property
+    
+    Public Overrides ReadOnly Property ImageKeys As String
+        Get
+            ' Shares the "constant" image key.
+            Return "constant"
+        End Get
+    End Property
+
+
+    Public Class action_noparam
+        Inherits ElementResolverAction
+        Public Sub New(ByVal attributes As ResolverActionAttributes)
+            MyBase.New("noparam", attributes, ExcelXlDataLabelPositionType.Id, IntegerType.Id)
+        End Sub
+
+        Public Overrides Function CanHandle(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Boolean
+            ' Arguments are not accepted for this constant.
+            If accessor.Has0Params Then
+                Return True
+            End If
+            Return False
+        End Function
+
+        Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
+            ' 6 is the application's own value for a mixed position;
+            ' xlDataLabelsShowBubbleSizes is also 6, which is fine because it sits under a
+            ' different subject type.
+            Dim result = IntegerType.Result(6)
+            accessor.result = result
+            ' Marked resolved only after the value is stored.
+            accessor.resolved = true
+            Return accessor.result
+        End Function
+    End Class
+End Class

@@ -1,0 +1,85 @@
+Imports cyrevan.script.common
+
+''' <summary>
+''' Exported through MEF so the container finds it. It applies only where the subject has the
+''' XlListDataType type id.
+''' </summary>
+<System.ComponentModel.Composition.Export(GetType(IElementResolver))> _
+   Public Class xlListDataTypeCounterResolver
+       Inherits AbstractExcelResolver
+
+       Protected Overrides Sub InitializeMetadata()
+		' Const fits because Execute always returns the same literal on every call.
+		Dim action_noparam = new action_noparam(ResolverActionAttributes.Const)
+
+           _actions.Add(action_noparam)
+       End Sub
+
+	Public Overrides ReadOnly Property Name As String
+		Get
+			Return "xlListDataTypeCounter"
+		End Get
+	End Property
+
+	Public Overrides ReadOnly Property ResultTypeIds As String
+		Get
+			Return IntegerType.Id
+		End Get
+	End Property
+
+	Public Overrides ReadOnly Property SubjectTypeIds As String
+		Get
+			Return ExcelXlListDataTypeType.Id
+		End Get
+	End Property
+
+	Public Shared ReadOnly Property Id As String
+		Get
+			' The dotted id extends the parent id "excel.xllistdatatype", so keep the prefix
+			' in step with that resolver.
+			Return "excel.xllistdatatype.xllistdatatypecounter"
+		End Get
+	End Property
+
+	Public Overrides ReadOnly Property TypeId As String
+		Get
+			Return Id
+		End Get
+	End Property
+
+	Public Overrides ReadOnly Property ImageKeys As String
+		Get
+			Return "constant"
+		End Get
+	End Property
+
+       Public Class action_noparam
+           Inherits ElementResolverAction
+
+		Public Sub New(ByVal attributes As ResolverActionAttributes)
+			MyBase.New("noparam", attributes, ExcelXlListDataTypeType.Id, IntegerType.Id)
+		End Sub
+
+		Public Overrides Function CanHandle(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Boolean
+			' Accepts zero parameters only. Any argument makes this action decline.
+			If accessor.Has0Params Then
+				Return True
+			End If
+
+			Return False
+		End Function
+
+		Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
+
+
+			' Fixed code 11. Each list data type name here has its own code, so a change must
+			' not reuse another's.
+			Dim res As Result = IntegerType.Result(11)
+
+			accessor.result = res
+			accessor.resolved = True
+
+			Return accessor.result
+		End Function
+	End Class
+End Class

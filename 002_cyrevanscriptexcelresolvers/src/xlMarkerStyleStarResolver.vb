@@ -1,0 +1,84 @@
+Imports System.ComponentModel.Composition
+Imports cyrevan.script.common
+
+''' <summary>
+''' Exported to MEF as IElementResolver. It resolves xlMarkerStyleStar only under the XlMarkerStyle
+''' group, its subject type.
+''' </summary>
+<Export(GetType(IElementResolver))>
+public Class xlMarkerStyleStarResolver
+    Inherits AbstractExcelResolver
+
+    Protected Overrides Sub InitializeMetadata()
+        Dim a1 = New action_noparam(ResolverActionAttributes.ConstantResult)
+        _actions.Add(a1)
+    End Sub
+
+    Public Class action_noparam
+        Inherits ElementResolverAction
+        Public Sub New(attributes As ResolverActionAttributes)
+            MyBase.New("noparam", attributes, ExcelXlMarkerStyleType.Id, IntegerType.Id)
+        End Sub
+        ''' <summary>
+        ''' Any parameter makes this action decline.
+        ''' </summary>
+        Public Overrides Function CanHandle(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Boolean
+            If (accessor.Has0Params()) Then
+                Return True
+            End If
+            Return False
+        End Function
+
+        Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
+            ' Constant 5, flagged ConstantResult. Editing it changes the value every script
+            ' receives for this name.
+            Dim result = IntegerType.Result(5)
+            accessor.result = result
+            accessor.resolved = True
+            Return accessor.result
+        End Function
+    End Class
+
+    Public Overrides ReadOnly Property Name() As String
+        Get
+            Return "xlMarkerStyleStar"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ResultTypeIds() As String
+        Get
+            Return IntegerType.Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property SubjectTypeIds() As String
+        Get
+            Return ExcelXlMarkerStyleType.Id
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Group Id "excel.xlmarkerstyle", a dot, then the lowercased name.
+    ''' </summary>
+    Public Shared ReadOnly Property Id() As String
+        Get
+            Return "excel.xlmarkerstyle.xlmarkerstylestar"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property TypeId() As String
+        Get
+            Return Id
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Shared "constant" image key, unlike the group's own "xlmarkerstyle".
+    ''' </summary>
+    Public Overrides ReadOnly Property ImageKeys() As String
+        Get
+            Return "constant"
+        End Get
+    End Property
+
+End Class

@@ -1,0 +1,82 @@
+Imports System.ComponentModel.Composition
+Imports cyrevan.script.common
+
+''' <summary>
+''' Exported to MEF as IElementResolver. It resolves xlNoMailSystem only under the XlMailSystem
+''' group, which is its subject type.
+''' </summary>
+<Export(GetType(IElementResolver))>
+Public Class xlNoMailSystemResolver
+    Inherits AbstractExcelResolver
+
+    Protected Overrides Sub InitializeMetadata()
+        Dim a1 = New action_noparam(ResolverActionAttributes.ConstantResult)
+        _actions.Add(a1)
+    End Sub
+
+    Public Class action_noparam
+        Inherits ElementResolverAction
+        Public Sub New(attributes As ResolverActionAttributes)
+            MyBase.New("noparam", attributes, ExcelXlMailSystemType.Id, IntegerType.Id)
+        End Sub
+        ''' <summary>
+        ''' Accepts only a use with no parameters. An argument makes this action decline.
+        ''' </summary>
+        Public Overrides Function CanHandle(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Boolean
+            If (accessor.Has0Params()) Then
+                Return True
+            End If
+            Return False
+        End Function
+
+        Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
+            ' Constant 0. This is a real value, not an absent result, and resolved is still set
+            ' True.
+            Dim result = IntegerType.Result(0)
+            accessor.result = result
+            accessor.resolved = True
+            Return accessor.result
+        End Function
+
+    End Class
+
+    Public Overrides ReadOnly Property Name() As String
+        Get
+            Return "xlNoMailSystem"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ResultTypeIds() As String
+        Get
+            Return IntegerType.Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property SubjectTypeIds() As String
+        Get
+            Return ExcelXlMailSystemType.Id
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Group Id "excel.xlmailsystem" plus "." plus the name in lowercase.
+    ''' </summary>
+    Public Shared ReadOnly Property Id() As String
+        Get
+            Return "excel.xlmailsystem.xlnomailsystem"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property TypeId() As String
+        Get
+            Return Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ImageKeys() As String
+        Get
+            Return "constant"
+        End Get
+    End Property
+
+End Class

@@ -1,0 +1,84 @@
+Imports System
+Imports System.ComponentModel.Composition
+
+Imports cyrevan.script.common
+
+''' <summary>
+''' Constant under the cell order type. It takes no arguments and returns a fixed integer.
+''' Export lets the composition container discover it, and without it scripts never see the
+''' name.
+''' </summary>
+<Export(GetType(IElementResolver))> _
+Public Class xlOverThenDownResolver
+    Inherits AbstractExcelResolver
+
+    Public Class action_noparam
+        Inherits ElementResolverAction
+        Public Sub New(attributes As ResolverActionAttributes)
+            ' Subject and result ids must stay equal to SubjectTypeIds and ResultTypeIds
+            ' below.
+            MyBase.New("noparam", attributes, ExcelXlOrderType.Id, IntegerType.Id)
+        End Sub
+
+        Public Overrides Function CanHandle(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Boolean
+            If accessor.Has0Params() Then
+                Return True
+            End If
+            Return False
+        End Function
+
+        Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
+            Dim res As Result
+            ' Every call yields this same value, which matches the Immutable mark below.
+            ' Values repeat across types: xlPageBreakPartial and xlLandscape also give 2, so
+            ' the subject type is what tells them apart.
+            res = IntegerType.Result(2)
+            accessor.result = res
+            accessor.resolved = True
+            Return accessor.result
+        End Function
+
+    End Class
+
+    Protected Overrides Sub InitializeMetadata()
+        Dim a0 As New action_noparam(ResolverActionAttributes.Immutable)
+        _actions.Add(a0)
+    End Sub
+
+    Public Overrides ReadOnly Property Name() As String
+        Get
+            Return "xlOverThenDown"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ResultTypeIds() As String
+        Get
+            Return IntegerType.Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property SubjectTypeIds() As String
+        Get
+            Return ExcelXlOrderType.Id
+        End Get
+    End Property
+
+    Public Shared ReadOnly Property Id() As String
+        Get
+            ' The prefix must equal XlOrderResolver.Id.
+            Return "excel.xlorder.xloverthendown"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property TypeId() As String
+        Get
+            Return Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ImageKeys() As String
+        Get
+            Return "constant"
+        End Get
+    End Property
+End Class

@@ -1,0 +1,83 @@
+Imports System
+Imports System.ComponentModel.Composition
+
+Imports cyrevan.script.common
+
+''' <summary>
+''' Constant under the page orientation type. It handles only argument-free calls and returns a
+''' fixed integer. Export lets the composition container pick it up, and without it scripts
+''' cannot resolve the name.
+''' </summary>
+<Export(GetType(IElementResolver))> _
+Public Class xlPortraitResolver
+    Inherits AbstractExcelResolver
+
+    Public Class action_noparam
+        Inherits ElementResolverAction
+        Public Sub New(attributes As ResolverActionAttributes)
+            ' Subject and result ids must match SubjectTypeIds and ResultTypeIds below.
+            MyBase.New("noparam", attributes, ExcelXlPageOrientationType.Id, IntegerType.Id)
+        End Sub
+
+        Public Overrides Function CanHandle(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Boolean
+            If accessor.Has0Params() Then
+                Return True
+            End If
+            Return False
+        End Function
+
+        Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
+            Dim res As Result
+            ' This value differs from xlLandscape's 2, but xlPageBreakFull also gives 1, so
+            ' only the subject type separates them. Every call returns the same number,
+            ' consistent with the Immutable mark.
+            res = IntegerType.Result(1)
+            accessor.result = res
+            accessor.resolved = True
+            Return accessor.result
+        End Function
+
+    End Class
+
+    Protected Overrides Sub InitializeMetadata()
+        Dim a0 As New action_noparam(ResolverActionAttributes.Immutable)
+        _actions.Add(a0)
+    End Sub
+
+    Public Overrides ReadOnly Property Name() As String
+        Get
+            Return "xlPortrait"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ResultTypeIds() As String
+        Get
+            Return IntegerType.Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property SubjectTypeIds() As String
+        Get
+            Return ExcelXlPageOrientationType.Id
+        End Get
+    End Property
+
+    Public Shared ReadOnly Property Id() As String
+        Get
+            ' The prefix must equal XlPageOrientationResolver.Id.
+            Return "excel.xlpageorientation.xlportrait"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property TypeId() As String
+        Get
+            Return Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ImageKeys() As String
+        Get
+            Return "constant"
+        End Get
+    End Property
+End Class

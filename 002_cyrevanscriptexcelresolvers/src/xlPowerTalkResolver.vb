@@ -1,0 +1,82 @@
+Imports System.ComponentModel.Composition
+Imports cyrevan.script.common
+
+''' <summary>
+''' Exported to MEF as IElementResolver. It resolves xlPowerTalk only under the XlMailSystem group,
+''' its subject type.
+''' </summary>
+<Export(GetType(IElementResolver))>
+Public Class xlPowerTalkResolver
+    Inherits AbstractExcelResolver
+
+    Protected Overrides Sub InitializeMetadata()
+        Dim a1 = New action_noparam(ResolverActionAttributes.ConstantResult)
+        _actions.Add(a1)
+    End Sub
+
+    Public Class action_noparam
+        Inherits ElementResolverAction
+        Public Sub New(attributes As ResolverActionAttributes)
+            MyBase.New("noparam", attributes, ExcelXlMailSystemType.Id, IntegerType.Id)
+        End Sub
+        ''' <summary>
+        ''' Any parameter makes this action decline.
+        ''' </summary>
+        Public Overrides Function CanHandle(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Boolean
+            If (accessor.Has0Params()) Then
+                Return True
+            End If
+            Return False
+        End Function
+
+        Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
+            ' Constant 2. xlMarkerStyleDiamond also yields 2 under the marker-style type, so
+            ' values repeat across groups.
+            Dim result = IntegerType.Result(2)
+            accessor.result = result
+            accessor.resolved = True
+            Return accessor.result
+        End Function
+
+    End Class
+
+    Public Overrides ReadOnly Property Name() As String
+        Get
+            Return "xlPowerTalk"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ResultTypeIds() As String
+        Get
+            Return IntegerType.Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property SubjectTypeIds() As String
+        Get
+            Return ExcelXlMailSystemType.Id
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Group Id "excel.xlmailsystem", a dot, then the lowercased name. TypeId returns this.
+    ''' </summary>
+    Public Shared ReadOnly Property Id() As String
+        Get
+            Return "excel.xlmailsystem.xlpowertalk"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property TypeId() As String
+        Get
+            Return Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ImageKeys() As String
+        Get
+            Return "constant"
+        End Get
+    End Property
+
+End Class

@@ -1,0 +1,75 @@
+Imports cyrevan.script.common
+''' <summary>
+''' The MEF export exposes this auto-format constant as an IElementResolver.
+''' </summary>
+<System.ComponentModel.Composition.Export(GetType(cyrevan.script.common.IElementResolver))> _
+Public Class xlRangeAutoFormatClassicPivotTableResolver
+    Inherits AbstractExcelResolver
+
+
+    Protected Overrides Sub InitializeMetadata()
+		Dim resolverAction1 = New action_noparam(ResolverActionAttributes.NoIntellisense) 
+		_actions.Add(resolverAction1)
+	End Sub
+
+    Public Overrides ReadOnly Property Name() As String
+        Get
+            Return "xlRangeAutoFormatClassicPivotTable"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ResultTypeIds() As String
+        Get
+            Return IntegerType.Id
+        End Get
+    End Property
+    Public Overrides ReadOnly Property SubjectTypeIds() As String
+		Get
+			' It resolves only under the ExcelXlRangeAutoFormat type.
+			Return ExcelXlRangeAutoFormatType.Id
+		End Get
+	End Property
+	Public Shared ReadOnly Property Id() As String
+		Get
+			' This is the family prefix plus the lowercased Name, "classicpivottable", kept in
+			' step with Name.
+			Return "excel.xlrangeautoformat.xlrangeautoformatclassicpivottable"
+		End Get
+	End Property
+	Public Overrides ReadOnly Property TypeId() As String
+		Get
+			Return Id
+		End Get
+	End Property
+	Public Overrides ReadOnly Property ImageKeys() As String 
+		Get
+			Return "constant"
+		End Get
+	End Property
+    Public Class action_noparam
+		Inherits ElementResolverAction
+		Shadows Const Name As String = "noparam"
+		Sub New(ByVal attributes As ResolverActionAttributes)
+			' The subject and result ids repeat SubjectTypeIds and ResultTypeIds; change both
+			' together.
+			MyBase.New(action_noparam.Name, attributes, ExcelXlRangeAutoFormatType.Id, IntegerType.Id)
+		End Sub
+		Public Overrides Function CanHandle(ByVal resolver As IElementResolver, ByVal scope As Scope,
+						ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Boolean
+			' A use with any arguments is refused; only the bare name resolves.
+			If accessor.Has0Params Then
+				Return True
+			End If
+			Return False
+		End Function
+		Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope,
+						ByVal context As ElementContext, ByVal accessor As common.ElementAccessor) As Object
+			' 31 must equal the spreadsheet's value. Although the name starts with Classic, it
+			' does not follow Classic1 to 3 (1, 2, 3), so check it on its own.
+			Dim result = IntegerType.Result(31)
+			accessor.result = result
+			accessor.resolved = True
+			Return accessor.result
+		End Function
+	End Class
+End Class

@@ -1,0 +1,62 @@
+Imports cyrevan.script.common
+Imports System.ComponentModel.Composition
+''' <summary>
+''' Exported via MEF as an IElementResolver and found at runtime.
+''' </summary>
+<Export(GetType(IElementResolver))> Public Class xlReport3Resolver : Inherits AbstractExcelResolver
+    Public Class action_noparam : Inherits ElementResolverAction
+        Public Sub New(attributes As ResolverActionAttributes)
+            ' The format type is the subject and the result is an integer. These ids must match
+            ' the properties below.
+            MyBase.New("noparam", attributes, ExcelXlPivotFormatTypeType.Id, IntegerType.Id)
+        End Sub
+        Public Overrides Function CanHandle(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Boolean
+            ' Only a bare use with no arguments is accepted.
+            If accessor.Has0Params Then
+                Return True
+            End If
+            Return False
+        End Function
+        Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
+            ' xlReport3 gives 2, because the xlReport values start at 0.
+            accessor.result = IntegerType.Result( 2 )
+            accessor.resolved = True
+            Return accessor.result
+        End Function
+    End Class
+    Protected Overrides Sub InitializeMetadata()
+        Dim action0 As New action_noparam(ResolverActionAttributes.Normal)
+        Me._actions.Add( action0 )
+    End Sub
+    Public Overrides ReadOnly Property Name As String
+        Get
+            Return "xlReport3"
+        End Get
+    End Property
+    Public Overrides ReadOnly Property ResultTypeIds As String
+        Get
+            Return IntegerType.Id
+        End Get
+    End Property
+    Public Overrides ReadOnly Property SubjectTypeIds As String
+        Get
+            Return ExcelXlPivotFormatTypeType.Id
+        End Get
+    End Property
+    Public Shared ReadOnly Property Id As String
+        Get
+            ' TypeId returns this Id, so both stay one value.
+            Return "excel.xlpivotformattype.xlreport3"
+        End Get
+    End Property
+    Public Overrides ReadOnly Property TypeId As String
+        Get
+            Return Id
+        End Get
+    End Property
+    Public Overrides ReadOnly Property ImageKeys As String
+        Get
+            Return "constant"
+        End Get
+    End Property
+End Class

@@ -1,0 +1,77 @@
+Imports System.ComponentModel.Composition
+Imports cyrevan.script.common
+
+''' <summary>
+''' MEF exports this class under the IElementResolver contract, so importing containers find it.
+''' </summary>
+<Export(GetType(IElementResolver))>
+Public Class xlSmartTagControlLinkResolver
+    Inherits AbstractExcelResolver
+    
+    Protected Overrides Sub InitializeMetadata()
+        ' actions
+        Dim action_noparam As New action_noparam(ResolverActionAttributes.Top)
+        _actions.Add(action_noparam)
+    End Sub
+
+    Public Overrides ReadOnly Property Name() As String
+        Get
+            Return "xlSmartTagControlLink"
+        End Get
+    End Property
+    Public Overrides ReadOnly Property ResultTypeIds() As String
+        Get
+            Return IntegerType.Id
+        End Get
+    End Property
+    ''' <summary>
+    ''' The subject is the control type group, so the constant is reached through
+    ''' XlSmartTagControlTypeResolver.
+    ''' </summary>
+    Public Overrides ReadOnly Property SubjectTypeIds() As String
+        Get
+            Return ExcelXlSmartTagControlTypeType.Id
+        End Get
+    End Property
+    Public Shared ReadOnly Property Id() As String
+        Get
+            Return "excel.xlsmarttagcontroltype.xlsmarttagcontrollink"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property TypeId() As String
+        Get
+            Return Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ImageKeys() As String
+        Get
+            Return "constant"
+        End Get
+    End Property
+
+    Public Class action_noparam
+        Inherits ElementResolverAction
+        ' .xlSmartTagControlLink
+        Public Sub New(ByVal attributes As ResolverActionAttributes)
+            MyBase.New("noparam", attributes, ExcelXlSmartTagControlTypeType.Id, IntegerType.Id)
+        End Sub
+        Public Overrides Function CanHandle(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Boolean
+            ' Any argument makes this action decline.
+            If accessor.Has0Params Then
+                Return True
+            End If
+            Return False
+        End Function
+        
+        Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
+            ' This is a fixed literal, not read from the spreadsheet. No other control-type
+            ' resolver here returns 2.
+            Dim result As Result = IntegerType.Result(2)
+            accessor.result = result
+            accessor.resolved = True
+            Return accessor.result
+        End Function
+    End Class
+End Class

@@ -1,0 +1,89 @@
+Imports System.ComponentModel.Composition
+Imports cyrevan.script.common
+
+
+''' <summary>
+''' Exported under the IElementResolver contract, so MEF composition collects it with the other
+''' resolvers.
+''' </summary>
+<Export(GetType(IElementResolver))>
+Public Class xlSortOnValuesResolver
+	Inherits AbstractExcelResolver
+	
+	Protected Overrides Sub InitializeMetadata() 
+	
+		'PUBLIC CONSTANT xlSortOnValues As XlSortOn = 0
+		Dim action_noparam As action_noparam = _
+			New action_noparam(ResolverActionAttributes.Constant)
+		_actions.Add(action_noparam)
+
+	End Sub
+
+	Public Overrides ReadOnly Property Name() As String
+		Get
+			Return "xlSortOnValues"
+		End Get
+	End Property
+
+	Public Overrides ReadOnly Property ResultTypeIds() As String
+		Get
+			Return IntegerType.Id
+		End Get
+	End Property
+
+	Public Overrides ReadOnly Property SubjectTypeIds() As String
+		Get
+			Return ExcelXlSortOnType.Id
+		End Get
+	End Property
+
+	Public Shared ReadOnly Property [Id]() As String
+		Get
+			' Child of "excel.xlsorton", the Id that XlSortOnResolver returns. Lower-case like
+			' the other Ids.
+			Return "excel.xlsorton.xlsortonvalues"
+		End Get
+	End Property
+
+	Public Overrides ReadOnly Property [TypeId]() As String
+		Get
+			Return [Id]
+		End Get
+	End Property
+
+	Public Overrides ReadOnly Property ImageKeys() As String
+		Get
+			Return "constant"
+		End Get
+	End Property
+
+	'PUBLIC CONSTANT xlSortOnValues As XlSortOn = 0
+	Public Class action_noparam
+		Inherits ElementResolverAction
+
+		Public Sub New(ByVal attributes As ResolverActionAttributes)
+			MyBase.New("noparam", attributes, ExcelXlSortOnType.Id, IntegerType.Id)
+		End Sub
+
+		Public Overrides Function CanHandle(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Boolean
+			' Only a bare reference resolves. Any arguments make this action decline.
+			If accessor.Has0Params Then
+				Return True
+			End If
+			Return False
+		End Function
+
+		Public Overrides Function Execute(ByVal resolver As cyrevan.script.common.IElementResolver, ByVal scope As cyrevan.script.common.Scope, ByVal context As cyrevan.script.common.ElementContext, ByVal accessor As cyrevan.script.common.ElementAccessor) As Object
+
+			' Must stay 0, as in the constant comment. Zero is this constant's own value, not
+			' a default or an unset result.
+			Dim res As Result = IntegerType.Result(0)
+			accessor.result = res
+			accessor.resolved = True
+			Return accessor.result
+
+		End Function
+
+	End Class
+
+End Class

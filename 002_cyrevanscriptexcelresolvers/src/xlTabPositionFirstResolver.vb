@@ -1,0 +1,83 @@
+Imports System.ComponentModel.Composition
+Imports cyrevan.script.common
+Imports cyrevan.script.excel
+
+' xlTabPositionFirst --> Integer
+<Export(GetType(IElementResolver))>
+Public Class xlTabPositionFirstResolver : Inherits AbstractExcelResolver
+    ''' <summary>
+    ''' Marked Static, like the table-style element constants.
+    ''' </summary>
+    Protected Overrides Sub InitializeMetadata()
+        Dim action = New action_noparam(ResolverActionAttributes.Static)
+        _actions.Add(action)
+    End Sub
+
+    Public Overrides ReadOnly Property Name As String
+        Get
+            Return "xlTabPositionFirst"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ResultTypeIds As String
+        Get
+            Return IntegerType.Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property SubjectTypeIds As String
+        Get
+            ' Reachable only as a member of the tab-position group type, not the table-style
+            ' element group.
+            Return ExcelXlTabPositionType.Id
+        End Get
+    End Property
+
+    'with being a member of ExcelXlTabPositionType
+    Public Shared ReadOnly Property Id As String
+        Get
+            ' The tab-position group Id plus a dot plus the lowercase Name. Keep it in step if
+            ' either changes.
+            Return "excel.xltabposition.xltabpositionfirst"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property TypeId As String
+        Get
+            Return Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ImageKeys As String
+        Get
+            Return "constant"
+        End Get
+    End Property
+
+    Public Class action_noparam : Inherits ElementResolverAction
+        Public Sub New(attributes As ResolverActionAttributes)
+            ' Subject type first, result type second, matching the properties above.
+            MyBase.New("noparam", attributes, ExcelXlTabPositionType.Id, IntegerType.Id)
+        End Sub
+
+        Public Overrides Function CanHandle(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Boolean
+            ' Resolves only when written without arguments; otherwise this action declines.
+            If accessor.Has0Params Then
+                Return True
+            End If
+            Return False
+        End Function
+
+        Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
+            ' The constant's fixed value, 0. xlWholeTable also yields 0, so only the subject
+            ' group tells the two apart.
+            Dim expando As Result = IntegerType.Result(0)
+            'result
+            accessor.result = expando
+            accessor.resolved = True
+            Return accessor.result
+        End Function
+
+    End Class
+
+End Class

@@ -1,0 +1,62 @@
+Imports cyrevan.script.common
+Imports System.ComponentModel.Composition
+''' <summary>
+''' MEF export: this class is found at runtime as an IElementResolver.
+''' </summary>
+<Export(GetType(IElementResolver))> Public Class xlTable2Resolver : Inherits AbstractExcelResolver
+    Public Class action_noparam : Inherits ElementResolverAction
+        Public Sub New(attributes As ResolverActionAttributes)
+            ' The subject and result ids mirror the properties below; change them together.
+            MyBase.New("noparam", attributes, ExcelXlPivotFormatTypeType.Id, IntegerType.Id)
+        End Sub
+        Public Overrides Function CanHandle(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Boolean
+            ' Any argument makes this action decline.
+            If accessor.Has0Params Then
+                Return True
+            End If
+            Return False
+        End Function
+        Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
+            ' xlTable2 gives 11, one above xlTable1's 10.
+            accessor.result = IntegerType.Result( 11 )
+            accessor.resolved = True
+            Return accessor.result
+        End Function
+    End Class
+    Protected Overrides Sub InitializeMetadata()
+        Dim action0 As New action_noparam(ResolverActionAttributes.Normal)
+        Me._actions.Add( action0 )
+    End Sub
+    Public Overrides ReadOnly Property Name As String
+        Get
+            Return "xlTable2"
+        End Get
+    End Property
+    Public Overrides ReadOnly Property ResultTypeIds As String
+        Get
+            Return IntegerType.Id
+        End Get
+    End Property
+    Public Overrides ReadOnly Property SubjectTypeIds As String
+        Get
+            Return ExcelXlPivotFormatTypeType.Id
+        End Get
+    End Property
+    Public Shared ReadOnly Property Id As String
+        Get
+            ' The parent id excel.xlpivotformattype plus the lower-cased name. TypeId returns the
+            ' same string.
+            Return "excel.xlpivotformattype.xltable2"
+        End Get
+    End Property
+    Public Overrides ReadOnly Property TypeId As String
+        Get
+            Return Id
+        End Get
+    End Property
+    Public Overrides ReadOnly Property ImageKeys As String
+        Get
+            Return "constant"
+        End Get
+    End Property
+End Class

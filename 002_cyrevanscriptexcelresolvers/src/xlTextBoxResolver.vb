@@ -1,0 +1,80 @@
+Imports cyrevan.script.common
+
+''' <summary>
+''' Exported under the IElementResolver contract for discovery. Without the export, xlTextBox is
+''' never registered.
+''' </summary>
+<System.ComponentModel.Composition.Export(GetType(IElementResolver))> _
+Public Class xlTextBoxResolver : Inherits AbstractExcelResolver
+
+
+    Protected Overrides Sub InitializeMetadata()
+        ' Registers one read-only action that takes no parameters; nothing else is added.
+        Dim action As New action_noparam(ResolverActionAttributes.READ_ONLY)
+        _actions.Add(action)
+    End Sub
+
+    Public Overrides ReadOnly Property Name As String
+        Get
+            Return "xlTextBox"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ResultTypeIds As String
+        Get
+            Return IntegerType.Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property SubjectTypeIds As String
+        Get
+            Return ExcelConstantsType.Id
+        End Get
+    End Property
+
+    Public Shared ReadOnly Property Id As String
+        Get
+            ' Shared lowercase form of Name under excel.constants, which TypeId also returns.
+            Return "excel.constants.xltextbox"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property TypeId As String
+        Get
+            Return Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ImageKeys As String
+        Get
+            Return "constant"
+        End Get
+    End Property
+
+
+    Public Class action_noparam : Inherits ElementResolverAction
+
+        Public Sub New(attributes As ResolverActionAttributes)
+            ' Keep these ids consistent with SubjectTypeIds and ResultTypeIds above.
+            MyBase.New("noparam", attributes, ExcelConstantsType.Id, IntegerType.Id)
+        End Sub
+
+        Public Overrides Function CanHandle(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Boolean
+            ' Only the bare name is handled; a call like xlTextBox(1) is declined.
+            If accessor.Has0Params Then Return True Else Return False
+        End Function
+
+        Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
+            Dim resultValue As Result
+            ' Always 16. The result is stored on the accessor and marked resolved before it is
+            ' returned.
+            resultValue = IntegerType.Result(16)
+            accessor.result = resultValue
+            accessor.resolved = True
+            Return accessor.result
+        End Function
+
+    End Class
+
+
+End Class

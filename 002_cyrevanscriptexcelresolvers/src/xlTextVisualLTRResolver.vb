@@ -1,0 +1,79 @@
+Imports cyrevan.script.common
+''' <summary>
+''' The MEF export makes this name available. Without the attribute it is never offered.
+''' </summary>
+<System.ComponentModel.Composition.Export(GetType(IElementResolver))> _
+Public Class xlTextVisualLTRResolver
+    Inherits AbstractExcelResolver
+
+    Protected Overrides Sub InitializeMetadata()
+        ' Flagged NOCACHERESULT like the other value resolvers.
+        Dim a1 As New action_noparam(ResolverActionAttributes.NOCACHERESULT)
+        _actions.Add(a1)
+
+    End Sub
+
+    Public Overrides ReadOnly Property Name As String
+        Get
+            Return "xlTextVisualLTR"
+        End Get
+    End Property
+    Public Overrides ReadOnly Property ResultTypeIds As String
+        Get
+            Return cyrevan.script.common.IntegerType.Id
+        End Get
+    End Property
+    Public Overrides ReadOnly Property SubjectTypeIds As String
+        Get
+            ' Applies to a layout-type category subject, not to the Excel object.
+            Return ExcelXlTextVisualLayoutTypeType.Id
+        End Get
+    End Property
+    Public Shared ReadOnly Property Id As String
+        Get
+            ' The id is the category id, a dot, and the lowercased name.
+            Return "excel.xltextvisuallayouttype.xltextvisualltr"
+        End Get
+    End Property
+    Public Overrides ReadOnly Property TypeId As String
+        Get
+            Return Id
+        End Get
+    End Property
+    Public Overrides ReadOnly Property ImageKeys As String
+        Get
+            Return "constant"
+        End Get
+    End Property
+Public Class action_noparam
+Inherits ElementResolverAction 
+
+Public Sub New(attributes As ResolverActionAttributes)
+    ' The arguments are the subject type, then the result type. They must agree with the
+    ' properties above.
+    MyBase.New("noparam", attributes, ExcelXlTextVisualLayoutTypeType.Id,cyrevan.script.common.IntegerType.Id)
+
+End Sub
+
+Public Overrides Function CanHandle(resolver As IElementResolver,scope As Scope,context As ElementContext,accessor As ElementAccessor) As Boolean
+    ' Any parameter makes this action decline the access.
+    If (accessor.Has0Params()) Then
+        Return true
+    End If
+    Return false 
+End Function
+
+Public Overrides Function Execute(resolver As IElementResolver,scope As Scope,context As ElementContext,accessor As ElementAccessor) As Object
+
+    Dim actionResult As cyrevan.script.common.Result
+    ' Returns 1, and xlTextVisualRTL returns 2. The same 1 is also returned by xlDelimited and
+    ' xlTextQualifierDoubleQuote.
+    actionResult = cyrevan.script.common.IntegerType.Result(1)
+    
+    accessor.result = actionResult
+    accessor.resolved = True
+    Return accessor.result
+End Function
+End Class
+
+End Class

@@ -1,0 +1,104 @@
+Imports System.ComponentModel.Composition
+Imports cyrevan.script.common
+Imports cyrevan.script.excel
+
+<Export(GetType(IElementResolver))> _
+Public Class xlTotalsCalculationStdDevResolver
+    Inherits AbstractExcelResolver
+
+    Public Sub New()
+        MyBase.New()
+    End Sub
+    
+    Protected Overrides Sub InitializeMetadata()
+        Dim noparam As New action_noparam ( _
+            	ResolverActionAttributes.ByRef _
+            )
+        _actions.Add(noparam)
+    End Sub
+    
+    Public Class action_noparam
+        Inherits ElementResolverAction
+        Public Sub New( ByVal attributes As ResolverActionAttributes)
+            ' The subject is the totals calculation type and the result is an integer. Both must
+            ' mirror SubjectTypeIds and ResultTypeIds.
+            MyBase.New(
+            	"noparam", _
+            	attributes,
+            	ExcelXlTotalsCalculationType.Id, _
+            	IntegerType.Id
+            )
+        End Sub
+        
+        Public Overrides Function CanHandle( _
+            		ByVal resolver As IElementResolver, _
+            		ByVal scope As Scope, _
+            		ByVal context As ElementContext, _
+            		ByVal accessor As ElementAccessor _
+            	) As Boolean
+            
+            ' Declines any access that passes parameters.
+            If accessor.Has0Params Then Return True
+            Return False
+        End Function
+        
+        Public Overrides Function Execute( _
+            		ByVal resolver As IElementResolver, _
+            		ByVal scope As Scope, _
+            		ByVal context As ElementContext, _
+            		ByVal accessor As ElementAccessor _
+            	) As Object
+            
+            ' Fixed value 7, between Max (6) and Custom (9). Values are fixed constants, not
+            ' derived from neighbouring members.
+            Dim res As Result = IntegerType.Result(7)
+            
+            accessor.result = res
+            ' Set after the result is stored, and the stored object is what this method returns.
+            accessor.resolved = True
+            
+            Return accessor.result
+        End Function
+    End Class
+    
+    Public Overrides ReadOnly Property Name() As String
+        Get
+            Return "xlTotalsCalculationStdDev"
+        End Get
+    End Property
+    
+    Public Overrides ReadOnly Property ResultTypeIds() As String
+        Get
+            Return IntegerType.Id
+        End Get
+    End Property
+    
+    Public Overrides ReadOnly Property SubjectTypeIds() As String
+        Get
+            Return ExcelXlTotalsCalculationType.Id
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' The lowercased Name under "excel.xltotalscalculation", the enumeration resolver's Id. TypeId
+    ''' echoes it.
+    ''' </summary>
+    Public Shared ReadOnly Property Id() As String
+        Get
+            Return "excel.xltotalscalculation.xltotalscalculationstddev"
+        End Get
+    End Property
+    
+    Public Overrides ReadOnly Property TypeId() As String
+        Get
+            Return Id
+        End Get
+    End Property
+    
+    Public Overrides ReadOnly Property ImageKeys() As String
+        Get
+            Return "constant"
+        End Get
+    End Property
+    
+End Class

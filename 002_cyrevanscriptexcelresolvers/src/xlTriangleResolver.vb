@@ -1,0 +1,97 @@
+Imports cyrevan.script.common
+Imports System.ComponentModel.Composition
+
+' ***********************************************************************************************************
+' xlTriangle Constant
+' ***********************************************************************************************************
+
+' xlTriangle specifies triangular-shaped corners.
+<Export(GetType(IElementResolver))>
+Public Class xlTriangleResolver
+    Inherits AbstractExcelResolver
+
+    ''' <summary>
+    ''' MEF creates the instance through this parameterless constructor because of the Export
+    ''' attribute above.
+    ''' </summary>
+    Public Sub New()
+    End Sub
+
+    ''' <summary>
+    ''' Registers the single action with the Constant attribute, the same setup as every other
+    ''' constant in this folder.
+    ''' </summary>
+    Protected Overrides Sub InitializeMetadata()
+        Dim action_noparam = New action_noparam(ResolverActionAttributes.Constant)
+        _actions.Add(action_noparam)
+    End Sub
+
+    Public Overrides ReadOnly Property Name() As String
+        Get
+            ' This is the spelling scripts use. The lowercase Id key below is maintained
+            ' separately.
+            Return "xlTriangle"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ResultTypeIds() As String
+        Get
+            Return IntegerType.Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property SubjectTypeIds() As String
+        Get
+            Return ExcelConstantsType.Id
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Shared so the key is readable without an instance. TypeId returns this value, so a
+    ''' change here affects both.
+    ''' </summary>
+    Public Shared ReadOnly Property Id() As String
+        Get
+            Return "excel.constants.xltriangle"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property TypeId() As String
+        Get
+            Return Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ImageKeys() As String
+        Get
+            Return "constant"
+        End Get
+    End Property
+
+    Public Class action_noparam
+        Inherits ElementResolverAction
+
+        Public Sub New(attributes As ResolverActionAttributes)
+            MyBase.New("noparam", attributes, ExcelConstantsType.Id, IntegerType.Id)
+        End Sub
+
+        ''' <summary>
+        ''' Only Has0Params accessors are accepted.
+        ''' </summary>
+        Public Overrides Function CanHandle(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Boolean
+            If accessor.Has0Params Then Return True
+            Return False
+        End Function
+
+        Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
+            ' This returns 3, also returned by xlWide and xlWorksheetCell, so the result
+            ' cannot be mapped back to one name.
+            Dim result = IntegerType.Result(3)
+            accessor.result = result
+            accessor.resolved = True
+            Return accessor.result
+        End Function
+
+    End Class
+
+End Class

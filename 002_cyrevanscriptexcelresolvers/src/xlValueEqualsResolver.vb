@@ -1,0 +1,98 @@
+Imports System.ComponentModel.Composition
+Imports cyrevan.script.common
+
+
+''' <summary>
+''' Exported through MEF as an IElementResolver, so the container creates it through the public
+''' parameterless constructor.
+''' </summary>
+<Export(GetType(IElementResolver))>
+Public Class xlValueEqualsResolver
+    Inherits AbstractExcelResolver
+
+
+    Public Sub New()
+    End Sub
+
+
+    Protected Overrides Sub InitializeMetadata()
+        ' Constant because Execute returns 7 on every call and ignores scope and context.
+        Dim _action_noparam = New action_noparam(ResolverActionAttributes.Constant)
+        _actions.Add(_action_noparam)
+    End Sub
+
+
+    ' xlValueEquals
+    Public Class action_noparam
+        Inherits ElementResolverAction
+        Public Sub New(ByVal attributes As ResolverActionAttributes)
+            ' Subject is the pivot filter type from XlPivotFilterTypeResolver; the result is
+            ' an integer.
+            MyBase.New("noparam", attributes, ExcelXlPivotFilterTypeType.Id, IntegerType.Id)
+        End Sub
+
+        Public Overrides Function CanHandle(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Boolean
+            ' Any call with parameters is declined here.
+            If accessor.Has0Params() Then
+                Return True
+            End If
+            Return False
+        End Function
+
+        ''' <summary>
+        ''' 7 must equal Excel's XlPivotFilterType value for xlValueEquals. The value
+        ''' comparisons run 7 to 14 across separate files; keep each number matched to its own
+        ''' name.
+        ''' </summary>
+        Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
+            ' 7
+            Dim actionResult As Result = IntegerType.Result(7)
+            accessor.result = actionResult
+            accessor.resolved = True
+
+            Return accessor.result
+        End Function
+    End Class
+
+
+    Public Overrides ReadOnly Property Name() As String
+        Get
+            Return "xlValueEquals"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ResultTypeIds() As String
+        Get
+            Return IntegerType.Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property SubjectTypeIds() As String
+        Get
+            Return ExcelXlPivotFilterTypeType.Id
+        End Get
+    End Property
+
+
+    Public Shared ReadOnly Property Id() As String
+        Get
+            ' The parent resolver's id plus the lower-cased Name.
+            Return "excel.xlpivotfiltertype.xlvalueequals"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property TypeId() As String
+        Get
+            Return Id
+        End Get
+    End Property
+
+
+    Public Overrides ReadOnly Property ImageKeys() As String
+        Get
+            Return "constant"
+        End Get
+    End Property
+
+
+End Class '/ xlValueEqualsResolver

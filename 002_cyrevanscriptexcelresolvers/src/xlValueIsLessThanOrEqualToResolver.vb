@@ -1,0 +1,97 @@
+Imports System.ComponentModel.Composition
+Imports cyrevan.script.common
+
+
+''' <summary>
+''' Exported through MEF as an IElementResolver, so the container creates it through the public
+''' parameterless constructor.
+''' </summary>
+<Export(GetType(IElementResolver))>
+Public Class xlValueIsLessThanOrEqualToResolver
+    Inherits AbstractExcelResolver
+
+
+    Public Sub New()
+    End Sub
+
+
+    Protected Overrides Sub InitializeMetadata()
+        ' Constant because Execute returns 12 on every call and ignores scope and context.
+        Dim _action_noparam = New action_noparam(ResolverActionAttributes.Constant)
+        _actions.Add(_action_noparam)
+    End Sub
+
+    ' xlValueIsLessThanOrEqualTo
+    Public Class action_noparam
+        Inherits ElementResolverAction
+        Public Sub New(ByVal attributes As ResolverActionAttributes)
+            ' Subject is the pivot filter type from XlPivotFilterTypeResolver; the result is
+            ' an integer.
+            MyBase.New("noparam", attributes, ExcelXlPivotFilterTypeType.Id, IntegerType.Id)
+        End Sub
+
+        Public Overrides Function CanHandle(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Boolean
+            ' Any call with parameters is declined here.
+            If accessor.Has0Params() Then
+                Return True
+            End If
+            Return False
+        End Function
+
+        ''' <summary>
+        ''' 12 must equal Excel's XlPivotFilterType value for xlValueIsLessThanOrEqualTo. The
+        ''' strict form, xlValueIsLessThan, is 11; an off-by-one here silently drops the
+        ''' equality case.
+        ''' </summary>
+        Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
+            ' 12
+            Dim actionResult As Result = IntegerType.Result(12)
+            accessor.result = actionResult
+            accessor.resolved = True
+
+            Return accessor.result
+        End Function
+    End Class
+
+
+    Public Overrides ReadOnly Property Name() As String
+        Get
+            Return "xlValueIsLessThanOrEqualTo"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ResultTypeIds() As String
+        Get
+            Return IntegerType.Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property SubjectTypeIds() As String
+        Get
+            Return ExcelXlPivotFilterTypeType.Id
+        End Get
+    End Property
+
+
+    Public Shared ReadOnly Property Id() As String
+        Get
+            ' The parent resolver's id plus the lower-cased Name.
+            Return "excel.xlpivotfiltertype.xlvalueislessthanorequalto"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property TypeId() As String
+        Get
+            Return Id
+        End Get
+    End Property
+
+
+    Public Overrides ReadOnly Property ImageKeys() As String
+        Get
+            Return "constant"
+        End Get
+    End Property
+
+
+End Class '/ xlValueIsLessThanOrEqualToResolver

@@ -1,0 +1,96 @@
+Imports cyrevan.script.common
+Imports System.ComponentModel.Composition
+
+' ***********************************************************************************************************
+' xlVisible Constant
+' ***********************************************************************************************************
+
+' xlVisible specifies that the object is visible.
+<Export(GetType(IElementResolver))>
+Public Class xlVisibleResolver
+    Inherits AbstractExcelResolver
+
+    ''' <summary>
+    ''' MEF creates the instance through this parameterless constructor because of the Export
+    ''' attribute above.
+    ''' </summary>
+    Public Sub New()
+    End Sub
+
+    ''' <summary>
+    ''' Registers the single action with the Constant attribute, as the other constant resolvers
+    ''' do.
+    ''' </summary>
+    Protected Overrides Sub InitializeMetadata()
+        Dim action_noparam = New action_noparam(ResolverActionAttributes.Constant)
+        _actions.Add(action_noparam)
+    End Sub
+
+    Public Overrides ReadOnly Property Name() As String
+        Get
+            ' This is the spelling scripts use. The lowercase Id key below is separate and
+            ' must be edited alongside it.
+            Return "xlVisible"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ResultTypeIds() As String
+        Get
+            Return IntegerType.Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property SubjectTypeIds() As String
+        Get
+            Return ExcelConstantsType.Id
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Shared so the key is readable without an instance. TypeId returns this string, so both
+    ''' always agree.
+    ''' </summary>
+    Public Shared ReadOnly Property Id() As String
+        Get
+            Return "excel.constants.xlvisible"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property TypeId() As String
+        Get
+            Return Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ImageKeys() As String
+        Get
+            Return "constant"
+        End Get
+    End Property
+
+    Public Class action_noparam
+        Inherits ElementResolverAction
+
+        Public Sub New(attributes As ResolverActionAttributes)
+            MyBase.New("noparam", attributes, ExcelConstantsType.Id, IntegerType.Id)
+        End Sub
+
+        ''' <summary>
+        ''' Only Has0Params accessors are handled; everything else is declined.
+        ''' </summary>
+        Public Overrides Function CanHandle(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Boolean
+            If accessor.Has0Params Then Return True
+            Return False
+        End Function
+
+        Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
+            ' Scripts writing xlVisible get 12. No other resolver here returns 12.
+            Dim result = IntegerType.Result(12)
+            accessor.result = result
+            accessor.resolved = True
+            Return accessor.result
+        End Function
+
+    End Class
+
+End Class

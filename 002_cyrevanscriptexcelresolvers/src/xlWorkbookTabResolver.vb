@@ -1,0 +1,97 @@
+Imports cyrevan.script.common
+Imports System.ComponentModel.Composition
+
+' ***********************************************************************************************************
+' xlWorkbookTab Constant
+' ***********************************************************************************************************
+
+' xlWorkbookTab specifies that a procedure should be recorded as if the user had selected a 
+' workbook tab between two other sheets.
+<Export(GetType(IElementResolver))>
+Public Class xlWorkbookTabResolver
+    Inherits AbstractExcelResolver
+
+    ''' <summary>
+    ''' MEF creates the instance through this parameterless constructor because of the Export
+    ''' attribute above.
+    ''' </summary>
+    Public Sub New()
+    End Sub
+
+    ''' <summary>
+    ''' Registers the single no-argument action with the Constant attribute, matching the other
+    ''' constants.
+    ''' </summary>
+    Protected Overrides Sub InitializeMetadata()
+        Dim action_noparam = New action_noparam(ResolverActionAttributes.Constant)
+        _actions.Add(action_noparam)
+    End Sub
+
+    Public Overrides ReadOnly Property Name() As String
+        Get
+            ' This is the spelling scripts use. The lowercase Id key below is separate, so a
+            ' rename must update both strings.
+            Return "xlWorkbookTab"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ResultTypeIds() As String
+        Get
+            Return IntegerType.Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property SubjectTypeIds() As String
+        Get
+            Return ExcelConstantsType.Id
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Shared so the key is readable without an instance. TypeId returns this string, so both
+    ''' always match.
+    ''' </summary>
+    Public Shared ReadOnly Property Id() As String
+        Get
+            Return "excel.constants.xlworkbooktab"
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property TypeId() As String
+        Get
+            Return Id
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ImageKeys() As String
+        Get
+            Return "constant"
+        End Get
+    End Property
+
+    Public Class action_noparam
+        Inherits ElementResolverAction
+
+        Public Sub New(attributes As ResolverActionAttributes)
+            MyBase.New("noparam", attributes, ExcelConstantsType.Id, IntegerType.Id)
+        End Sub
+
+        ''' <summary>
+        ''' Only accessors reporting Has0Params are handled; the rest are declined.
+        ''' </summary>
+        Public Overrides Function CanHandle(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Boolean
+            If accessor.Has0Params Then Return True
+            Return False
+        End Function
+
+        Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
+            ' Scripts writing xlWorkbookTab get 6. No other resolver in this group returns 6.
+            Dim result = IntegerType.Result(6)
+            accessor.result = result
+            accessor.resolved = True
+            Return accessor.result
+        End Function
+
+    End Class
+
+End Class
