@@ -20,7 +20,7 @@ Public Class msoAnimationLookUpLeftResolver
         Public Sub New(attributes As ResolverActionAttributes)
             ' The arguments are the action name, attributes, subject type and result type. The
             ' last two must match SubjectTypeIds and ResultTypeIds of the outer class.
-            MyBase.New("noparam", attributes,  office.types.OfficeMsoAnimationTypeType.Id, IntegerType.Id)
+            MyBase.New("noparam", attributes,  office.OfficeMsoAnimationTypeType.Id, IntegerType.Id)
         End Sub
 
         Public Overrides Function CanHandle(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Boolean
@@ -73,7 +73,7 @@ Public Class msoAnimationLookUpLeftResolver
         Get
             ' The subject is the animation enum type that MsoAnimationTypeResolver produces,
             ' so this constant is reached through that group.
-            Return office.types.OfficeMsoAnimationTypeType.Id
+            Return office.OfficeMsoAnimationTypeType.Id
         End Get
     End Property
 
@@ -110,7 +110,7 @@ Public Class msoAnimationLookUpResolver
         Inherits ElementResolverAction 
 
         Public Sub New(attributes As ResolverActionAttributes)
-            MyBase.New("noparam", attributes,  office.types.OfficeMsoAnimationTypeType.Id, IntegerType.Id)
+            MyBase.New("noparam", attributes,  office.OfficeMsoAnimationTypeType.Id, IntegerType.Id)
         End Sub
 
         Public Overrides Function CanHandle(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Boolean
@@ -151,7 +151,7 @@ Public Class msoAnimationLookUpResolver
 
     Public Overrides ReadOnly Property SubjectTypeIds() As String
         Get
-            Return office.types.OfficeMsoAnimationTypeType.Id
+            Return office.OfficeMsoAnimationTypeType.Id
         End Get
     End Property
 
@@ -184,7 +184,7 @@ Public Class msoAnimationLookUpRightResolver
         Inherits ElementResolverAction 
 
         Public Sub New(attributes As ResolverActionAttributes)
-            MyBase.New("noparam", attributes,  office.types.OfficeMsoAnimationTypeType.Id, IntegerType.Id)
+            MyBase.New("noparam", attributes,  office.OfficeMsoAnimationTypeType.Id, IntegerType.Id)
         End Sub
 
         Public Overrides Function CanHandle(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Boolean
@@ -222,7 +222,7 @@ Public Class msoAnimationLookUpRightResolver
 
     Public Overrides ReadOnly Property SubjectTypeIds() As String
         Get
-            Return office.types.OfficeMsoAnimationTypeType.Id
+            Return office.OfficeMsoAnimationTypeType.Id
         End Get
     End Property
 
@@ -255,7 +255,7 @@ Public Class msoAnimationPrintingResolver
         Inherits ElementResolverAction 
 
         Public Sub New(attributes As ResolverActionAttributes)
-            MyBase.New("noparam", attributes,  office.types.OfficeMsoAnimationTypeType.Id, IntegerType.Id)
+            MyBase.New("noparam", attributes,  office.OfficeMsoAnimationTypeType.Id, IntegerType.Id)
         End Sub
 
         Public Overrides Function CanHandle(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Boolean
@@ -293,7 +293,7 @@ Public Class msoAnimationPrintingResolver
 
     Public Overrides ReadOnly Property SubjectTypeIds() As String
         Get
-            Return office.types.OfficeMsoAnimationTypeType.Id
+            Return office.OfficeMsoAnimationTypeType.Id
         End Get
     End Property
 
@@ -326,7 +326,7 @@ Public Class msoAnimationRestPoseResolver
         Inherits ElementResolverAction 
 
         Public Sub New(attributes As ResolverActionAttributes)
-            MyBase.New("noparam", attributes,  office.types.OfficeMsoAnimationTypeType.Id, IntegerType.Id)
+            MyBase.New("noparam", attributes,  office.OfficeMsoAnimationTypeType.Id, IntegerType.Id)
         End Sub
 
         Public Overrides Function CanHandle(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Boolean
@@ -364,7 +364,7 @@ Public Class msoAnimationRestPoseResolver
 
     Public Overrides ReadOnly Property SubjectTypeIds() As String
         Get
-            Return office.types.OfficeMsoAnimationTypeType.Id
+            Return office.OfficeMsoAnimationTypeType.Id
         End Get
     End Property
 
@@ -397,7 +397,7 @@ Public Class msoAnimationSavingResolver
         Inherits ElementResolverAction 
 
         Public Sub New(attributes As ResolverActionAttributes)
-            MyBase.New("noparam", attributes,  office.types.OfficeMsoAnimationTypeType.Id, IntegerType.Id)
+            MyBase.New("noparam", attributes,  office.OfficeMsoAnimationTypeType.Id, IntegerType.Id)
         End Sub
 
         Public Overrides Function CanHandle(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Boolean
@@ -435,7 +435,7 @@ Public Class msoAnimationSavingResolver
 
     Public Overrides ReadOnly Property SubjectTypeIds() As String
         Get
-            Return office.types.OfficeMsoAnimationTypeType.Id
+            Return office.OfficeMsoAnimationTypeType.Id
         End Get
     End Property
 
@@ -468,7 +468,7 @@ Public Class msoAnimationSearchingResolver
         Inherits ElementResolverAction 
 
         Public Sub New(attributes As ResolverActionAttributes)
-            MyBase.New("noparam", attributes,  office.types.OfficeMsoAnimationTypeType.Id, IntegerType.Id)
+            MyBase.New("noparam", attributes,  office.OfficeMsoAnimationTypeType.Id, IntegerType.Id)
         End Sub
 
         Public Overrides Function CanHandle(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Boolean
@@ -506,7 +506,7 @@ Public Class msoAnimationSearchingResolver
 
     Public Overrides ReadOnly Property SubjectTypeIds() As String
         Get
-            Return office.types.OfficeMsoAnimationTypeType.Id
+            Return office.OfficeMsoAnimationTypeType.Id
         End Get
     End Property
 
@@ -539,7 +539,7 @@ Public Class msoAnimationSendingMailResolver
         Inherits ElementResolverAction 
 
         Public Sub New(attributes As ResolverActionAttributes)
-            MyBase.New("noparam", attributes,  office.types.OfficeMsoAnimationTypeType.Id, IntegerType.Id)
+            MyBase.New("noparam", attributes,  office.OfficeMsoAnimationTypeType.Id, IntegerType.Id)
         End Sub
 
         Public Overrides Function CanHandle(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Boolean
@@ -577,7 +577,7 @@ Public Class msoAnimationSendingMailResolver
 
     Public Overrides ReadOnly Property SubjectTypeIds() As String
         Get
-            Return office.types.OfficeMsoAnimationTypeType.Id
+            Return office.OfficeMsoAnimationTypeType.Id
         End Get
     End Property
 
@@ -610,7 +610,7 @@ Public Class msoAnimationThinkingResolver
         Inherits ElementResolverAction 
 
         Public Sub New(attributes As ResolverActionAttributes)
-            MyBase.New("noparam", attributes,  office.types.OfficeMsoAnimationTypeType.Id, IntegerType.Id)
+            MyBase.New("noparam", attributes,  office.OfficeMsoAnimationTypeType.Id, IntegerType.Id)
         End Sub
 
         Public Overrides Function CanHandle(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Boolean
@@ -649,7 +649,7 @@ Public Class msoAnimationThinkingResolver
 
     Public Overrides ReadOnly Property SubjectTypeIds() As String
         Get
-            Return office.types.OfficeMsoAnimationTypeType.Id
+            Return office.OfficeMsoAnimationTypeType.Id
         End Get
     End Property
 
@@ -685,7 +685,7 @@ Public Class MsoAnimationTypeResolver
         Public Sub New(attributes As ResolverActionAttributes)
             ' The subject is the office root and the result is the animation enum type. This
             ' pair must match SubjectTypeIds and ResultTypeIds of the outer class.
-            MyBase.New("noparam", attributes,  office.types.OfficeType.Id, office.types.OfficeMsoAnimationTypeType.Id)
+            MyBase.New("noparam", attributes,  office.OfficeType.Id, office.OfficeMsoAnimationTypeType.Id)
         End Sub
 
         Public Overrides Function CanHandle(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Boolean
@@ -701,7 +701,7 @@ Public Class MsoAnimationTypeResolver
 
             ' Keep this equal to SubjectTypeIds of every msoAnimation constant resolver in
             ' this file, since those resolvers declare this id as the subject they accept.
-            r.TypeId = office.types.OfficeMsoAnimationTypeType.Id
+            r.TypeId = office.OfficeMsoAnimationTypeType.Id
 
             accessor.result = r
             accessor.resolved = True
@@ -732,7 +732,7 @@ Public Class MsoAnimationTypeResolver
 
     Public Overrides ReadOnly Property SubjectTypeIds() As String
         Get
-            Return office.types.OfficeType.Id
+            Return office.OfficeType.Id
         End Get
     End Property
 
@@ -768,7 +768,7 @@ Public Class msoAnimationWorkingAtSomethingResolver
         Inherits ElementResolverAction 
 
         Public Sub New(attributes As ResolverActionAttributes)
-            MyBase.New("noparam", attributes,  office.types.OfficeMsoAnimationTypeType.Id, IntegerType.Id)
+            MyBase.New("noparam", attributes,  office.OfficeMsoAnimationTypeType.Id, IntegerType.Id)
         End Sub
 
         Public Overrides Function CanHandle(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Boolean
@@ -806,7 +806,7 @@ Public Class msoAnimationWorkingAtSomethingResolver
 
     Public Overrides ReadOnly Property SubjectTypeIds() As String
         Get
-            Return office.types.OfficeMsoAnimationTypeType.Id
+            Return office.OfficeMsoAnimationTypeType.Id
         End Get
     End Property
 
@@ -839,7 +839,7 @@ Public Class msoAnimationWritingNotingSomethingResolver
         Inherits ElementResolverAction 
 
         Public Sub New(attributes As ResolverActionAttributes)
-            MyBase.New("noparam", attributes,  office.types.OfficeMsoAnimationTypeType.Id, IntegerType.Id)
+            MyBase.New("noparam", attributes,  office.OfficeMsoAnimationTypeType.Id, IntegerType.Id)
         End Sub
 
         Public Overrides Function CanHandle(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Boolean
@@ -877,7 +877,7 @@ Public Class msoAnimationWritingNotingSomethingResolver
 
     Public Overrides ReadOnly Property SubjectTypeIds() As String
         Get
-            Return office.types.OfficeMsoAnimationTypeType.Id
+            Return office.OfficeMsoAnimationTypeType.Id
         End Get
     End Property
 
@@ -913,7 +913,7 @@ Public Class MsoAppLanguageIDResolver
         Public Sub New(attributes As ResolverActionAttributes)
             ' The subject is the office root and the result is the language id type, matching
             ' SubjectTypeIds and ResultTypeIds below.
-            MyBase.New("noparam", attributes,  office.types.OfficeType.Id, office.types.OfficeMsoAppLanguageIDType.Id)
+            MyBase.New("noparam", attributes,  office.OfficeType.Id, office.OfficeMsoAppLanguageIDType.Id)
         End Sub
 
         Public Overrides Function CanHandle(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Boolean
@@ -927,7 +927,7 @@ Public Class MsoAppLanguageIDResolver
 
             ' Keep this equal to SubjectTypeIds of the msoLanguageID constant resolvers, which
             ' accept this id as their subject.
-            r.TypeId = office.types.OfficeMsoAppLanguageIDType.Id
+            r.TypeId = office.OfficeMsoAppLanguageIDType.Id
 
             accessor.result = r
             accessor.resolved = True
@@ -957,7 +957,7 @@ Public Class MsoAppLanguageIDResolver
 
     Public Overrides ReadOnly Property SubjectTypeIds() As String
         Get
-            Return office.types.OfficeType.Id
+            Return office.OfficeType.Id
         End Get
     End Property
 
@@ -994,7 +994,7 @@ Public Class msoLanguageIDExeModeResolver
         Public Sub New(attributes As ResolverActionAttributes)
             ' The subject is the language id type, not the animation type. Both the action and
             ' SubjectTypeIds must name the same group.
-            MyBase.New("noparam", attributes,  office.types.OfficeMsoAppLanguageIDType.Id, IntegerType.Id)
+            MyBase.New("noparam", attributes,  office.OfficeMsoAppLanguageIDType.Id, IntegerType.Id)
         End Sub
 
         Public Overrides Function CanHandle(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Boolean
@@ -1034,7 +1034,7 @@ Public Class msoLanguageIDExeModeResolver
     Public Overrides ReadOnly Property SubjectTypeIds() As String
         Get
             ' This ties the constant to the group produced by MsoAppLanguageIDResolver.
-            Return office.types.OfficeMsoAppLanguageIDType.Id
+            Return office.OfficeMsoAppLanguageIDType.Id
         End Get
     End Property
 
@@ -1067,7 +1067,7 @@ Public Class msoLanguageIDHelpResolver
         Inherits ElementResolverAction 
 
         Public Sub New(attributes As ResolverActionAttributes)
-            MyBase.New("noparam", attributes,  office.types.OfficeMsoAppLanguageIDType.Id, IntegerType.Id)
+            MyBase.New("noparam", attributes,  office.OfficeMsoAppLanguageIDType.Id, IntegerType.Id)
         End Sub
 
         Public Overrides Function CanHandle(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Boolean
@@ -1106,7 +1106,7 @@ Public Class msoLanguageIDHelpResolver
     Public Overrides ReadOnly Property SubjectTypeIds() As String
         Get
             ' The subject is the language id group, as for the other msoLanguageID constants.
-            Return office.types.OfficeMsoAppLanguageIDType.Id
+            Return office.OfficeMsoAppLanguageIDType.Id
         End Get
     End Property
 
@@ -1139,7 +1139,7 @@ Public Class msoLanguageIDInstallResolver
         Inherits ElementResolverAction 
 
         Public Sub New(attributes As ResolverActionAttributes)
-            MyBase.New("noparam", attributes,  office.types.OfficeMsoAppLanguageIDType.Id, IntegerType.Id)
+            MyBase.New("noparam", attributes,  office.OfficeMsoAppLanguageIDType.Id, IntegerType.Id)
         End Sub
 
         Public Overrides Function CanHandle(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Boolean
@@ -1177,7 +1177,7 @@ Public Class msoLanguageIDInstallResolver
 
     Public Overrides ReadOnly Property SubjectTypeIds() As String
         Get
-            Return office.types.OfficeMsoAppLanguageIDType.Id
+            Return office.OfficeMsoAppLanguageIDType.Id
         End Get
     End Property
 
