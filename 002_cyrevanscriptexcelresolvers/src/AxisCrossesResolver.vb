@@ -8,7 +8,7 @@ Imports cyrevan.script.common
 ''' </summary>
 <Export(GetType(IElementResolver))>
 Public Class xlAxisCrossesMinimumResolver
-  Inherits cyrevan.script.excel.AbstractExcelResolver
+  Inherits cyrevan.script.excel.resolvers.AbstractExcelResolver
 
   Protected Overrides Sub InitializeMetadata()
     Dim action As New action_noparam(ResolverActionAttributes.Constant)
@@ -80,7 +80,7 @@ End Class
 ''' </summary>
 <Export(GetType(IElementResolver))>
 Public Class XlAxisCrossesResolver
-  Inherits cyrevan.script.excel.AbstractExcelResolver
+  Inherits cyrevan.script.excel.resolvers.AbstractExcelResolver
 
   Protected Overrides Sub InitializeMetadata()
     ' There is no Constant flag here, because the group step returns a type marker rather than a

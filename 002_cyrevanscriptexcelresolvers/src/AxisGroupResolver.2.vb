@@ -8,7 +8,7 @@ Imports cyrevan.script.common
 ''' </summary>
 <Export(GetType(IElementResolver))>
 Public Class XlAxisGroupResolver
-  Inherits cyrevan.script.excel.AbstractExcelResolver
+  Inherits cyrevan.script.excel.resolvers.AbstractExcelResolver
 
   Protected Overrides Sub InitializeMetadata()
     ' The 0 means no Constant flag, unlike the two value resolvers below.
@@ -79,7 +79,7 @@ End Class
 ''' </summary>
 <Export(GetType(IElementResolver))>
 Public Class xlPrimaryResolver
-  Inherits cyrevan.script.excel.AbstractExcelResolver
+  Inherits cyrevan.script.excel.resolvers.AbstractExcelResolver
 
   Protected Overrides Sub InitializeMetadata()
     Dim action As New action_noparam(ResolverActionAttributes.Constant)
@@ -150,7 +150,7 @@ End Class
 ''' </summary>
 <Export(GetType(IElementResolver))>
 Public Class xlSecondaryResolver
-  Inherits cyrevan.script.excel.AbstractExcelResolver
+  Inherits cyrevan.script.excel.resolvers.AbstractExcelResolver
 
   Protected Overrides Sub InitializeMetadata()
     Dim action As New action_noparam(ResolverActionAttributes.Constant)

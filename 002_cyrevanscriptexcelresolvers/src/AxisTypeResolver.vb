@@ -8,7 +8,7 @@ Imports cyrevan.script.common
 ''' </summary>
 <Export(GetType(IElementResolver))>
 Public Class XlAxisTypeResolver
-  Inherits cyrevan.script.excel.AbstractExcelResolver
+  Inherits cyrevan.script.excel.resolvers.AbstractExcelResolver
 
   Protected Overrides Sub InitializeMetadata()
     ' 0, not Constant, because this resolves to a group type, not a number.
@@ -81,7 +81,7 @@ End Class
 ''' </summary>
 <Export(GetType(IElementResolver))>
 Public Class xlCategoryResolver
-  Inherits cyrevan.script.excel.AbstractExcelResolver
+  Inherits cyrevan.script.excel.resolvers.AbstractExcelResolver
 
   Protected Overrides Sub InitializeMetadata()
     ' Constant is what separates the value resolvers from the group step, which passes 0.
@@ -151,7 +151,7 @@ End Class
 ''' </summary>
 <Export(GetType(IElementResolver))>
 Public Class xlSeriesAxisResolver
-  Inherits cyrevan.script.excel.AbstractExcelResolver
+  Inherits cyrevan.script.excel.resolvers.AbstractExcelResolver
 
   Protected Overrides Sub InitializeMetadata()
     Dim action As New action_noparam(ResolverActionAttributes.Constant)
@@ -220,7 +220,7 @@ End Class
 ''' </summary>
 <Export(GetType(IElementResolver))>
 Public Class xlValueResolver
-  Inherits cyrevan.script.excel.AbstractExcelResolver
+  Inherits cyrevan.script.excel.resolvers.AbstractExcelResolver
 
   Protected Overrides Sub InitializeMetadata()
     Dim action As New action_noparam(ResolverActionAttributes.Constant)

@@ -8,7 +8,7 @@ Imports cyrevan.script.common
 ''' </summary>
 <Export(GetType(IElementResolver))>
 Public Class xlBackgroundAutomaticResolver
-  Inherits cyrevan.script.excel.AbstractExcelResolver
+  Inherits cyrevan.script.excel.resolvers.AbstractExcelResolver
 
   Protected Overrides Sub InitializeMetadata()
     ' Constant marks this action as producing a fixed value. The group step passes 0 instead.
@@ -85,7 +85,7 @@ End Class
 
 <Export(GetType(IElementResolver))>
 Public Class xlBackgroundOpaqueResolver
-  Inherits cyrevan.script.excel.AbstractExcelResolver
+  Inherits cyrevan.script.excel.resolvers.AbstractExcelResolver
 
   Protected Overrides Sub InitializeMetadata()
     Dim action As New action_noparam(ResolverActionAttributes.Constant)
@@ -151,7 +151,7 @@ End Class
 
 <Export(GetType(IElementResolver))>
 Public Class xlBackgroundTransparentResolver
-  Inherits cyrevan.script.excel.AbstractExcelResolver
+  Inherits cyrevan.script.excel.resolvers.AbstractExcelResolver
 
   Protected Overrides Sub InitializeMetadata()
     Dim action As New action_noparam(ResolverActionAttributes.Constant)

@@ -8,7 +8,7 @@ Imports cyrevan.script.common
 ''' </summary>
 <Export(GetType(IElementResolver))>
 Public Class xlBoxResolver
-  Inherits cyrevan.script.excel.AbstractExcelResolver
+  Inherits cyrevan.script.excel.resolvers.AbstractExcelResolver
 
   Protected Overrides Sub InitializeMetadata()
     Dim action As New action_noparam(ResolverActionAttributes.Constant)
@@ -82,7 +82,7 @@ End Class
 ''' </summary>
 <Export(GetType(IElementResolver))>
 Public Class xlConeToMaxResolver
-  Inherits cyrevan.script.excel.AbstractExcelResolver
+  Inherits cyrevan.script.excel.resolvers.AbstractExcelResolver
 
   Protected Overrides Sub InitializeMetadata()
     Dim action As New action_noparam(ResolverActionAttributes.Constant)
@@ -148,7 +148,7 @@ End Class
 
 <Export(GetType(IElementResolver))>
 Public Class xlConeToPointResolver
-  Inherits cyrevan.script.excel.AbstractExcelResolver
+  Inherits cyrevan.script.excel.resolvers.AbstractExcelResolver
 
   Protected Overrides Sub InitializeMetadata()
     Dim action As New action_noparam(ResolverActionAttributes.Constant)

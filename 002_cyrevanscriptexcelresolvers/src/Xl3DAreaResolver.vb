@@ -32,7 +32,7 @@ Public Class xl3DAreaResolver
         Get
             ' Puts the element under the chart-type group. Keep it equal to the subject type
             ' the action passes to its base constructor.
-            Return cyrevan.script.excel.types.ExcelXlChartTypeType.Id
+            Return cyrevan.script.excel.ExcelXlChartTypeType.Id
         End Get
     End Property
 
@@ -40,7 +40,7 @@ Public Class xl3DAreaResolver
         Inherits ElementResolverAction
 
         Public Sub New(attributes As ResolverActionAttributes)
-            MyBase.New("noparam", attributes, cyrevan.script.excel.types.ExcelXlChartTypeType.Id, cyrevan.script.common.IntegerType.Id)
+            MyBase.New("noparam", attributes, cyrevan.script.excel.ExcelXlChartTypeType.Id, cyrevan.script.common.IntegerType.Id)
         End Sub
 
         Public Overrides Function CanHandle(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Boolean

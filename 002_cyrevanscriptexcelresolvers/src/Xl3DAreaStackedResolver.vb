@@ -32,7 +32,7 @@ Public Class xl3DAreaStackedResolver
         Get
             ' Scoped to the chart-type group. The action's base constructor repeats this
             ' subject and the integer result type, so change both together.
-            Return cyrevan.script.excel.types.ExcelXlChartTypeType.Id
+            Return cyrevan.script.excel.ExcelXlChartTypeType.Id
         End Get
     End Property
 
@@ -40,7 +40,7 @@ Public Class xl3DAreaStackedResolver
         Inherits ElementResolverAction
 
         Public Sub New(attributes As ResolverActionAttributes)
-            MyBase.New("noparam", attributes, cyrevan.script.excel.types.ExcelXlChartTypeType.Id, cyrevan.script.common.IntegerType.Id)
+            MyBase.New("noparam", attributes, cyrevan.script.excel.ExcelXlChartTypeType.Id, cyrevan.script.common.IntegerType.Id)
         End Sub
 
         Public Overrides Function CanHandle(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Boolean

@@ -31,7 +31,7 @@ Public Class xl3DBarClusteredResolver
         Get
             ' Chart-type group membership. It must agree with the subject type given to the
             ' action's base constructor, or the two describe different owners.
-            Return cyrevan.script.excel.types.ExcelXlChartTypeType.Id
+            Return cyrevan.script.excel.ExcelXlChartTypeType.Id
         End Get
     End Property
 
@@ -39,7 +39,7 @@ Public Class xl3DBarClusteredResolver
         Inherits ElementResolverAction
 
         Public Sub New(attributes As ResolverActionAttributes)
-            MyBase.New("noparam", attributes, cyrevan.script.excel.types.ExcelXlChartTypeType.Id, cyrevan.script.common.IntegerType.Id)
+            MyBase.New("noparam", attributes, cyrevan.script.excel.ExcelXlChartTypeType.Id, cyrevan.script.common.IntegerType.Id)
         End Sub
 
         Public Overrides Function CanHandle(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Boolean

@@ -27,7 +27,7 @@ Public Class XlChartSplitTypeResolver
             ' The result is the split-type group type, which is the subject type of
             ' xlSplitByValue, xlSplitByPosition and the other split constants. That is what
             ' lets them follow this element.
-            Return cyrevan.script.excel.types.ExcelXlChartSplitTypeType.Id
+            Return cyrevan.script.excel.ExcelXlChartSplitTypeType.Id
         End Get
     End Property
 
@@ -41,7 +41,7 @@ Public Class XlChartSplitTypeResolver
         Inherits ElementResolverAction
 
         Public Sub New(attributes As ResolverActionAttributes)
-            MyBase.New("noparam", attributes, ExcelType.Id, cyrevan.script.excel.types.ExcelXlChartSplitTypeType.Id)
+            MyBase.New("noparam", attributes, ExcelType.Id, cyrevan.script.excel.ExcelXlChartSplitTypeType.Id)
         End Sub
 
         Public Overrides Function CanHandle(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Boolean
@@ -55,7 +55,7 @@ Public Class XlChartSplitTypeResolver
             Dim splitResult As New Result
             ' No value is set, only the type id. Later members resolve against this type, not
             ' against any data.
-            splitResult.TypeId = types.ExcelXlChartSplitTypeType.Id
+            splitResult.TypeId = ExcelXlChartSplitTypeType.Id
             accessor.result = splitResult
             accessor.resolved = True
             Return accessor.result

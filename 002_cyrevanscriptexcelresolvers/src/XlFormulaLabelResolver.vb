@@ -120,7 +120,7 @@ Public Class XlFormulaLabelResolver
 
     Public Overrides ReadOnly Property SubjectTypeIds As String
         Get
-            Return cyrevan.script.excel.resolvers.ExcelType.Id
+            Return cyrevan.script.excel.ExcelType.Id
         End Get
     End Property
 #End Region

@@ -31,7 +31,7 @@ Public Class xlSplitByPercentValueResolver
         Get
             ' Belongs to the split-type group that XlChartSplitType returns. The action's base
             ' constructor must name the same subject and the integer result type.
-            Return cyrevan.script.excel.types.ExcelXlChartSplitTypeType.Id
+            Return cyrevan.script.excel.ExcelXlChartSplitTypeType.Id
         End Get
     End Property
 
@@ -39,7 +39,7 @@ Public Class xlSplitByPercentValueResolver
         Inherits ElementResolverAction
 
         Public Sub New(attributes As ResolverActionAttributes)
-            MyBase.New("noparam", attributes, cyrevan.script.excel.types.ExcelXlChartSplitTypeType.Id, cyrevan.script.common.IntegerType.Id)
+            MyBase.New("noparam", attributes, cyrevan.script.excel.ExcelXlChartSplitTypeType.Id, cyrevan.script.common.IntegerType.Id)
         End Sub
 
         Public Overrides Function CanHandle(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Boolean

@@ -31,7 +31,7 @@ Public Class xlSplitByPositionResolver
         Get
             ' The split-type group subject. It separates this 1 from xlStretch, which returns
             ' the same number under the chart-picture-type group.
-            Return cyrevan.script.excel.types.ExcelXlChartSplitTypeType.Id
+            Return cyrevan.script.excel.ExcelXlChartSplitTypeType.Id
         End Get
     End Property
 
@@ -39,7 +39,7 @@ Public Class xlSplitByPositionResolver
         Inherits ElementResolverAction
 
         Public Sub New(attributes As ResolverActionAttributes)
-            MyBase.New("noparam", attributes, cyrevan.script.excel.types.ExcelXlChartSplitTypeType.Id, cyrevan.script.common.IntegerType.Id)
+            MyBase.New("noparam", attributes, cyrevan.script.excel.ExcelXlChartSplitTypeType.Id, cyrevan.script.common.IntegerType.Id)
         End Sub
 
         Public Overrides Function CanHandle(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Boolean

@@ -33,7 +33,7 @@ Public Class xlSplitByValueResolver
         Get
             ' Reached through the split-type group element. Keep it in step with the subject
             ' type the action passes to its base constructor.
-            Return cyrevan.script.excel.types.ExcelXlChartSplitTypeType.Id
+            Return cyrevan.script.excel.ExcelXlChartSplitTypeType.Id
         End Get
     End Property
 
@@ -41,7 +41,7 @@ Public Class xlSplitByValueResolver
         Inherits ElementResolverAction
 
         Public Sub New(attributes As ResolverActionAttributes)
-            MyBase.New("noparam", attributes, cyrevan.script.excel.types.ExcelXlChartSplitTypeType.Id, cyrevan.script.common.IntegerType.Id)
+            MyBase.New("noparam", attributes, cyrevan.script.excel.ExcelXlChartSplitTypeType.Id, cyrevan.script.common.IntegerType.Id)
         End Sub
 
         Public Overrides Function CanHandle(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Boolean

@@ -374,7 +374,7 @@ Public Class XlFormControlResolver
 
     Public Overrides ReadOnly Property SubjectTypeIds As String
         Get
-            Return cyrevan.script.excel.resolvers.ExcelType.Id
+            Return cyrevan.script.excel.ExcelType.Id
         End Get
     End Property
 #End Region

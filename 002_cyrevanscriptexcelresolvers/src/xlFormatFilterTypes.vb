@@ -214,7 +214,7 @@ Public Class XlFormatFilterTypesResolver
 
     Public Overrides ReadOnly Property SubjectTypeIds As String
         Get
-            Return cyrevan.script.excel.resolvers.ExcelType.Id
+            Return cyrevan.script.excel.ExcelType.Id
         End Get
     End Property
 #End Region

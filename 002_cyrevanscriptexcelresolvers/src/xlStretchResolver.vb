@@ -31,7 +31,7 @@ Public Class xlStretchResolver
         Get
             ' Unlike the chart-type constants, this belongs to the chart-picture-type group.
             ' That group is what keeps it apart from other elements that also return 1.
-            Return cyrevan.script.excel.types.ExcelXlChartPictureTypeType.Id
+            Return cyrevan.script.excel.ExcelXlChartPictureTypeType.Id
         End Get
     End Property
 
@@ -39,7 +39,7 @@ Public Class xlStretchResolver
         Inherits ElementResolverAction
 
         Public Sub New(attributes As ResolverActionAttributes)
-            MyBase.New("noparam", attributes, cyrevan.script.excel.types.ExcelXlChartPictureTypeType.Id, cyrevan.script.common.IntegerType.Id)
+            MyBase.New("noparam", attributes, cyrevan.script.excel.ExcelXlChartPictureTypeType.Id, cyrevan.script.common.IntegerType.Id)
         End Sub
 
         Public Overrides Function CanHandle(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Boolean
