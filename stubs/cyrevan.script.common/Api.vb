@@ -609,7 +609,9 @@ Namespace cyrevan.script.common
             End Get
         End Property
 
+        ''' <summary>An enumeration member is held as its integer value.</summary>
         Public Shared Function Result(o As Object) As Result
+            If TypeOf o Is [Enum] Then o = Convert.ToInt32(o)
             Return New Result(Id, o)
         End Function
     End Class
