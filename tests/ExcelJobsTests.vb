@@ -8,13 +8,6 @@ Imports Xunit
 ''' </summary>
 Public Class ExcelJobsTests
 
-    Private Shared Function Start() As ScriptEngine
-        Dim e = TestEngine.Create()
-        e.Run("app = Excel.AppStart")
-        e.Run("wb = app.Workbooks.Add")
-        Return e
-    End Function
-
     <Fact>
     Public Sub J4_AppStartGivesAVisibleApplication()
         Dim e = TestEngine.Create()
@@ -31,7 +24,7 @@ Public Class ExcelJobsTests
 
     <Fact>
     Public Sub J6_NavigatesToSheetsAndCells()
-        Dim e = Start()
+        Dim e = TestEngine.StartExcel()
         Assert.Equal("Book1", e.Run("wb.Name").Obj)
         Assert.Equal("Sheet1", e.Run("app.Range(""A1"").Worksheet.Name").Obj)
         Assert.Equal("Sheet1", e.Run("wb.Worksheets.Item(1).Name").Obj)
@@ -40,7 +33,7 @@ Public Class ExcelJobsTests
 
     <Fact>
     Public Sub J7_SetPropertiesAreReadBack()
-        Dim e = Start()
+        Dim e = TestEngine.StartExcel()
         e.Run("app.Range(""A1"").Value = 42")
         Assert.Equal(42.0, e.Run("app.Range(""A1"").Value").Obj)
         e.Run("app.Range(""A1"").Font.Bold = True")
@@ -53,7 +46,7 @@ Public Class ExcelJobsTests
 
     <Fact>
     Public Sub J8_MethodsWithoutArguments()
-        Dim e = Start()
+        Dim e = TestEngine.StartExcel()
         e.Run("app.Range(""A1"").Value = 5")
         e.Run("app.Calculate")
         Assert.Equal(True, e.Run("app.Range(""A1:B2"").Clear").Obj)
@@ -65,7 +58,7 @@ Public Class ExcelJobsTests
 
     <Fact>
     Public Sub J9_MethodsWithArgumentsAndAMissingFile()
-        Dim e = Start()
+        Dim e = TestEngine.StartExcel()
         Dim folder = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
         Directory.CreateDirectory(folder)
         Dim file = Path.Combine(folder, "Budget.xlsx").Replace("\", "/")
@@ -89,7 +82,7 @@ Public Class ExcelJobsTests
 
     <Fact>
     Public Sub J10_CollectionsCountItemAndAdd()
-        Dim e = Start()
+        Dim e = TestEngine.StartExcel()
         Assert.Equal(1, e.Run("app.Workbooks.Count").Obj)
         Assert.Equal("Book1", e.Run("app.Workbooks.Item(1).Name").Obj)
         Assert.Equal("excel.workbook", e.Run("app.Workbooks.Item(""Book1"")").TypeId)
@@ -99,7 +92,7 @@ Public Class ExcelJobsTests
 
     <Fact>
     Public Sub J11_WorksheetFunctionsUpToThirtyArguments()
-        Dim e = Start()
+        Dim e = TestEngine.StartExcel()
         e.Run("wf = app.WorksheetFunction")
         Assert.Equal(6.5, e.Run("wf.Sum(1, 2, 3.5)").Obj)
         Assert.Equal(9.0, e.Run("wf.Max(3, 9, 4)").Obj)
@@ -114,7 +107,7 @@ Public Class ExcelJobsTests
 
     <Fact>
     Public Sub J13_ApplicationParentAndCreator()
-        Dim e = Start()
+        Dim e = TestEngine.StartExcel()
         Assert.Equal("Microsoft Excel", e.Run("wb.Application.Name").Obj)
         Assert.Equal("16.0", e.Run("wb.Parent.Version").Obj)
         Assert.Equal("Sheet1", e.Run("app.Range(""A1"").Parent.Name").Obj)

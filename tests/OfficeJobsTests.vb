@@ -8,16 +8,9 @@ Imports Xunit
 ''' </summary>
 Public Class OfficeJobsTests
 
-    Private Shared Function Start() As ScriptEngine
-        Dim e = TestEngine.Create()
-        e.Run("app = Excel.AppStart")
-        e.Run("wb = app.Workbooks.Add")
-        Return e
-    End Function
-
     <Fact>
     Public Sub J12_FileDialogAcceptsAtOnceWithItsInitialFile()
-        Dim e = Start()
+        Dim e = TestEngine.StartExcel()
         Dim file = Path.Combine(Path.GetTempPath(), "Budget.xlsx").Replace("\", "/")
         e.Run("fd = app.FileDialog(3)")
         e.Run("fd.Title = ""Pick a workbook""")
@@ -29,14 +22,14 @@ Public Class OfficeJobsTests
 
     <Fact>
     Public Sub J13_CommandBarsKnowTheirApplicationAndCreator()
-        Dim e = Start()
+        Dim e = TestEngine.StartExcel()
         Assert.Equal("Microsoft Excel", e.Run("app.CommandBars.Application.Name").Obj)
         Assert.Equal(1480803660, e.Run("app.CommandBars.Creator").Obj)
     End Sub
 
     <Fact>
     Public Sub J14_CommandBarsAndControls()
-        Dim e = Start()
+        Dim e = TestEngine.StartExcel()
         e.Run("cbs = app.CommandBars")
         Dim count = CInt(e.Run("cbs.Count").Obj)
         Assert.Equal("Standard", e.Run("cbs.Item(""Standard"").Name").Obj)
@@ -51,7 +44,7 @@ Public Class OfficeJobsTests
 
     <Fact>
     Public Sub J15_AddInsHelpSmartDocumentAndNewFile()
-        Dim e = Start()
+        Dim e = TestEngine.StartExcel()
         Assert.Equal(1, e.Run("app.COMAddIns.Count").Obj)
         Assert.Equal("ScriptHost.Connect", e.Run("app.COMAddIns.Item(1).ProgId").Obj)
         e.Run("app.Assistance.ShowHelp(""xlmain11.chm"", """")")
@@ -61,7 +54,7 @@ Public Class OfficeJobsTests
 
     <Fact>
     Public Sub J16_CustomXmlPartsAreParsedAndQueried()
-        Dim e = Start()
+        Dim e = TestEngine.StartExcel()
         e.Run("part = wb.CustomXMLParts.Add(""<root><a>1</a></root>"")")
         Assert.Equal("root", e.Run("part.DocumentElement.BaseName").Obj)
         Assert.Equal("1", e.Run("part.SelectSingleNode(""/root/a"").Text").Obj)
@@ -70,7 +63,7 @@ Public Class OfficeJobsTests
 
     <Fact>
     Public Sub J17_TextOfATextBoxWithItsEffects()
-        Dim e = Start()
+        Dim e = TestEngine.StartExcel()
         e.Run("ws = app.Range(""A1"").Worksheet")
         e.Run("tr = ws.Shapes.AddTextbox(1, 10, 10, 200, 50).TextFrame2.TextRange")
         e.Run("tr.Text = ""Hello world""")
@@ -83,14 +76,14 @@ Public Class OfficeJobsTests
 
     <Fact>
     Public Sub J18_ThemeColoursAndFonts()
-        Dim e = Start()
+        Dim e = TestEngine.StartExcel()
         Assert.Equal(5, e.Run("wb.Theme.ThemeColorScheme.Colors(5).ThemeColorSchemeIndex").Obj)
         Assert.Equal("Calibri Light", e.Run("wb.Theme.ThemeFontScheme.MajorFont.Item(1).Name").Obj)
     End Sub
 
     <Fact>
     Public Sub J19_DocumentPropertiesMetadataInspectorsWorkflow()
-        Dim e = Start()
+        Dim e = TestEngine.StartExcel()
         e.Run("wb.BuiltinDocumentProperties.Item(""Title"").Value = ""Budget""")
         Assert.Equal("Budget", e.Run("wb.BuiltinDocumentProperties.Item(""Title"").Value").Obj)
         Assert.Equal(0, e.Run("wb.ContentTypeProperties.Count").Obj)
@@ -100,7 +93,7 @@ Public Class OfficeJobsTests
 
     <Fact>
     Public Sub J20_SignaturesAndPermission()
-        Dim e = Start()
+        Dim e = TestEngine.StartExcel()
         Assert.Equal(0, e.Run("wb.Signatures.Count").Obj)
         e.Run("sig = wb.Signatures.AddSignatureLine")
         e.Run("sig.Setup.SuggestedSigner = ""Ann Lee""")
@@ -114,7 +107,7 @@ Public Class OfficeJobsTests
 
     <Fact>
     Public Sub J21_NoSharedWorkspaceAndNothingToSync()
-        Dim e = Start()
+        Dim e = TestEngine.StartExcel()
         Assert.Equal(False, e.Run("wb.SharedWorkspace.Connected").Obj)
         Assert.Equal(0, e.Run("wb.SharedWorkspace.Members.Count").Obj)
         Assert.Equal(0, e.Run("wb.Sync.Status").Obj)
@@ -123,7 +116,7 @@ Public Class OfficeJobsTests
 
     <Fact>
     Public Sub J22_MailEnvelopeOfASheet()
-        Dim e = Start()
+        Dim e = TestEngine.StartExcel()
         e.Run("ws = app.Range(""A1"").Worksheet")
         e.Run("ws.MailEnvelope.Introduction = ""Please review""")
         Assert.Equal("Please review", e.Run("ws.MailEnvelope.Introduction").Obj)
@@ -132,7 +125,7 @@ Public Class OfficeJobsTests
 
     <Fact>
     Public Sub J23_LanguageSettingsAndWebPageFonts()
-        Dim e = Start()
+        Dim e = TestEngine.StartExcel()
         Assert.Equal(1033, e.Run("app.LanguageSettings.LanguageID(2)").Obj)
         Assert.Equal(12, e.Run("app.DefaultWebOptions.Fonts.Count").Obj)
         Assert.Equal("Times New Roman", e.Run("app.DefaultWebOptions.Fonts.Item(1).ProportionalFont").Obj)

@@ -12,4 +12,12 @@ Public Module TestEngine
                                 Path.Combine(folder, "cyrevanscriptexcelresolvers.dll"))
     End Function
 
+    ''' <summary>A session where `app` is a started Excel and `wb` a new workbook in it.</summary>
+    Public Function StartExcel() As ScriptEngine
+        Dim e = Create()
+        e.Run("app = Excel.AppStart")
+        e.Run("wb = app.Workbooks.Add")
+        Return e
+    End Function
+
 End Module
