@@ -257,7 +257,7 @@ Namespace cyrevan.script.common
                param21, param22, param23, param24, param25, param26, param27, param28, param29, param30,
                param31 As Object
         ''' <summary>The number of arguments written.</summary>
-        Public ParamCount As Integer
+        Friend ParamCount As Integer
 
         Public ReadOnly Property Has0Params As Boolean
             Get
