@@ -17,6 +17,15 @@ Namespace Excel
             End Get
         End Property
 
+        ''' <summary>prefix and the count after one more item, or the next number that no item is named.</summary>
+        Protected Function NextName(prefix As String) As String
+            Dim n = Items.Count + 1
+            While Items.Exists(Function(x) _key(x) = prefix & n)
+                n += 1
+            End While
+            Return prefix & n
+        End Function
+
         Public Function Item(index As Object) As T
             If TypeOf index Is String AndAlso _key IsNot Nothing Then
                 For Each x In Items

@@ -18,11 +18,7 @@ Namespace Excel
 
         ''' <summary>A new sheet "SheetN" (N the count after it, or the next free number), made active.</summary>
         Public Function Add() As Worksheet
-            Dim n = Items.Count + 1
-            While Items.Exists(Function(s) s.Name = "Sheet" & n)
-                n += 1
-            End While
-            Active = New Worksheet(_workbook, "Sheet" & n)
+            Active = New Worksheet(_workbook, NextName("Sheet"))
             Items.Add(Active)
             Return Active
         End Function

@@ -20,11 +20,7 @@ Namespace Excel
 
         ''' <summary>A new workbook "BookN" (N the count after it, or the next free number) with one sheet, made active.</summary>
         Public Function Add() As Workbook
-            Dim n = Items.Count + 1
-            While Items.Exists(Function(w) w.Name = "Book" & n)
-                n += 1
-            End While
-            Dim book As New Workbook(_application, "Book" & n)
+            Dim book As New Workbook(_application, NextName("Book"))
             book.Worksheets.Add()
             Return Activate(book)
         End Function
