@@ -3,7 +3,7 @@ Imports cyrevan.script.common
 Imports Xunit
 
 ''' <summary>
-''' The Excel jobs of shared/jobs.md (J4 to J11, and J13's Excel lines), run line by line through
+''' Excel jobs (J4 to J11, J13's Excel lines): script lines as README.md types them, run via
 ''' the engine over both plug-ins and the Excel stand-in.
 ''' </summary>
 Public Class ExcelJobsTests

@@ -3,7 +3,7 @@ Imports cyrevan.script.common
 Imports Xunit
 
 ''' <summary>
-''' The Office jobs of shared/jobs.md (J12 to J23), run line by line through the engine over both
+''' Office jobs (J12 to J23): script lines as README.md types them, run via the engine over both
 ''' plug-ins and the Excel stand-in.
 ''' </summary>
 Public Class OfficeJobsTests

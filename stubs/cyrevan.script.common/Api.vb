@@ -1,5 +1,5 @@
 ' Stand-in for the script engine's API (namespace cyrevan.script.common), which is not in this
-' repository: the members the two plug-ins call, as shared/host-api.md lists them.
+' repository: only the members that the two plug-ins call.
 Imports System.Collections
 Imports System.Collections.Generic
 Imports System.Globalization

@@ -1,6 +1,6 @@
 ' Stand-in for the script engine, which is not in this repository: it composes the plug-ins'
 ' resolvers, result types and languages with MEF and evaluates one script line at a time, as
-' shared/host-api.md describes ("The engine: the host's part").
+' README.md describes (its "Stand-ins" section).
 Imports System.Collections.Generic
 Imports System.ComponentModel.Composition.Hosting
 Imports System.Linq
