@@ -105,6 +105,12 @@ Public Class AddResolver
         action_filedialogfilters_add.Add(par_position_1)
         _actions.Add(action_filedialogfilters_add)
 
+        ' One position, the file type Execute forwards for file types.
+        Dim action_filetypes_add As action_filetypes_add = New action_filetypes_add(Nothing)
+        Dim par_filetype As ElementResolverParameter = New ElementResolverParameter("FileType", ObjectType.Id, False)
+        action_filetypes_add.Add(par_filetype)
+        _actions.Add(action_filetypes_add)
+
         ' Four positions. Execute requires at least FileName.
         Dim action_newfile_add As action_newfile_add = New action_newfile_add(Nothing)
         Dim par_filename As ElementResolverParameter = New ElementResolverParameter("FileName", StringType.Id, False)
@@ -238,11 +244,11 @@ Public Class AddResolver
 
     ''' <summary>
     ''' Comma-separated ids of the wrapped values the actions hand back. BooleanType is here for
-    ''' the new-file action.
+    ''' the new-file action, EmptyType for the actions that hand back no new item.
     ''' </summary>
     Public Overrides ReadOnly Property ResultTypeIds As String
         Get
-            Return OfficeCommandBarControlType.Id & "," & OfficeCommandBarType.Id & "," & OfficeCustomXMLPartType.Id & "," & OfficeCustomXMLSchemaType.Id & "," & OfficeDocumentPropertyType.Id & "," & OfficeFileDialogFilterType.Id & "," & BooleanType.Id & "," & OfficeUserPermissionType.Id & "," & OfficeSharedWorkspaceFileType.Id & "," & OfficeSharedWorkspaceFolderType.Id & "," & OfficeSharedWorkspaceLinkType.Id & "," & OfficeSharedWorkspaceMemberType.Id & "," & OfficeSharedWorkspaceTaskType.Id & "," & OfficeTabStop2Type.Id
+            Return OfficeCommandBarControlType.Id & "," & OfficeCommandBarType.Id & "," & OfficeCustomXMLPartType.Id & "," & OfficeCustomXMLSchemaType.Id & "," & OfficeDocumentPropertyType.Id & "," & OfficeFileDialogFilterType.Id & "," & BooleanType.Id & "," & OfficeUserPermissionType.Id & "," & OfficeSharedWorkspaceFileType.Id & "," & OfficeSharedWorkspaceFolderType.Id & "," & OfficeSharedWorkspaceLinkType.Id & "," & OfficeSharedWorkspaceMemberType.Id & "," & OfficeSharedWorkspaceTaskType.Id & "," & OfficeTabStop2Type.Id & "," & EmptyType.Id
         End Get
     End Property
 
@@ -646,6 +652,38 @@ Public Class AddResolver
                 Dim param3 = ScriptUtils.ParseAccessorParam(accessor.param3)
                 Dim ret = obj.Add(param1, param2, param3)
                 accessor.result = OfficeFileDialogFilterType.Result(ret)
+                accessor.resolved = True
+            End If
+
+            Return accessor.result
+        End Function
+
+    End Class
+    ''' <summary>
+    ''' Add on a file types collection. It takes a single FileType argument.
+    ''' </summary>
+    Public Class action_filetypes_add
+        Inherits ElementResolverAction
+
+        Public Sub New(ByVal attributes As ResolverActionAttributes)
+            MyBase.New("filetypes", attributes, OfficeFileTypesType.Id, EmptyType.Id)
+        End Sub
+
+        Public Overrides Function CanHandle(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Boolean
+            If accessor.prev.result.TypeId = OfficeFileTypesType.Id Then
+                Return True
+            Else
+                Return False
+            End If
+        End Function
+        Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
+
+            ' Needs one argument. With any other count, nothing is called.
+            If accessor.Has1Params Then
+                Dim obj As Object = accessor.prev.result.Obj
+                Dim param1 = ScriptUtils.ParseAccessorParam(accessor.param1)
+                obj.Add(param1)
+                accessor.result = EmptyType.Result()
                 accessor.resolved = True
             End If
 
