@@ -12,7 +12,7 @@ Public Class msoCreateNewFileResolver
 
     Protected Overrides Sub InitializeMetadata()
 
-        Dim a1 As New action_noparam(ResolverActionAttributes.IsStatic And ResolverActionAttributes.IsPure)
+        Dim a1 As New action_noparam(ResolverActionAttributes.IsStatic Or ResolverActionAttributes.IsPure)
         _actions.Add(a1)
 
     End Sub
@@ -98,7 +98,7 @@ Public Class msoEditFileResolver
 
     Protected Overrides Sub InitializeMetadata()
 
-        Dim a1 As New action_noparam(ResolverActionAttributes.IsStatic And ResolverActionAttributes.IsPure)
+        Dim a1 As New action_noparam(ResolverActionAttributes.IsStatic Or ResolverActionAttributes.IsPure)
         _actions.Add(a1)
 
     End Sub
@@ -274,7 +274,7 @@ Public Class msoOpenFileResolver
 
     Protected Overrides Sub InitializeMetadata()
 
-        Dim a1 As New action_noparam(ResolverActionAttributes.IsStatic And ResolverActionAttributes.IsPure)
+        Dim a1 As New action_noparam(ResolverActionAttributes.IsStatic Or ResolverActionAttributes.IsPure)
         _actions.Add(a1)
 
     End Sub
