@@ -562,9 +562,9 @@ Public Class SignatureImageResolver
         End Function
         Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             If accessor.isSettingValue = True Then
-                ' AnyVal is converted with CStr before UndoubleQuotes, so SignatureImage is
-                ' always assigned a string here, whatever value the script supplied.
-                Dim newvalue = UndoubleQuotes(CStr(accessor.value.AnyVal))
+                ' AnyVal is passed through unconverted, so SignatureImage is assigned the
+                ' object the script supplied.
+                Dim newvalue = accessor.value.AnyVal
                 Dim lhsobj = accessor.prev.result.Obj
                 lhsobj.SignatureImage = newvalue
                 ' After a set, the result is the signature info object rather than the image
