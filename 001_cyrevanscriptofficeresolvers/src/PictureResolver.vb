@@ -112,9 +112,10 @@ Public Class PictureResolver
             ' On a command bar button, Picture is a property: assignment sets it, otherwise it is
             ' read.
             If accessor.isSettingValue Then
-                ' Any script value is converted with CStr and stripped of surrounding double
-                ' quotes before it is assigned.
-                Dim value As String = ScriptUtils.UndoubleQuotes(CStr(accessor.value.AnyVal))
+                ' A string value is stripped of surrounding double quotes before it is assigned;
+                ' any other value, such as a picture object, is assigned as it is.
+                Dim value As Object = accessor.value.AnyVal
+                If TypeOf value Is String Then value = ScriptUtils.UndoubleQuotes(CStr(value))
                 Dim sm As Object = accessor.prev.result.Obj
                 sm.Picture = value
 
