@@ -208,7 +208,7 @@ Public Class RemoveResolver
 
     Public Overrides ReadOnly Property ResultTypeIds As String
         Get
-            Return BooleanType.Id
+            Return BooleanType.Id + "," + EmptyType.Id
         End Get
     End Property
 
