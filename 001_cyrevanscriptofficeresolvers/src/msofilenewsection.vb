@@ -12,7 +12,7 @@ Public Class msoBottomSectionResolver
 
     Protected Overrides Sub InitializeMetadata()
 
-        Dim a1 As New action_noparam(ResolverActionAttributes.IsStatic And ResolverActionAttributes.IsPure)
+        Dim a1 As New action_noparam(ResolverActionAttributes.IsStatic Or ResolverActionAttributes.IsPure)
         _actions.Add(a1)
 
     End Sub
@@ -193,7 +193,7 @@ Public Class msoNewfromExistingFileResolver
 
     Protected Overrides Sub InitializeMetadata()
 
-        Dim a1 As New action_noparam(ResolverActionAttributes.IsStatic And ResolverActionAttributes.IsPure)
+        Dim a1 As New action_noparam(ResolverActionAttributes.IsStatic Or ResolverActionAttributes.IsPure)
         _actions.Add(a1)
 
     End Sub
@@ -276,7 +276,7 @@ Public Class msoNewfromTemplateResolver
 
     Protected Overrides Sub InitializeMetadata()
 
-        Dim a1 As New action_noparam(ResolverActionAttributes.IsStatic And ResolverActionAttributes.IsPure)
+        Dim a1 As New action_noparam(ResolverActionAttributes.IsStatic Or ResolverActionAttributes.IsPure)
         _actions.Add(a1)
 
     End Sub
@@ -359,7 +359,7 @@ Public Class msoNewResolver
 
     Protected Overrides Sub InitializeMetadata()
 
-        Dim a1 As New action_noparam(ResolverActionAttributes.IsStatic And ResolverActionAttributes.IsPure)
+        Dim a1 As New action_noparam(ResolverActionAttributes.IsStatic Or ResolverActionAttributes.IsPure)
         _actions.Add(a1)
 
     End Sub
@@ -442,7 +442,7 @@ Public Class msoOpenDocumentResolver
 
     Protected Overrides Sub InitializeMetadata()
 
-        Dim a1 As New action_noparam(ResolverActionAttributes.IsStatic And ResolverActionAttributes.IsPure)
+        Dim a1 As New action_noparam(ResolverActionAttributes.IsStatic Or ResolverActionAttributes.IsPure)
         _actions.Add(a1)
 
     End Sub
