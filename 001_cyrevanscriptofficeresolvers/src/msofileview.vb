@@ -13,7 +13,7 @@ Public Class msoFileDialogViewTilesResolver
 
     Protected Overrides Sub InitializeMetadata()
 
-        Dim a1 As New action_noparam(ResolverActionAttributes.IsStatic And ResolverActionAttributes.IsPure)
+        Dim a1 As New action_noparam(ResolverActionAttributes.IsStatic Or ResolverActionAttributes.IsPure)
         _actions.Add(a1)
 
     End Sub
@@ -102,7 +102,7 @@ Public Class msoFileDialogViewWebViewResolver
 
     Protected Overrides Sub InitializeMetadata()
 
-        Dim a1 As New action_noparam(ResolverActionAttributes.IsStatic And ResolverActionAttributes.IsPure)
+        Dim a1 As New action_noparam(ResolverActionAttributes.IsStatic Or ResolverActionAttributes.IsPure)
         _actions.Add(a1)
 
     End Sub
