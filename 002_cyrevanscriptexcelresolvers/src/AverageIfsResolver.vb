@@ -15,7 +15,7 @@ Partial Public Class AverageIfsResolver
         action_worksheetfunction_averageifs_1.Add(New ElementResolverParameter("Arg2", ExcelRangeType.Id, False))
         ' Arg3 through Arg29 are 27 object-typed slots for the criteria values, so no type
         ' check is made on them here.
-        action_worksheetfunction_averageifs_1.Add(New ElementResolverParameter(" Arg3", ObjectType.Id, False))
+        action_worksheetfunction_averageifs_1.Add(New ElementResolverParameter("Arg3", ObjectType.Id, False))
         action_worksheetfunction_averageifs_1.Add(New ElementResolverParameter("Arg4", ObjectType.Id, False))
         action_worksheetfunction_averageifs_1.Add(New ElementResolverParameter("Arg5", ObjectType.Id, False))
         action_worksheetfunction_averageifs_1.Add(New ElementResolverParameter("Arg6", ObjectType.Id, False))
