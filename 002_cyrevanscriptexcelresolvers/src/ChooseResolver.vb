@@ -22,7 +22,7 @@ Partial Public Class ChooseResolver
         ' Moving or removing a line changes every position after it.
         Dim action_worksheetfunction_choose_arg1 As New ElementResolverParameter("Arg1", ObjectType.Id, False)
         action_worksheetfunction_choose.Add(action_worksheetfunction_choose_arg1)
-        Dim action_worksheetfunction_choose_arg2 As New ElementResolverParameter(" Arg2", ObjectType.Id, False)
+        Dim action_worksheetfunction_choose_arg2 As New ElementResolverParameter("Arg2", ObjectType.Id, False)
         action_worksheetfunction_choose.Add(action_worksheetfunction_choose_arg2)
         Dim action_worksheetfunction_choose_arg3 As New ElementResolverParameter("Arg3", ObjectType.Id, False)
         action_worksheetfunction_choose.Add(action_worksheetfunction_choose_arg3)
