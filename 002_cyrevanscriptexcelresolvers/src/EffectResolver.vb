@@ -11,7 +11,7 @@ Public Class EffectResolver
         act = New action_worksheetfunction_effect(ResolverActionAttributes.None)
         param = New ElementResolverParameter("Arg1", ObjectType.Id, False)
         act.Add(param)
-        param = New ElementResolverParameter(" Arg2", ObjectType.Id, False)
+        param = New ElementResolverParameter("Arg2", ObjectType.Id, False)
         act.Add(param)
         Me._actions.Add(act)
     End Sub
