@@ -82,9 +82,9 @@ Public Class InsideWidthResolver
 
         Public Overrides Function Execute(resolver As common.IElementResolver, scope As common.Scope, context As common.ElementContext, accessor As common.ElementAccessor) As Object
             If accessor.isSettingValue Then
-                ' CStr formats the Double under the current culture; the late-bound set
-                ' receives that text, not the number.
-                Dim v = ScriptUtils.UndoubleQuotes(CStr(accessor.value.DoubleVal))
+                ' The Double is passed as a number so the late-bound set does not
+                ' depend on the current culture.
+                Dim v As Double = accessor.value.DoubleVal
                 Dim instance = accessor.prev.result.Obj
                 instance.InsideWidth = v
                 ' A set returns the plot area so later elements keep acting on it.
