@@ -258,7 +258,7 @@ Public Class PearsonResolver
         ' Parameters are registered in the same order as the Excel arguments, because Execute
         ' passes them by position.
         Dim param1 As New cyrevan.script.common.ElementResolverParameter("Arg1", ObjectType.Id, False) : action1.Add(param1)
-        Dim param2 As New cyrevan.script.common.ElementResolverParameter(" Arg2", ObjectType.Id, False) : action1.Add(param2)
+        Dim param2 As New cyrevan.script.common.ElementResolverParameter("Arg2", ObjectType.Id, False) : action1.Add(param2)
         _actions.Add(action1)
 
     End Sub
