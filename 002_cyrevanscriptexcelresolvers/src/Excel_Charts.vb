@@ -503,7 +503,7 @@ Public Class ChiTestResolver
         ' would not fit a range argument.
         Dim Arg1 = New ElementResolverParameter("Arg1", ObjectType.Id, False)
         action.Add(Arg1)
-        Dim Arg2 = New ElementResolverParameter(" Arg2", ObjectType.Id, False)
+        Dim Arg2 = New ElementResolverParameter("Arg2", ObjectType.Id, False)
         action.Add(Arg2)
         _actions.Add(action)
     End Sub
