@@ -42,6 +42,11 @@ Public Class ExcelJobsTests
         Assert.Equal("Data", e.Run("wb.Worksheets.Item(1).Name").Obj)
         e.Run("app.Calculation = -4135")
         Assert.Equal(-4135, e.Run("app.Calculation").Obj)
+        e.Run("f = app.FindFormat")
+        e.Run("app.FindFormat = app.ReplaceFormat")
+        e.Run("app.ReplaceFormat = f")
+        Assert.Same(e.Run("f").Obj, e.Run("app.ReplaceFormat").Obj)
+        Assert.NotSame(e.Run("f").Obj, e.Run("app.FindFormat").Obj)
     End Sub
 
     <Fact>

@@ -56,10 +56,9 @@ Public Class FindFormatResolver
             End If
         End Function
         Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
-            ' Assignment form: the script value has its surrounding double quotes stripped before
-            ' it is written to FindFormat.
+            ' Assignment form: the script value is written to FindFormat as it is.
             If accessor.isSettingValue Then
-                Dim val = ScriptUtils.UndoubleQuotes(CStr(accessor.value.AnyVal))
+                Dim val = accessor.value.AnyVal
                 Dim app = accessor.prev.result.Obj
                 app.FindFormat = val
                 ' After a set, the result stays the application rather than the new format, so

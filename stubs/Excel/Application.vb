@@ -26,6 +26,10 @@ Namespace Excel
         Public ReadOnly Property WorksheetFunction As New WorksheetFunction()
         Public ReadOnly Property Dialogs As New Dialogs()
 
+        ' The formats that Find and Replace search for and put in.
+        Public Property FindFormat As New CellFormat()
+        Public Property ReplaceFormat As New CellFormat()
+
         ''' <summary>The active workbook's active sheet (Nothing when no workbook is open).</summary>
         Public ReadOnly Property ActiveSheet As Worksheet
             Get
@@ -41,6 +45,10 @@ Namespace Excel
         ''' <summary>Cells hold values, not formulas, here: there is nothing to recalculate.</summary>
         Public Sub Calculate()
         End Sub
+    End Class
+
+    ''' <summary>A search or replace format; Find and Replace are not run here, so it has no members.</summary>
+    Public Class CellFormat
     End Class
 
 End Namespace
