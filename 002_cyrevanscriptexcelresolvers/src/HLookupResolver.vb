@@ -20,10 +20,10 @@ Imports cyrevan.script.common
             Dim __action_worksheetfunction_hlookup_param_Arg1 As New ElementResolverParameter("Arg1", ObjectType.Id, False)
             __action_worksheetfunction_hlookup.Add(__action_worksheetfunction_hlookup_param_Arg1)
 
-            Dim __action_worksheetfunction_hlookup_param_Arg2 As New ElementResolverParameter(" Arg2", ObjectType.Id, False)
+            Dim __action_worksheetfunction_hlookup_param_Arg2 As New ElementResolverParameter("Arg2", ObjectType.Id, False)
             __action_worksheetfunction_hlookup.Add(__action_worksheetfunction_hlookup_param_Arg2)
 
-            Dim __action_worksheetfunction_hlookup_param_Arg3 As New ElementResolverParameter(" Arg3", ObjectType.Id, False)
+            Dim __action_worksheetfunction_hlookup_param_Arg3 As New ElementResolverParameter("Arg3", ObjectType.Id, False)
             __action_worksheetfunction_hlookup.Add(__action_worksheetfunction_hlookup_param_Arg3)
 
             Dim __action_worksheetfunction_hlookup_param_Arg4 As New ElementResolverParameter("Arg4", ObjectType.Id, False)
