@@ -116,13 +116,13 @@ Public Class LightAngleResolver
             ' One action serves both assignment and reading, and isSettingValue selects
             ' between them.
             If accessor.isSettingValue Then
-                ' CStr formats using the current culture, so 45.5 becomes "45.5" or "45,5"
-                ' depending on the machine.
-                Dim value As String = ScriptUtils.UndoubleQuotes(CStr(accessor.value.DoubleVal))
+                ' The angle stays a Double, so no culture-dependent text formatting
+                ' is involved.
+                Dim value As Double = accessor.value.DoubleVal
                 Dim obj As Object = accessor.prev.result.Obj
 
-                ' A string is assigned through late binding. Conversion to the property's own
-                ' type happens at run time and throws for text it cannot convert.
+                ' A Double is assigned through late binding. Conversion to the property's own
+                ' numeric type happens at run time.
                 obj.LightAngle = value
 
                 ' After a set the result is the 3D format itself, not the angle, so a chain
