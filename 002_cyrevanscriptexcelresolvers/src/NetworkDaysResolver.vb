@@ -16,7 +16,7 @@ Public Class NetworkDaysResolver
         Dim worksheetfunction_networkdays = New action_worksheetfunction_networkdays(ResolverActionAttributes.None)
         Dim p_worksheetfunction_networkdays_Arg1 = New ElementResolverParameter("Arg1", ObjectType.Id, False)
         worksheetfunction_networkdays.Add(p_worksheetfunction_networkdays_Arg1)
-        Dim p_worksheetfunction_networkdays_Arg2 = New ElementResolverParameter(" Arg2", ObjectType.Id, False)
+        Dim p_worksheetfunction_networkdays_Arg2 = New ElementResolverParameter("Arg2", ObjectType.Id, False)
         worksheetfunction_networkdays.Add(p_worksheetfunction_networkdays_Arg2)
         Dim p_worksheetfunction_networkdays_Arg3 = New ElementResolverParameter("Arg3", ObjectType.Id, False)
         worksheetfunction_networkdays.Add(p_worksheetfunction_networkdays_Arg3)
