@@ -20,7 +20,7 @@ Partial Public Class NpvResolver : Inherits AbstractExcelResolver
             .Add(New ElementResolverParameter("Arg1", DoubleType.Id, False))
             ' The values are declared as ObjectType, so the value parameters take any script
             ' type rather than only numbers.
-            .Add(New ElementResolverParameter(" Arg2", ObjectType.Id, False))
+            .Add(New ElementResolverParameter("Arg2", ObjectType.Id, False))
             .Add(New ElementResolverParameter("Arg3", ObjectType.Id, False))
             .Add(New ElementResolverParameter("Arg4", ObjectType.Id, False))
             .Add(New ElementResolverParameter("Arg5", ObjectType.Id, False))
