@@ -19,7 +19,7 @@ Public Class ProbResolver
     Dim action1 As New action_worksheetfunction_prob(0)
     Dim o1 As New ElementResolverParameter("Arg1", ObjectType.Id, False)
     action1.Add(o1)
-    Dim o2 As New ElementResolverParameter(" Arg2", ObjectType.Id, False)
+    Dim o2 As New ElementResolverParameter("Arg2", ObjectType.Id, False)
     action1.Add(o2)
     Dim o3 As New ElementResolverParameter("Arg3", DoubleType.Id, False)
     action1.Add(o3)
