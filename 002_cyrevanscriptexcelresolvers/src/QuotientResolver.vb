@@ -19,7 +19,7 @@ Public Class QuotientResolver
         action_worksheetfunction_quotient.Add(param_action_worksheetfunction_quotient_1)
         ' Order matters: the first parameter is the numerator and the second is the
         ' denominator.
-        Dim param_action_worksheetfunction_quotient_2 As New ElementResolverParameter(" Arg2", ObjectType.Id, False)
+        Dim param_action_worksheetfunction_quotient_2 As New ElementResolverParameter("Arg2", ObjectType.Id, False)
         action_worksheetfunction_quotient.Add(param_action_worksheetfunction_quotient_2)
 
         _actions.Add(action_worksheetfunction_quotient)
