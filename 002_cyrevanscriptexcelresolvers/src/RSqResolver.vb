@@ -18,7 +18,7 @@ Public Class RSqResolver
         ' The parameters are added in the order RSq takes its arrays; Execute passes param1
         ' first and param2 second.
         _action_worksheetfunction_rsq.Add(_worksheetfunction_rsq_arg1)
-        Dim _worksheetfunction_rsq_arg2 As New ElementResolverParameter(" Arg2", ObjectType.Id, False)
+        Dim _worksheetfunction_rsq_arg2 As New ElementResolverParameter("Arg2", ObjectType.Id, False)
         _action_worksheetfunction_rsq.Add(_worksheetfunction_rsq_arg2)
         MyBase._actions.Add(_action_worksheetfunction_rsq)
     End Sub
