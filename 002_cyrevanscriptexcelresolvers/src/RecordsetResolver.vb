@@ -75,10 +75,9 @@ Public Class RecordsetResolver
         ''' </summary>
         Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             If accessor.isSettingValue Then
-                ' The script value is read through AnyVal, passed through
-                ' ScriptUtils.UndoubleQuotes, and assigned as a String whatever its script
-                ' type.
-                Dim val As String = ScriptUtils.UndoubleQuotes(accessor.value.AnyVal)
+                ' The script value is read through AnyVal and assigned as an object, so a
+                ' recordset is bound as it is.
+                Dim val As Object = accessor.value.AnyVal
                 Dim o = accessor.prev.result.Obj
                 o.Recordset = val
                 ' A set returns the pivot cache itself, so the chain continues on the subject
@@ -112,7 +111,7 @@ Public Class RecordsetResolver
         ''' </summary>
         Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             If accessor.isSettingValue Then
-                Dim val As String = ScriptUtils.UndoubleQuotes(accessor.value.AnyVal)
+                Dim val As Object = accessor.value.AnyVal
                 Dim o = accessor.prev.result.Obj
                 o.Recordset = val
                 accessor.result = accessor.prev.result
