@@ -26,7 +26,7 @@ Public Class ReplaceResolver
         Dim param1 As New ElementResolverParameter("What", ObjectType.Id, False)
         action_range_replace.Add(param1)
 
-        Dim param2 As New ElementResolverParameter(" Replacement", ObjectType.Id, False)
+        Dim param2 As New ElementResolverParameter("Replacement", ObjectType.Id, False)
         action_range_replace.Add(param2)
 
         Dim param3 As New ElementResolverParameter("LookAt", ObjectType.Id, False)
