@@ -51,7 +51,7 @@ Public Class SetParamResolver
         ' on as parsed.
         Dim p0 As ElementResolverParameter = New ElementResolverParameter("Type", ExcelXlParameterTypeType.Id, False)
         act0.Add(p0)
-        Dim p1 As ElementResolverParameter = New ElementResolverParameter(" Value", ObjectType.Id, False)
+        Dim p1 As ElementResolverParameter = New ElementResolverParameter("Value", ObjectType.Id, False)
         act0.Add(p1)
 		_actions.Add(act0)
 	End Sub
