@@ -20,7 +20,7 @@ Public Class StEyxResolver
         Dim param0 As IElementResolverParameter
         param0 = New ElementResolverParameter("Arg1", ObjectType.Id, False)
         action.Add(param0)
-        param0 = New ElementResolverParameter(" Arg2", ObjectType.Id, False)
+        param0 = New ElementResolverParameter("Arg2", ObjectType.Id, False)
         action.Add(param0)
         _actions.Add(action)
     End Sub
