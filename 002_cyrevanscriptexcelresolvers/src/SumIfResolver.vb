@@ -13,7 +13,7 @@ Public Class SumIfResolver
         ' the optional range summed.
         Dim parameterArg1 As New cyrevan.script.common.ElementResolverParameter("Arg1", ExcelRangeType.Id, False)
         actionWorksheetfunctionSumif.Add(parameterArg1)
-        Dim parameterArg2 As New cyrevan.script.common.ElementResolverParameter(" Arg2", cyrevan.script.common.ObjectType.Id, False)
+        Dim parameterArg2 As New cyrevan.script.common.ElementResolverParameter("Arg2", cyrevan.script.common.ObjectType.Id, False)
         actionWorksheetfunctionSumif.Add(parameterArg2)
         Dim parameterArg3 As New cyrevan.script.common.ElementResolverParameter("Arg3", cyrevan.script.common.ObjectType.Id, False)
         actionWorksheetfunctionSumif.Add(parameterArg3)
