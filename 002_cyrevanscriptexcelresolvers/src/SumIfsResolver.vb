@@ -23,7 +23,7 @@ Partial Public Class SumIfsResolver
         Dim p2_arg2 As New ElementResolverParameter("Arg2", ExcelRangeType.Id, False)
         a1.Add(p2_arg2)
         ' The name string is used as written; renaming any parameter changes how it is listed.
-        Dim p3_arg3 As New ElementResolverParameter(" Arg3", ObjectType.Id, False)
+        Dim p3_arg3 As New ElementResolverParameter("Arg3", ObjectType.Id, False)
         a1.Add(p3_arg3)
         Dim p4_arg4 As New ElementResolverParameter("Arg4", ObjectType.Id, False)
         a1.Add(p4_arg4)
