@@ -16,7 +16,7 @@ Public Class TTestResolver
         Dim a1 As New action_worksheetfunction_ttest(ResolverActionAttributes.None)
         Dim p_Arg1 As New ElementResolverParameter("Arg1", ObjectType.Id, False)
         a1.Add(p_Arg1)
-        Dim p_Arg2 As New ElementResolverParameter(" Arg2", ObjectType.Id, False)
+        Dim p_Arg2 As New ElementResolverParameter("Arg2", ObjectType.Id, False)
         a1.Add(p_Arg2)
         Dim p_Arg3 As New ElementResolverParameter("Arg3", DoubleType.Id, False)
         a1.Add(p_Arg3)
