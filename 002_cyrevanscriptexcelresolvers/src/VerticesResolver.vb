@@ -13,9 +13,9 @@ Public Class VerticesResolver
     ''' because each action's CanHandle accepts only one type id.
     ''' </summary>
     Protected Overrides Sub InitializeMetadata()
-        Dim acc = New action_shape_vertices(ResolverActionAttributes.getter Or ResolverActionAttributes.setter)
+        Dim acc = New action_shape_vertices(ResolverActionAttributes.getter)
         _actions.Add(acc)
-        Dim acc2 = New action_shaperange_vertices(ResolverActionAttributes.getter Or ResolverActionAttributes.setter)
+        Dim acc2 = New action_shaperange_vertices(ResolverActionAttributes.getter)
         _actions.Add(acc2)
     End Sub
 
