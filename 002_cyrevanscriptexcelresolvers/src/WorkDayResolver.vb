@@ -14,7 +14,7 @@ Public Class WorkDayResolver
         ' param2 and param3.
         Dim aw_arg1 As New ElementResolverParameter("Arg1", ObjectType.Id, False)
         wsf_worKday.Add(aw_arg1)
-        Dim aw_arg2 As New ElementResolverParameter(" Arg2", ObjectType.Id, False)
+        Dim aw_arg2 As New ElementResolverParameter("Arg2", ObjectType.Id, False)
         wsf_worKday.Add(aw_arg2)
         Dim aw_arg3 As New ElementResolverParameter("Arg3", ObjectType.Id, False)
         wsf_worKday.Add(aw_arg3)
