@@ -10,7 +10,7 @@ Public Class XirrResolver
 		' The declaration order matches the positional order passed to Xirr below, so
 		' reordering changes which argument Excel receives.
 		action.Add(New ElementResolverParameter("Arg1", ObjectType.Id, false))
-		action.Add(New ElementResolverParameter(" Arg2", ObjectType.Id, false))
+		action.Add(New ElementResolverParameter("Arg2", ObjectType.Id, false))
 		action.Add(New ElementResolverParameter("Arg3", ObjectType.Id, false))
 		_actions.Add(action)
 	End Sub
