@@ -232,6 +232,12 @@ Partial Public Class AddResolver
                 Dim r = instance.Add(param1, param2, param3, param4, param5)
                 accessor.result = ExcelSeriesType.Result(r)
                 accessor.resolved = True
+            ElseIf accessor.Has1Params Then
+                Dim instance = accessor.prev.result.Obj
+                Dim param1 = ScriptUtils.ParseAccessorParam(accessor.param1)
+                Dim r = instance.Add(param1)
+                accessor.result = ExcelSeriesType.Result(r)
+                accessor.resolved = True
             End If
 
             Return accessor.result
