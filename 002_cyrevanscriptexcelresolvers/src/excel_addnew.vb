@@ -391,7 +391,7 @@ Public Class EoMonthResolver
         ' becomes param2 in Execute.
         Dim p1 = New ElementResolverParameter("Arg1", ObjectType.Id, False)
         actions.Add(p1)
-        Dim p2 = New ElementResolverParameter(" Arg2", ObjectType.Id, False)
+        Dim p2 = New ElementResolverParameter("Arg2", ObjectType.Id, False)
         actions.Add(p2)
 
         _actions.Add(actions)
