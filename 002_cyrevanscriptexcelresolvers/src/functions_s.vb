@@ -125,7 +125,7 @@ Public Class SlopeResolver
 
         Dim o As New action_worksheetfunction_slope(0)
         o.Add(New ElementResolverParameter("Arg1", ObjectType.Id, False))
-        o.Add(New ElementResolverParameter(" Arg2", ObjectType.Id, False))
+        o.Add(New ElementResolverParameter("Arg2", ObjectType.Id, False))
         _actions.Add(o)
     End Sub
 
