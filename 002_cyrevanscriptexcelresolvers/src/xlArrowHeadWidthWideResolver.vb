@@ -9,8 +9,8 @@ Public Class xlArrowHeadWidthWideResolver
     Inherits AbstractExcelResolver
 
     Protected Overrides Sub InitializeMetadata()
-        ' Registered with Hide, while the XlArrowHeadWidth group resolver uses None.
-        Dim def As New action_noparam(ResolverActionAttributes.Hide)
+        ' Registered as a constant, while the XlArrowHeadWidth group resolver uses None.
+        Dim def As New action_noparam(ResolverActionAttributes.Constant)
         _actions.Add(def)
 
     End Sub
