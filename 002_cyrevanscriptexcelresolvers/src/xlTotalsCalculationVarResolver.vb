@@ -9,7 +9,7 @@ Public Class xlTotalsCalculationVarResolver
     Inherits AbstractExcelResolver
 
     Protected Overrides Sub InitializeMetadata()
-        _actions.Add(New action_noparam(ResolverActionAttributes.Convertaion))
+        _actions.Add(New action_noparam(ResolverActionAttributes.ByRef))
     End Sub
 
     Public Overrides ReadOnly Property Name() As String
