@@ -13,7 +13,7 @@ Public Class msoFillBackgroundResolver
 
     Protected Overrides Sub InitializeMetadata()
 
-        Dim a1 As New action_noparam(ResolverActionAttributes.IsStatic And ResolverActionAttributes.IsPure)
+        Dim a1 As New action_noparam(ResolverActionAttributes.IsStatic Or ResolverActionAttributes.IsPure)
         _actions.Add(a1)
 
     End Sub
@@ -103,7 +103,7 @@ Public Class msoFillGradientResolver
 
     Protected Overrides Sub InitializeMetadata()
 
-        Dim a1 As New action_noparam(ResolverActionAttributes.IsStatic And ResolverActionAttributes.IsPure)
+        Dim a1 As New action_noparam(ResolverActionAttributes.IsStatic Or ResolverActionAttributes.IsPure)
         _actions.Add(a1)
 
     End Sub
@@ -187,7 +187,7 @@ Public Class msoFillMixedResolver
 
     Protected Overrides Sub InitializeMetadata()
 
-        Dim a1 As New action_noparam(ResolverActionAttributes.IsStatic And ResolverActionAttributes.IsPure)
+        Dim a1 As New action_noparam(ResolverActionAttributes.IsStatic Or ResolverActionAttributes.IsPure)
         _actions.Add(a1)
 
     End Sub
@@ -270,7 +270,7 @@ Public Class msoFillPatternedResolver
 
     Protected Overrides Sub InitializeMetadata()
 
-        Dim a1 As New action_noparam(ResolverActionAttributes.IsStatic And ResolverActionAttributes.IsPure)
+        Dim a1 As New action_noparam(ResolverActionAttributes.IsStatic Or ResolverActionAttributes.IsPure)
         _actions.Add(a1)
 
     End Sub
