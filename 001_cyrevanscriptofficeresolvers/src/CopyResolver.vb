@@ -309,7 +309,7 @@ Public Class CopyResolver
 
     Public Overrides ReadOnly Property ResultTypeIds As String
         Get
-            Return OfficeCommandBarControlType.Id
+            Return OfficeCommandBarControlType.Id + "," + EmptyType.Id
         End Get
     End Property
 

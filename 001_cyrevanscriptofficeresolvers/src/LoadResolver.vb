@@ -47,7 +47,7 @@ Public Class LoadResolver
 
     Public Overrides ReadOnly Property ResultTypeIds() As String
         Get
-            Return BooleanType.Id
+            Return BooleanType.Id & "," & EmptyType.Id
         End Get
     End Property
 

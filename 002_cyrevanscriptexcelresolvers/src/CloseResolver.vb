@@ -179,7 +179,7 @@ Public Class CloseResolver
 
     Public Overrides ReadOnly Property ResultTypeIds As String
         Get
-            Return BooleanType.Id
+            Return BooleanType.Id & "," & EmptyType.Id
         End Get
     End Property
 

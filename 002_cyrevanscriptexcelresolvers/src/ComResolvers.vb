@@ -347,7 +347,7 @@ Public Class ZOrderResolver
 
     Public Overrides ReadOnly Property ResultTypeIds As String
         Get
-            Return IntegerType.Id
+            Return IntegerType.Id & "," & EmptyType.Id
         End Get
     End Property
 

@@ -50,7 +50,7 @@ Public Class PublishResolver
 
     Public Overrides ReadOnly Property ResultTypeIds As String
         Get
-            Return StringType.Id
+            Return StringType.Id & "," & EmptyType.Id
         End Get
     End Property
 

@@ -46,9 +46,7 @@ Imports cyrevan.script.common
 
        Public Overrides ReadOnly Property ResultTypeIds() As String
            Get
-               ' Only Range is listed, although the table action below declares an empty result
-               ' type.
-               Return ExcelRangeType.Id
+               Return ExcelRangeType.Id & "," & EmptyType.Id
            End Get
        End Property
 
