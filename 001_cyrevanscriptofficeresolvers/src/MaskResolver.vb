@@ -22,12 +22,12 @@ Public Class MaskResolver
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             ' One action serves both reading and setting; isSettingValue picks the path.
             If accessor.isSettingValue Then
-                ' The value is always turned into a String with CStr and passed through
-                ' UndoubleQuotes before assignment. As a result, the setter's type differs
-                ' from the getter's Object type.
-                Dim value As String = ScriptUtils.UndoubleQuotes(CStr(accessor.value.AnyVal))
+                ' A string value is stripped of surrounding double quotes before it is assigned;
+                ' any other value, such as a picture object, is assigned as it is.
+                Dim value As Object = accessor.value.AnyVal
+                If TypeOf value Is String Then value = ScriptUtils.UndoubleQuotes(CStr(value))
                 Dim parent As Object = accessor.prev.result.Obj
-                ' The late-bound set converts the string to the member's type at run time; a
+                ' The late-bound set converts the value to the member's type at run time; a
                 ' failure throws before resolved is set.
                 parent.Mask = value
                 ' Setting returns the button from the previous step, not the value, so the

@@ -58,9 +58,10 @@ Public Class ObjectResolver : Inherits AbstractOfficeResolver
 
         Public Overrides Function Execute(ByVal resolver As cyrevan.script.common.IElementResolver, ByVal scope As cyrevan.script.common.Scope, ByVal context As cyrevan.script.common.ElementContext, ByVal accessor As cyrevan.script.common.ElementAccessor) As Object
             If accessor.isSettingValue Then
-                ' Whatever its script type, the incoming value is converted to a String and
-                ' passed through ScriptUtils.UndoubleQuotes before use.
-                Dim val As String = ScriptUtils.UndoubleQuotes(CStr(accessor.value.AnyVal))
+                ' A string value is stripped of surrounding double quotes; any other value,
+                ' such as an object, is used as it is.
+                Dim val As Object = accessor.value.AnyVal
+                If TypeOf val Is String Then val = ScriptUtils.UndoubleQuotes(CStr(val))
                 Dim com_addin As Object = accessor.prev.result.Obj
                 ' This is late-bound through Object, so it needs Option Strict Off. The
                 ' property is looked up at run time, and any failure surfaces as a run-time

@@ -54,9 +54,8 @@ Public Class SchemaCollectionResolver
         End Function
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             If (accessor.isSettingValue) Then
-                ' On assignment the value has its double quotes stripped before it is stored on
-                ' the part.
-                Dim svalue = ScriptUtils.UndoubleQuotes(accessor.value.AnyVal)
+                ' On assignment the value, a schema collection, is stored on the part as it is.
+                Dim svalue = accessor.value.AnyVal
                 Dim subject = accessor.prev.result.Obj
                 subject.SchemaCollection = svalue
                 ' After an assignment the result stays the custom XML part itself, so a chain

@@ -139,9 +139,9 @@ Public Class BordersResolver
             ' After an assignment the result is the cell format itself, not its borders, so a
             ' script chain continues on the same subject.
             If accessor.isSettingValue Then
-                ' The value arrives from AnyVal through ScriptUtils.UndoubleQuotes as a
-                ' String. The late-bound Borders setter receives it as that String.
-                Dim value As String = ScriptUtils.UndoubleQuotes(accessor.value.AnyVal)
+                ' The value, a borders object, arrives from AnyVal and the late-bound Borders
+                ' setter receives it as it is.
+                Dim value As Object = accessor.value.AnyVal
                 Dim prev As Object = accessor.prev.result.Obj
                 prev.Borders = value
                 accessor.result = accessor.prev.result

@@ -199,10 +199,9 @@ Public Class FontResolver
         Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             'obj.Font
             If accessor.isSettingValue Then
-                ' The incoming value is taken from AnyVal, passed through
-                ' ScriptUtils.UndoubleQuotes and held as a String before it is assigned to
-                ' Font.
-                Dim prop As String = ScriptUtils.UndoubleQuotes(accessor.value.AnyVal)
+                ' The incoming value, a font object, is taken from AnyVal and assigned to Font
+                ' as it is.
+                Dim prop As Object = accessor.value.AnyVal
                 Dim prev = accessor.prev.result.Obj
                 prev.Font = prop
                 ' After an assignment the result stays the previous one, the cell format

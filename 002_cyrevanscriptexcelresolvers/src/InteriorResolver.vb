@@ -123,9 +123,8 @@ Public Class InteriorResolver
             ' Of all the actions in this resolver, only the cell-format action handles assignment.
             ' The other actions never check isSettingValue, so they always read.
             If accessor.isSettingValue Then
-                ' The script value is turned into a string and its surrounding double quotes are
-                ' removed before it is assigned to Interior.
-                Dim val As String = ScriptUtils.UndoubleQuotes(CStr(accessor.value.AnyVal))
+                ' The script value, an interior object, is assigned to Interior as it is.
+                Dim val As Object = accessor.value.AnyVal
                 Dim obj As Object = accessor.prev.result.Obj
                 ' This is a late-bound COM property set. If the cell format rejects the value, the
                 ' COM error surfaces here and resolved is not set.

@@ -140,9 +140,8 @@ Public Class LocationResolver
 
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As object
             If (accessor.isSettingValue) Then
-                ' The value comes from AnyVal and passes through UndoubleQuotes before it is
-                ' assigned.
-                Dim str As String = ScriptUtils.UndoubleQuotes(accessor.value.AnyVal)
+                ' The value, a range, comes from AnyVal and is assigned as it is.
+                Dim str As Object = accessor.value.AnyVal
                 Dim apply = accessor.prev.result.Obj
                 apply.Location = str
 
@@ -224,7 +223,7 @@ Public Class LocationResolver
 
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As object
             If (accessor.isSettingValue) Then
-                Dim str As String = ScriptUtils.UndoubleQuotes(accessor.value.AnyVal)
+                Dim str As Object = accessor.value.AnyVal
                 Dim apply = accessor.prev.result.Obj
                 apply.Location = str
 

@@ -62,9 +62,8 @@ Public Class ReplaceFormatResolver
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             With accessor
                 If .isSettingValue Then
-                    ' Any value type is accepted here. It is unquoted and handed to the late-bound
-                    ' property as a string.
-                    Dim value As String = ScriptUtils.UndoubleQuotes(.value.AnyVal)
+                    ' The value, a cell format, is handed to the late-bound property as it is.
+                    Dim value As Object = .value.AnyVal
                     Dim app As Object = .prev.result.Obj
                     app.ReplaceFormat = value
                     ' A set returns the application result, so a chained expression stays on the
