@@ -19,15 +19,15 @@ Public Class AmorLincResolver
 
         Dim p As New ElementResolverParameter("Arg1", ObjectType.Id, False)
         action.Add(p)
-        Dim p2 As New ElementResolverParameter(" Arg2", ObjectType.Id, False)
+        Dim p2 As New ElementResolverParameter("Arg2", ObjectType.Id, False)
         action.Add(p2)
-        Dim p3 As New ElementResolverParameter(" Arg3", ObjectType.Id, False)
+        Dim p3 As New ElementResolverParameter("Arg3", ObjectType.Id, False)
         action.Add(p3)
-        Dim p4 As New ElementResolverParameter(" Arg4", ObjectType.Id, False)
+        Dim p4 As New ElementResolverParameter("Arg4", ObjectType.Id, False)
         action.Add(p4)
-        Dim p5 As New ElementResolverParameter(" Arg5", ObjectType.Id, False)
+        Dim p5 As New ElementResolverParameter("Arg5", ObjectType.Id, False)
         action.Add(p5)
-        Dim p6 As New ElementResolverParameter(" Arg6", ObjectType.Id, False)
+        Dim p6 As New ElementResolverParameter("Arg6", ObjectType.Id, False)
         action.Add(p6)
         ' The seventh argument becomes the optional basis of the worksheet function; with six
         ' arguments Excel applies its default basis.

@@ -439,7 +439,7 @@ Public Class IfErrorResolver
         ' ExcelWorksheetFunctionType.IfError(Arg1 As Variant, Arg2 As Variant) As Variant
         Dim act = New action_worksheetfunction_iferror(Nothing)
         act.Add(New ElementResolverParameter("Arg1", ObjectType.Id, False))
-        act.Add(New ElementResolverParameter(" Arg2", ObjectType.Id, False))
+        act.Add(New ElementResolverParameter("Arg2", ObjectType.Id, False))
         _actions.Add(act)
     End Sub
 

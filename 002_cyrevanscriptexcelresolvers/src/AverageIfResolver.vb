@@ -52,7 +52,7 @@ Public Class AverageIfResolver
 
         Dim action1 As New action_worksheetfunction_averageif(0)
         action1.Add(New ElementResolverParameter("Arg1", ExcelRangeType.Id, False))
-        action1.Add(New ElementResolverParameter(" Arg2", ObjectType.Id, False))
+        action1.Add(New ElementResolverParameter("Arg2", ObjectType.Id, False))
         action1.Add(New ElementResolverParameter("Arg3", ObjectType.Id, False))
         _actions.Add(action1)
 

@@ -16,7 +16,7 @@ Public Class ComplexResolver
         Dim action_worksheetfunction = New action_worksheetfunction_complex(ResolverActionAttributes.None)
         Dim action_worksheetfunction_param1 = New ElementResolverParameter("Arg1", ObjectType.Id, False)
         action_worksheetfunction.Add(action_worksheetfunction_param1)
-        Dim action_worksheetfunction_param2 = New ElementResolverParameter(" Arg2", ObjectType.Id, False)
+        Dim action_worksheetfunction_param2 = New ElementResolverParameter("Arg2", ObjectType.Id, False)
         action_worksheetfunction.Add(action_worksheetfunction_param2)
         Dim action_worksheetfunction_param3 = New ElementResolverParameter("Arg3", ObjectType.Id, False)
         action_worksheetfunction.Add(action_worksheetfunction_param3)

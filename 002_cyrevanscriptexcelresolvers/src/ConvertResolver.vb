@@ -16,10 +16,10 @@ Imports cyrevan.script.common
         Dim action_worksheetfunction_convert As New action_worksheetfunction_convert(ResolverActionAttributes.None)
         Dim prm_worksheetfunction_convert_1 As New ElementResolverParameter("Arg1", ObjectType.Id)
         action_worksheetfunction_convert.Add(prm_worksheetfunction_convert_1)
-        Dim prm_worksheetfunction_convert_2 As New ElementResolverParameter(" Arg2", ObjectType.Id)
+        Dim prm_worksheetfunction_convert_2 As New ElementResolverParameter("Arg2", ObjectType.Id)
         action_worksheetfunction_convert.Add(prm_worksheetfunction_convert_2)
 
-        Dim prm_worksheetfunction_convert_3 As New ElementResolverParameter(" Arg3", ObjectType.Id)
+        Dim prm_worksheetfunction_convert_3 As New ElementResolverParameter("Arg3", ObjectType.Id)
         action_worksheetfunction_convert.Add(prm_worksheetfunction_convert_3)
 
         _actions.Add(action_worksheetfunction_convert)

@@ -16,7 +16,7 @@ Imports cyrevan.script.common
         action.Add(param)
 
         ' The criterion is declared with ObjectType rather than a narrower type.
-        param = New ElementResolverParameter(" Arg2", ObjectType.Id, False)
+        param = New ElementResolverParameter("Arg2", ObjectType.Id, False)
         action.Add(param)
 
         _actions.Add(action)

@@ -17,7 +17,7 @@ Partial Public Class CountIfsResolver
         Dim action = New action_worksheetfunction_countifs(ResolverActionAttributes.None)
         Dim p1 = New ElementResolverParameter("Arg1", ExcelRangeType.Id, False)
         action.Add(p1)
-        Dim p2 = New ElementResolverParameter(" Arg2", ObjectType.Id, False)
+        Dim p2 = New ElementResolverParameter("Arg2", ObjectType.Id, False)
         action.Add(p2)
         Dim p3 = New ElementResolverParameter("Arg3", ObjectType.Id, False)
         action.Add(p3)

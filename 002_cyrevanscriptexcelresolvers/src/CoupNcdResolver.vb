@@ -13,9 +13,9 @@ Public Class CoupNcdResolver
         ' reordering them changes which value lands in which argument.
         Dim p As New common.ElementResolverParameter("Arg1", common.ObjectType.Id, False)
         aeroute.Add(p)
-        Dim p7 As New common.ElementResolverParameter(" Arg2", common.ObjectType.Id, False)
+        Dim p7 As New common.ElementResolverParameter("Arg2", common.ObjectType.Id, False)
         aeroute.Add(p7)
-        Dim p8 As New common.ElementResolverParameter(" Arg3", common.ObjectType.Id, False)
+        Dim p8 As New common.ElementResolverParameter("Arg3", common.ObjectType.Id, False)
         aeroute.Add(p8)
         Dim p9 As New common.ElementResolverParameter("Arg4", common.ObjectType.Id, False)
         aeroute.Add(p9)

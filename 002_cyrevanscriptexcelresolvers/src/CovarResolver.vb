@@ -11,7 +11,7 @@ Public Class CovarResolver
         ' Two positional parameters, matching the two-argument call made in Execute.
         Dim p As New common.ElementResolverParameter("Arg1", common.ObjectType.Id, False)
         aeroute.Add(p)
-        Dim p7 As New common.ElementResolverParameter(" Arg2", common.ObjectType.Id, False)
+        Dim p7 As New common.ElementResolverParameter("Arg2", common.ObjectType.Id, False)
         aeroute.Add(p7)
         _actions.Add(aeroute)
     End Sub

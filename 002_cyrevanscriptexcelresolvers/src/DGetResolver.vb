@@ -17,9 +17,9 @@ Public Class DGetResolver
         Dim action_worksheetfunction_dget As New action_worksheetfunction_dget(0)
         Dim element_res_param As New ElementResolverParameter("Arg1", ExcelRangeType.Id, False)
         action_worksheetfunction_dget.Add(element_res_param)
-        element_res_param = New ElementResolverParameter(" Arg2", ObjectType.Id, False)
+        element_res_param = New ElementResolverParameter("Arg2", ObjectType.Id, False)
         action_worksheetfunction_dget.Add(element_res_param)
-        element_res_param = New ElementResolverParameter(" Arg3", ObjectType.Id, False)
+        element_res_param = New ElementResolverParameter("Arg3", ObjectType.Id, False)
         action_worksheetfunction_dget.Add(element_res_param)
         _actions.Add(action_worksheetfunction_dget)
 

@@ -60,9 +60,9 @@ Public Class DMinResolver
         action1.Add(param)
         ' The field may be a column label or a 1-based column index. For example, 3 picks the
         ' third column of the Arg1 range.
-        param = New ElementResolverParameter(" Arg2", ObjectType.Id, False)
+        param = New ElementResolverParameter("Arg2", ObjectType.Id, False)
         action1.Add(param)
-        param = New ElementResolverParameter(" Arg3", ObjectType.Id, False)
+        param = New ElementResolverParameter("Arg3", ObjectType.Id, False)
         action1.Add(param)
         Me._actions.Add(action1)
     End Sub

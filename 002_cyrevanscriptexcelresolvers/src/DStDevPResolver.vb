@@ -13,10 +13,10 @@ Public Class DStDevPResolver
 		Dim param1 As ElementResolverParameter = New ElementResolverParameter("Arg1", ExcelRangeType.Id, false)
 		act_dstdevp.Add(param1)
             
-		Dim param2 As ElementResolverParameter = New ElementResolverParameter(" Arg2", ObjectType.Id, false)
+		Dim param2 As ElementResolverParameter = New ElementResolverParameter("Arg2", ObjectType.Id, false)
 		act_dstdevp.Add(param2)
             
-		Dim param3 As ElementResolverParameter = New ElementResolverParameter(" Arg3", ObjectType.Id, false)
+		Dim param3 As ElementResolverParameter = New ElementResolverParameter("Arg3", ObjectType.Id, false)
 		act_dstdevp.Add(param3)
             
 		_actions.Add(act_dstdevp)

@@ -12,10 +12,10 @@ Public Class DStDevResolver
 		Dim param1 As ElementResolverParameter = New ElementResolverParameter("Arg1", ExcelRangeType.Id, false)
 		act_dstdev.Add(param1)
             
-		Dim param2 As ElementResolverParameter = New ElementResolverParameter(" Arg2", ObjectType.Id, false)
+		Dim param2 As ElementResolverParameter = New ElementResolverParameter("Arg2", ObjectType.Id, false)
 		act_dstdev.Add(param2)
             
-		Dim param3 As ElementResolverParameter = New ElementResolverParameter(" Arg3", ObjectType.Id, false)
+		Dim param3 As ElementResolverParameter = New ElementResolverParameter("Arg3", ObjectType.Id, false)
 		act_dstdev.Add(param3)
             
 		_actions.Add(act_dstdev)

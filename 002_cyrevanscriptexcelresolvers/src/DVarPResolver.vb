@@ -24,10 +24,10 @@ Public Class DVarPResolver
         Dim param_worksheetfunction_dvarp_arg1 As New ElementResolverParameter("Arg1", ExcelRangeType.Id, False)
         action_worksheetfunction_dvarp.Add(param_worksheetfunction_dvarp_arg1)
 
-        Dim param_worksheetfunction_dvarp_arg2 As New ElementResolverParameter(" Arg2", ObjectType.Id, False)
+        Dim param_worksheetfunction_dvarp_arg2 As New ElementResolverParameter("Arg2", ObjectType.Id, False)
         action_worksheetfunction_dvarp.Add(param_worksheetfunction_dvarp_arg2)
 
-        Dim param_worksheetfunction_dvarp_arg3 As New ElementResolverParameter(" Arg3", ObjectType.Id, False)
+        Dim param_worksheetfunction_dvarp_arg3 As New ElementResolverParameter("Arg3", ObjectType.Id, False)
         action_worksheetfunction_dvarp.Add(param_worksheetfunction_dvarp_arg3)
 
         _actions.Add(action_worksheetfunction_dvarp)

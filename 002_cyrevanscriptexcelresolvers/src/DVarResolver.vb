@@ -54,9 +54,9 @@ Public Class DVarResolver
         ' Reordering them would swap Database, Field and Criteria.
         prm = New ElementResolverParameter("Arg1", ExcelRangeType.Id, False)
         action.Add(prm)
-        prm = New ElementResolverParameter(" Arg2", cyrevan.script.common.ObjectType.Id, False)
+        prm = New ElementResolverParameter("Arg2", cyrevan.script.common.ObjectType.Id, False)
         action.Add(prm)
-        prm = New ElementResolverParameter(" Arg3", cyrevan.script.common.ObjectType.Id, False)
+        prm = New ElementResolverParameter("Arg3", cyrevan.script.common.ObjectType.Id, False)
         action.Add(prm)
         _actions.Add(action)
 

@@ -122,9 +122,9 @@ Public Class DDEPokeResolver
         ' as the data.
         Dim p_Channel As New ElementResolverParameter("Channel", IntegerType.Id, False)
         action.Add(p_Channel)
-        Dim p_Item As New ElementResolverParameter(" Item", ObjectType.Id, False)
+        Dim p_Item As New ElementResolverParameter("Item", ObjectType.Id, False)
         action.Add(p_Item)
-        Dim p_Data As New ElementResolverParameter(" Data", ObjectType.Id, False)
+        Dim p_Data As New ElementResolverParameter("Data", ObjectType.Id, False)
         action.Add(p_Data)
 
         _actions.Add(action)

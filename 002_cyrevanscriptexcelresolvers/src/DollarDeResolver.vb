@@ -60,7 +60,7 @@ Public Class DollarDeResolver
         action1.Add(param)
         ' Excel truncates Arg2 to an integer. A value below 1 makes DOLLARDE an error, which
         ' WorksheetFunction raises as an exception.
-        param = New ElementResolverParameter(" Arg2", ObjectType.Id, False)
+        param = New ElementResolverParameter("Arg2", ObjectType.Id, False)
         action1.Add(param)
         Me._actions.Add(action1)
     End Sub

@@ -17,7 +17,7 @@ Public Class DollarFrResolver
     Dim action_worksheetfunction_dollarfr = new action_worksheetfunction_dollarfr(0)  
     Dim p1 = New ElementResolverParameter("Arg1", ObjectType.Id, False)
     action_worksheetfunction_dollarfr.Add(p1)
-    Dim p2 = New ElementResolverParameter(" Arg2", ObjectType.Id, False)
+    Dim p2 = New ElementResolverParameter("Arg2", ObjectType.Id, False)
     action_worksheetfunction_dollarfr.Add(p2)
     _actions.Add(action_worksheetfunction_dollarfr)
   End Sub

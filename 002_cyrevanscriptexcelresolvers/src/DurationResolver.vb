@@ -24,16 +24,16 @@ Public Class DurationResolver
         Dim param_worksheetfunction_duration_arg1 As New ElementResolverParameter("Arg1", ObjectType.Id, False)
         action_worksheetfunction_duration.Add(param_worksheetfunction_duration_arg1)
 
-        Dim param_worksheetfunction_duration_arg2 As New ElementResolverParameter(" Arg2", ObjectType.Id, False)
+        Dim param_worksheetfunction_duration_arg2 As New ElementResolverParameter("Arg2", ObjectType.Id, False)
         action_worksheetfunction_duration.Add(param_worksheetfunction_duration_arg2)
 
-        Dim param_worksheetfunction_duration_arg3 As New ElementResolverParameter(" Arg3", ObjectType.Id, False)
+        Dim param_worksheetfunction_duration_arg3 As New ElementResolverParameter("Arg3", ObjectType.Id, False)
         action_worksheetfunction_duration.Add(param_worksheetfunction_duration_arg3)
 
-        Dim param_worksheetfunction_duration_arg4 As New ElementResolverParameter(" Arg4", ObjectType.Id, False)
+        Dim param_worksheetfunction_duration_arg4 As New ElementResolverParameter("Arg4", ObjectType.Id, False)
         action_worksheetfunction_duration.Add(param_worksheetfunction_duration_arg4)
 
-        Dim param_worksheetfunction_duration_arg5 As New ElementResolverParameter(" Arg5", ObjectType.Id, False)
+        Dim param_worksheetfunction_duration_arg5 As New ElementResolverParameter("Arg5", ObjectType.Id, False)
         action_worksheetfunction_duration.Add(param_worksheetfunction_duration_arg5)
 
         Dim param_worksheetfunction_duration_arg6 As New ElementResolverParameter("Arg6", ObjectType.Id, False)

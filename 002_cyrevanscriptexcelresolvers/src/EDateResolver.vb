@@ -49,7 +49,7 @@ Public Class EDateResolver
         ' Arg1 and Arg2 map, in this order, to param1 (StartDate) and param2 (Months).
         prm = New ElementResolverParameter("Arg1", cyrevan.script.common.ObjectType.Id, False)
         action.Add(prm)
-        prm = New ElementResolverParameter(" Arg2", cyrevan.script.common.ObjectType.Id, False)
+        prm = New ElementResolverParameter("Arg2", cyrevan.script.common.ObjectType.Id, False)
         action.Add(prm)
         _actions.Add(action)
 

@@ -27,7 +27,7 @@ Public Class InterceptResolver
         ' Parameters are added in call order; Execute passes param1 and param2 to the
         ' worksheet function in that same order.
         Action2.Add(New ElementResolverParameter("Arg1", ObjectType.Id, False))
-        Action2.Add(New ElementResolverParameter(" Arg2", ObjectType.Id, False))
+        Action2.Add(New ElementResolverParameter("Arg2", ObjectType.Id, False))
         Me._actions.Add(Action2)
     End Sub
     Public Overrides ReadOnly Property Name As String

@@ -23,7 +23,7 @@ Public Class BesselIResolver
 
         ' The second argument is the order n. It goes to Excel as parsed, with no conversion
         ' here.
-        Dim param1 = New ElementResolverParameter(" Arg2", ObjectType.Id, false)
+        Dim param1 = New ElementResolverParameter("Arg2", ObjectType.Id, false)
         action.Add(param1)
 
 
@@ -134,7 +134,7 @@ Public Class BesselJResolver
         Dim param0 = New ElementResolverParameter("Arg1", ObjectType.Id, false)
         action.Add(param0)
 
-        Dim param1 = New ElementResolverParameter(" Arg2", ObjectType.Id, false)
+        Dim param1 = New ElementResolverParameter("Arg2", ObjectType.Id, false)
         action.Add(param1)
 
 
@@ -238,7 +238,7 @@ Public Class BesselKResolver
         Dim param0 = New ElementResolverParameter("Arg1", ObjectType.Id, false)
         action.Add(param0)
 
-        Dim param1 = New ElementResolverParameter(" Arg2", ObjectType.Id, false)
+        Dim param1 = New ElementResolverParameter("Arg2", ObjectType.Id, false)
         action.Add(param1)
 
 
@@ -342,7 +342,7 @@ Public Class BesselYResolver
         Dim param0 = New ElementResolverParameter("Arg1", ObjectType.Id, false)
         action.Add(param0)
 
-        Dim param1 = New ElementResolverParameter(" Arg2", ObjectType.Id, false)
+        Dim param1 = New ElementResolverParameter("Arg2", ObjectType.Id, false)
         action.Add(param1)
 
 

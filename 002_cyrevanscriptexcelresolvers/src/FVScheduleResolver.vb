@@ -17,7 +17,7 @@ Public Class FVScheduleResolver
     Protected Overrides Sub InitializeMetadata()
         Dim action1 = New action_worksheetfunction_fvschedule(ResolverActionAttributes.None)
         action1.Add(New ElementResolverParameter("Arg1", ObjectType.Id, False))
-        action1.Add(New ElementResolverParameter(" Arg2", ObjectType.Id, False))
+        action1.Add(New ElementResolverParameter("Arg2", ObjectType.Id, False))
         Me._actions.Add(action1)
     End Sub
 

@@ -18,9 +18,9 @@ Public Class ForecastResolver
 		Dim action_worksheetfunction_forecast As New action_worksheetfunction_forecast(0)
 		Dim param1 As New ElementResolverParameter("Arg1", DoubleType.Id, False)
 		action_worksheetfunction_forecast.Add(param1)
-		Dim param2 As New ElementResolverParameter(" Arg2", ObjectType.Id, False)
+		Dim param2 As New ElementResolverParameter("Arg2", ObjectType.Id, False)
 		action_worksheetfunction_forecast.Add(param2)
-		Dim param3 As New ElementResolverParameter(" Arg3", ObjectType.Id, False)
+		Dim param3 As New ElementResolverParameter("Arg3", ObjectType.Id, False)
 		action_worksheetfunction_forecast.Add(param3)
 		_actions.Add(action_worksheetfunction_forecast)
 	End Sub

@@ -15,7 +15,7 @@ Public Class FrequencyResolver
         ' second from param2. The order of these Add calls must stay in step with Execute.
         Dim param1 = New ElementResolverParameter("Arg1", ObjectType.Id, False)
         action.Add(param1)
-        Dim param2 = New ElementResolverParameter(" Arg2", ObjectType.Id, False)
+        Dim param2 = New ElementResolverParameter("Arg2", ObjectType.Id, False)
         action.Add(param2)
         _actions.Add(action)
     End Sub

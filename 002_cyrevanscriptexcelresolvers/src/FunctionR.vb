@@ -214,7 +214,7 @@ Public Class CorrelResolver
         ' Both arguments are registered as ObjectType rather than DoubleType, so ranges or
         ' arrays can be passed through as they are.
         action_worksheetfunction_correl.Add(New ElementResolverParameter("Arg1", ObjectType.Id, False))
-        action_worksheetfunction_correl.Add(New ElementResolverParameter(" Arg2", ObjectType.Id, False))
+        action_worksheetfunction_correl.Add(New ElementResolverParameter("Arg2", ObjectType.Id, False))
         MyBase._actions.Add(action_worksheetfunction_correl)
     End Sub
 

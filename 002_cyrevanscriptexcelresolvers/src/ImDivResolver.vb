@@ -24,7 +24,7 @@ Public Class ImDivResolver
         Dim action_worksheetfunction_imdiv = New action_worksheetfunction_imdiv(0)
         Dim action_worksheetfunction_imdiv_param1 As New ElementResolverParameter("Arg1", ObjectType.Id)
         action_worksheetfunction_imdiv.Add(action_worksheetfunction_imdiv_param1)
-        Dim action_worksheetfunction_imdiv_param2 As New ElementResolverParameter(" Arg2", ObjectType.Id)
+        Dim action_worksheetfunction_imdiv_param2 As New ElementResolverParameter("Arg2", ObjectType.Id)
         action_worksheetfunction_imdiv.Add(action_worksheetfunction_imdiv_param2)
         _actions.Add(action_worksheetfunction_imdiv)
 

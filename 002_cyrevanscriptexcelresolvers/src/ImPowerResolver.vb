@@ -21,7 +21,7 @@ Public Class ImPowerResolver
         ' Object type lets a plain number or complex text pass through unchanged.
         Dim param1 As New ElementResolverParameter("Arg1", ObjectType.Id, False)
         action.Add(param1)
-        Dim param2 As New ElementResolverParameter(" Arg2", ObjectType.Id, False)
+        Dim param2 As New ElementResolverParameter("Arg2", ObjectType.Id, False)
         action.Add(param2)
         _actions.Add(action)
     End Sub

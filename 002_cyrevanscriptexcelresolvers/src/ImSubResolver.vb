@@ -14,7 +14,7 @@ Public Class ImSubResolver
         ' The first argument is the number subtracted from.
         m.Add(New ElementResolverParameter("Arg1", ObjectType.Id, False))
 
-        m.Add(New ElementResolverParameter(" Arg2", ObjectType.Id, False))
+        m.Add(New ElementResolverParameter("Arg2", ObjectType.Id, False))
 
         _actions.Add(m)
     End Sub

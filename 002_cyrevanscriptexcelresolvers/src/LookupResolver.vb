@@ -58,7 +58,7 @@ Public Class LookupResolver
         Dim f1 = New action_worksheetfunction_lookup(ResolverActionAttributes.None)
         Dim p1 = New ElementResolverParameter("Arg1", ObjectType.Id, False)
         f1.Add(p1)
-        Dim p2 = New ElementResolverParameter(" Arg2", ObjectType.Id, False)
+        Dim p2 = New ElementResolverParameter("Arg2", ObjectType.Id, False)
         f1.Add(p2)
         Dim p3 = New ElementResolverParameter("Arg3", ObjectType.Id, False)
         f1.Add(p3)

@@ -15,7 +15,7 @@ Public Class MMultResolver
         ' the product, because matrix multiplication is not commutative.
         Dim action_worksheetfunction_mmult_param1 As IElementResolverParameter = New ElementResolverParameter("Arg1", ObjectType.Id, False)
         action_worksheetfunction_mmult.Add(action_worksheetfunction_mmult_param1)
-        Dim action_worksheetfunction_mmult_param2 As IElementResolverParameter = New ElementResolverParameter(" Arg2", ObjectType.Id, False)
+        Dim action_worksheetfunction_mmult_param2 As IElementResolverParameter = New ElementResolverParameter("Arg2", ObjectType.Id, False)
         action_worksheetfunction_mmult.Add(action_worksheetfunction_mmult_param2)
         _actions.Add(action_worksheetfunction_mmult)
     End Sub

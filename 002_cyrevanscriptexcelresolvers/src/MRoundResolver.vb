@@ -67,7 +67,7 @@ Imports System.ComponentModel.Composition
         ' Parameters must be added in the same order that Execute reads param1 and param2.
         Dim pa1 As New ElementResolverParameter("Arg1", ObjectType.Id, False)
         a1.Add(pa1)
-        Dim pa2 As New ElementResolverParameter(" Arg2", ObjectType.Id, False)
+        Dim pa2 As New ElementResolverParameter("Arg2", ObjectType.Id, False)
         a1.Add(pa2)
         _actions.Add(a1)
     End Sub

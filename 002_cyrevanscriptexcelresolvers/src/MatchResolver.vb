@@ -17,7 +17,7 @@ Public Class MatchResolver
         Dim act2 = New action_worksheetfunction_match(ResolverActionAttributes.None)
         Dim param1 As IElementResolverParameter = New ElementResolverParameter("Arg1", ObjectType.Id, False)
         act2.Add(param1)
-        Dim param2 As IElementResolverParameter = New ElementResolverParameter(" Arg2", ObjectType.Id, False)
+        Dim param2 As IElementResolverParameter = New ElementResolverParameter("Arg2", ObjectType.Id, False)
         act2.Add(param2)
         Dim param3 As IElementResolverParameter = New ElementResolverParameter("Arg3", ObjectType.Id, False)
         act2.Add(param3)

@@ -11,7 +11,7 @@ Public Class NominalResolver
     ' Order follows the worksheet function's arguments. Execute reads param1 and then param2.
     Dim Arg1 As New ElementResolverParameter("Arg1", ObjectType.Id, False)
     action_worksheetfunction_nominal.Add(Arg1)
-    Dim Arg2 As New ElementResolverParameter(" Arg2", ObjectType.Id, False)
+    Dim Arg2 As New ElementResolverParameter("Arg2", ObjectType.Id, False)
     action_worksheetfunction_nominal.Add(Arg2)
     _actions.Add(action_worksheetfunction_nominal)
   End Sub

@@ -19,22 +19,22 @@ Public Class OddLPriceResolver
         Arg1 = New ElementResolverParameter("Arg1", ObjectType.Id, False)
         action_worksheetfunction_oddlprice.Add(Arg1)
         Dim Arg2 As ElementResolverParameter
-        Arg2 = New ElementResolverParameter(" Arg2", ObjectType.Id, False)
+        Arg2 = New ElementResolverParameter("Arg2", ObjectType.Id, False)
         action_worksheetfunction_oddlprice.Add(Arg2)
         Dim Arg3 As ElementResolverParameter
-        Arg3 = New ElementResolverParameter(" Arg3", ObjectType.Id, False)
+        Arg3 = New ElementResolverParameter("Arg3", ObjectType.Id, False)
         action_worksheetfunction_oddlprice.Add(Arg3)
         Dim Arg4 As ElementResolverParameter
-        Arg4 = New ElementResolverParameter(" Arg4", ObjectType.Id, False)
+        Arg4 = New ElementResolverParameter("Arg4", ObjectType.Id, False)
         action_worksheetfunction_oddlprice.Add(Arg4)
         Dim Arg5 As ElementResolverParameter
-        Arg5 = New ElementResolverParameter(" Arg5", ObjectType.Id, False)
+        Arg5 = New ElementResolverParameter("Arg5", ObjectType.Id, False)
         action_worksheetfunction_oddlprice.Add(Arg5)
         Dim Arg6 As ElementResolverParameter
-        Arg6 = New ElementResolverParameter(" Arg6", ObjectType.Id, False)
+        Arg6 = New ElementResolverParameter("Arg6", ObjectType.Id, False)
         action_worksheetfunction_oddlprice.Add(Arg6)
         Dim Arg7 As ElementResolverParameter
-        Arg7 = New ElementResolverParameter(" Arg7", ObjectType.Id, False)
+        Arg7 = New ElementResolverParameter("Arg7", ObjectType.Id, False)
         action_worksheetfunction_oddlprice.Add(Arg7)
         Dim Arg8 As ElementResolverParameter
         Arg8 = New ElementResolverParameter("Arg8", ObjectType.Id, False)

@@ -118,12 +118,12 @@ Public Class OddLYieldResolver
         ' Registration order must match param1 through param8 in Execute, because values are
         ' passed by position.
         oddlyieldAction.Add(New ElementResolverParameter("Arg1", ObjectType.Id, False))
-        oddlyieldAction.Add(New ElementResolverParameter(" Arg2", ObjectType.Id, False))
-        oddlyieldAction.Add(New ElementResolverParameter(" Arg3", ObjectType.Id, False))
-        oddlyieldAction.Add(New ElementResolverParameter(" Arg4", ObjectType.Id, False))
-        oddlyieldAction.Add(New ElementResolverParameter(" Arg5", ObjectType.Id, False))
-        oddlyieldAction.Add(New ElementResolverParameter(" Arg6", ObjectType.Id, False))
-        oddlyieldAction.Add(New ElementResolverParameter(" Arg7", ObjectType.Id, False))
+        oddlyieldAction.Add(New ElementResolverParameter("Arg2", ObjectType.Id, False))
+        oddlyieldAction.Add(New ElementResolverParameter("Arg3", ObjectType.Id, False))
+        oddlyieldAction.Add(New ElementResolverParameter("Arg4", ObjectType.Id, False))
+        oddlyieldAction.Add(New ElementResolverParameter("Arg5", ObjectType.Id, False))
+        oddlyieldAction.Add(New ElementResolverParameter("Arg6", ObjectType.Id, False))
+        oddlyieldAction.Add(New ElementResolverParameter("Arg7", ObjectType.Id, False))
         oddlyieldAction.Add(New ElementResolverParameter("Arg8", ObjectType.Id, False))
         _actions.Add(oddlyieldAction)
 

@@ -52,9 +52,9 @@ Imports cyrevan.script.common
         Dim action_worksheetfunction_pricedisc As New action_worksheetfunction_pricedisc(ResolverActionAttributes.none)
 
         Dim p0 As New ElementResolverParameter("Arg1", ObjectType.Id, False) : action_worksheetfunction_pricedisc.Add(p0)
-        Dim p1 As New ElementResolverParameter(" Arg2", ObjectType.Id, False) : action_worksheetfunction_pricedisc.Add(p1)
-        Dim p2 As New ElementResolverParameter(" Arg3", ObjectType.Id, False) : action_worksheetfunction_pricedisc.Add(p2)
-        Dim p3 As New ElementResolverParameter(" Arg4", ObjectType.Id, False) : action_worksheetfunction_pricedisc.Add(p3)
+        Dim p1 As New ElementResolverParameter("Arg2", ObjectType.Id, False) : action_worksheetfunction_pricedisc.Add(p1)
+        Dim p2 As New ElementResolverParameter("Arg3", ObjectType.Id, False) : action_worksheetfunction_pricedisc.Add(p2)
+        Dim p3 As New ElementResolverParameter("Arg4", ObjectType.Id, False) : action_worksheetfunction_pricedisc.Add(p3)
         Dim p4 As New ElementResolverParameter("Arg5", ObjectType.Id, False) : action_worksheetfunction_pricedisc.Add(p4)
         _actions.Add(action_worksheetfunction_pricedisc)
     End Sub

@@ -52,10 +52,10 @@ Imports cyrevan.script.common
         Dim action_worksheetfunction_pricemat As New action_worksheetfunction_pricemat(ResolverActionAttributes.none)
 
         Dim p0 As New ElementResolverParameter("Arg1", ObjectType.Id, False) : action_worksheetfunction_pricemat.Add(p0)
-        Dim p1 As New ElementResolverParameter(" Arg2", ObjectType.Id, False) : action_worksheetfunction_pricemat.Add(p1)
-        Dim p2 As New ElementResolverParameter(" Arg3", ObjectType.Id, False) : action_worksheetfunction_pricemat.Add(p2)
-        Dim p3 As New ElementResolverParameter(" Arg4", ObjectType.Id, False) : action_worksheetfunction_pricemat.Add(p3)
-        Dim p4 As New ElementResolverParameter(" Arg5", ObjectType.Id, False) : action_worksheetfunction_pricemat.Add(p4)
+        Dim p1 As New ElementResolverParameter("Arg2", ObjectType.Id, False) : action_worksheetfunction_pricemat.Add(p1)
+        Dim p2 As New ElementResolverParameter("Arg3", ObjectType.Id, False) : action_worksheetfunction_pricemat.Add(p2)
+        Dim p3 As New ElementResolverParameter("Arg4", ObjectType.Id, False) : action_worksheetfunction_pricemat.Add(p3)
+        Dim p4 As New ElementResolverParameter("Arg5", ObjectType.Id, False) : action_worksheetfunction_pricemat.Add(p4)
         Dim p5 As New ElementResolverParameter("Arg6", ObjectType.Id, False) : action_worksheetfunction_pricemat.Add(p5)
         _actions.Add(action_worksheetfunction_pricemat)
     End Sub

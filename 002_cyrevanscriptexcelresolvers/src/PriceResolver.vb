@@ -19,19 +19,19 @@ Public Class PriceResolver
         Dim param0 As New ElementResolverParameter("Arg1", ObjectType.Id, false)
         action.Add(param0)
 
-        Dim param1 As New ElementResolverParameter(" Arg2", ObjectType.Id, false)
+        Dim param1 As New ElementResolverParameter("Arg2", ObjectType.Id, false)
         action.Add(param1)
 
-        Dim param2 As New ElementResolverParameter(" Arg3", ObjectType.Id, false)
+        Dim param2 As New ElementResolverParameter("Arg3", ObjectType.Id, false)
         action.Add(param2)
 
-        Dim param3 As New ElementResolverParameter(" Arg4", ObjectType.Id, false)
+        Dim param3 As New ElementResolverParameter("Arg4", ObjectType.Id, false)
         action.Add(param3)
 
-        Dim param4 As New ElementResolverParameter(" Arg5", ObjectType.Id, false)
+        Dim param4 As New ElementResolverParameter("Arg5", ObjectType.Id, false)
         action.Add(param4)
 
-        Dim param5 As New ElementResolverParameter(" Arg6", ObjectType.Id, false)
+        Dim param5 As New ElementResolverParameter("Arg6", ObjectType.Id, false)
         action.Add(param5)
 
         ' The seventh parameter is declared like the others. Execute passes it to Price only

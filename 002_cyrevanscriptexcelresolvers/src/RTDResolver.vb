@@ -67,9 +67,9 @@ Partial Public Class RTDResolver
         'Add parameters here
         Dim t1 As New ElementResolverParameter("progID", ObjectType.Id, False)
         actionR.Add(t1)
-        Dim t2 As New ElementResolverParameter(" server", ObjectType.Id, False)
+        Dim t2 As New ElementResolverParameter("server", ObjectType.Id, False)
         actionR.Add(t2)
-        Dim t3 As New ElementResolverParameter(" topic1", ObjectType.Id, False)
+        Dim t3 As New ElementResolverParameter("topic1", ObjectType.Id, False)
         actionR.Add(t3)
         Dim t4 As New ElementResolverParameter("topic2", ObjectType.Id, False)
         actionR.Add(t4)

@@ -17,7 +17,7 @@ Public Class RandBetweenResolver
         Dim param_action_worksheetfunction_randbetween_1 As New ElementResolverParameter("Arg1", ObjectType.Id, False)
         action_worksheetfunction_randbetween.Add(param_action_worksheetfunction_randbetween_1)
         ' ObjectType lets either bound be a number or a cell reference.
-        Dim param_action_worksheetfunction_randbetween_2 As New ElementResolverParameter(" Arg2", ObjectType.Id, False)
+        Dim param_action_worksheetfunction_randbetween_2 As New ElementResolverParameter("Arg2", ObjectType.Id, False)
         action_worksheetfunction_randbetween.Add(param_action_worksheetfunction_randbetween_2)
 
         _actions.Add(action_worksheetfunction_randbetween)

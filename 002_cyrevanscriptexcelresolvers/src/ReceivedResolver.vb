@@ -16,9 +16,9 @@ Public Class ReceivedResolver
 		' Five optional Object parameters are declared, but Execute only acts on calls with
 		' exactly four or five arguments.
 		wsf_received.Add(New common.ElementResolverParameter("Arg1", common.ObjectType.Id, False))
-		wsf_received.Add(New common.ElementResolverParameter(" Arg2", common.ObjectType.Id, False))
-		wsf_received.Add(New common.ElementResolverParameter(" Arg3", common.ObjectType.Id, False))
-		wsf_received.Add(New common.ElementResolverParameter(" Arg4", common.ObjectType.Id, False))
+		wsf_received.Add(New common.ElementResolverParameter("Arg2", common.ObjectType.Id, False))
+		wsf_received.Add(New common.ElementResolverParameter("Arg3", common.ObjectType.Id, False))
+		wsf_received.Add(New common.ElementResolverParameter("Arg4", common.ObjectType.Id, False))
 		wsf_received.Add(New common.ElementResolverParameter("Arg5", common.ObjectType.Id, False))
 		_actions.Add(wsf_received)
 	End Sub

@@ -384,9 +384,9 @@ Public Class DAverageResolver
         ' so a field may be given as a name or as a number.
         Dim arg1 As New ElementResolverParameter("Arg1", ExcelRangeType.Id, False)
         o.Add(arg1)
-        Dim arg2 As New ElementResolverParameter(" Arg2", ObjectType.Id, False)
+        Dim arg2 As New ElementResolverParameter("Arg2", ObjectType.Id, False)
         o.Add(arg2)
-        Dim arg3 As New ElementResolverParameter(" Arg3", ObjectType.Id, False)
+        Dim arg3 As New ElementResolverParameter("Arg3", ObjectType.Id, False)
         o.Add(arg3)
 
         _actions.Add(o)
@@ -491,7 +491,7 @@ Public Class Days360Resolver
 		' worksheetfunction.Days360 (StartDate EndDate Method)
 		Dim arg1 As New ElementResolverParameter("Arg1", ObjectType.Id, False)
 		o.Add(arg1)
-		Dim arg2 As New ElementResolverParameter(" Arg2", ObjectType.Id, False)
+		Dim arg2 As New ElementResolverParameter("Arg2", ObjectType.Id, False)
 		o.Add(arg2)
 
 		Dim arg3 As New ElementResolverParameter("Arg3", ObjectType.Id, False)

@@ -15,13 +15,13 @@ Public Class SeriesSumResolver : Inherits AbstractExcelResolver
         Dim param1 = New ElementResolverParameter("Arg1", ObjectType.Id, False)
         action1.Add(param1)
 
-        Dim param2 = New ElementResolverParameter(" Arg2", ObjectType.Id, False)
+        Dim param2 = New ElementResolverParameter("Arg2", ObjectType.Id, False)
         action1.Add(param2)
 
-        Dim param3 = New ElementResolverParameter(" Arg3", ObjectType.Id, False)
+        Dim param3 = New ElementResolverParameter("Arg3", ObjectType.Id, False)
         action1.Add(param3)
 
-        Dim param4 = New ElementResolverParameter(" Arg4", ObjectType.Id, False)
+        Dim param4 = New ElementResolverParameter("Arg4", ObjectType.Id, False)
         action1.Add(param4)
 
         _actions.Add(action1)

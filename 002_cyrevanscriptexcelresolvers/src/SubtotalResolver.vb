@@ -23,7 +23,7 @@ Partial Public Class SubtotalResolver
         ar.Add(apGroupBy)
         Dim apTotalType As New ElementResolverParameter("Function", ExcelXlConsolidationFunctionType.Id, False)
         ar.Add(apTotalType)
-        Dim apTotalList As New ElementResolverParameter(" TotalList", ObjectType.Id, False)
+        Dim apTotalList As New ElementResolverParameter("TotalList", ObjectType.Id, False)
         ar.Add(apTotalList)
         Dim apReplace As New ElementResolverParameter("Replace", ObjectType.Id, False)
         ar.Add(apReplace)

@@ -16,7 +16,7 @@ Public Class SumX2MY2Resolver
         Dim action_worksheetfunction_sumx2my2 As New action_worksheetfunction_sumx2my2(0)
         Dim param1_worksheetfunction_sumx2my2 = New ElementResolverParameter("Arg1", cyrevan.script.common.ObjectType.Id, False)
         action_worksheetfunction_sumx2my2.Add(param1_worksheetfunction_sumx2my2)
-        Dim param2_worksheetfunction_sumx2my2 = New ElementResolverParameter(" Arg2", cyrevan.script.common.ObjectType.Id, False)
+        Dim param2_worksheetfunction_sumx2my2 = New ElementResolverParameter("Arg2", cyrevan.script.common.ObjectType.Id, False)
         action_worksheetfunction_sumx2my2.Add(param2_worksheetfunction_sumx2my2)
         _actions.Add(action_worksheetfunction_sumx2my2)
 #End Region

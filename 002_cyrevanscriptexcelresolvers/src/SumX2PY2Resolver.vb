@@ -16,7 +16,7 @@ Public Class SumX2PY2Resolver
         Dim action_worksheetfunction_sumx2py2 As New action_worksheetfunction_sumx2py2(0)
         Dim param1_worksheetfunction_sumx2py2 = New ElementResolverParameter("Arg1", cyrevan.script.common.ObjectType.Id, False)
         action_worksheetfunction_sumx2py2.Add(param1_worksheetfunction_sumx2py2)
-        Dim param2_worksheetfunction_sumx2py2 = New ElementResolverParameter(" Arg2", cyrevan.script.common.ObjectType.Id, False)
+        Dim param2_worksheetfunction_sumx2py2 = New ElementResolverParameter("Arg2", cyrevan.script.common.ObjectType.Id, False)
         action_worksheetfunction_sumx2py2.Add(param2_worksheetfunction_sumx2py2)
         _actions.Add(action_worksheetfunction_sumx2py2)
 #End Region

@@ -19,7 +19,7 @@ Public Class TBillEqResolver
         resolveraction_worksheetfunction_tbilleq = New action_worksheetfunction_tbilleq(0)
         Dim resolverarg1 = New ElementResolverParameter("Arg1", ObjectType.Id, False)
         resolveraction_worksheetfunction_tbilleq.Add(resolverarg1)
-        Dim resolverarg2 = New ElementResolverParameter(" Arg2", ObjectType.Id, False)
+        Dim resolverarg2 = New ElementResolverParameter("Arg2", ObjectType.Id, False)
         resolveraction_worksheetfunction_tbilleq.Add(resolverarg2)
         Dim resolverarg3 = New ElementResolverParameter("Arg3", ObjectType.Id, False)
         resolveraction_worksheetfunction_tbilleq.Add(resolverarg3)

@@ -16,7 +16,7 @@ Public Class XnpvResolver
         ' ParseAccessorParam with no further conversion.
         Dim p1 = New ElementResolverParameter("Arg1", ObjectType.Id, False)
         action.Add(p1)
-        Dim p2 = New ElementResolverParameter(" Arg2", ObjectType.Id, False)
+        Dim p2 = New ElementResolverParameter("Arg2", ObjectType.Id, False)
         action.Add(p2)
 
         _actions.Add(action)

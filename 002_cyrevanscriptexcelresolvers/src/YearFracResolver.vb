@@ -14,7 +14,7 @@ Public Class YearFracResolver
         ' param2 and param3.
         Dim aParameter0 = New ElementResolverParameter("Arg1", ObjectType.Id, False)
         action0.Add(aParameter0)
-        Dim aParameter1 = New ElementResolverParameter(" Arg2", ObjectType.Id, False)
+        Dim aParameter1 = New ElementResolverParameter("Arg2", ObjectType.Id, False)
         action0.Add(aParameter1)
         Dim aParameter2 = New ElementResolverParameter("Arg3", ObjectType.Id, False)
         action0.Add(aParameter2)

@@ -20,10 +20,10 @@ Imports System.ComponentModel.Composition
         Dim param As New cyrevan.script.common.ElementResolverParameter("Arg1", ExcelRangeType.Id, False)
         action.Add(param)
 
-        param = New cyrevan.script.common.ElementResolverParameter(" Arg2", ObjectType.Id, False)
+        param = New cyrevan.script.common.ElementResolverParameter("Arg2", ObjectType.Id, False)
         action.Add(param)
 
-        param = New cyrevan.script.common.ElementResolverParameter(" Arg3", ObjectType.Id, False)
+        param = New cyrevan.script.common.ElementResolverParameter("Arg3", ObjectType.Id, False)
         action.Add(param)
 
         _actions.Add(action)

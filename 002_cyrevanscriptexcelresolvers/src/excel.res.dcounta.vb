@@ -14,8 +14,8 @@ Public Class DCountAResolver
         ' Arg1 is the database range, and its first row holds the field labels. The declared
         ' order must match param1 to param3 in Execute.
         action_worksheetfunction_dcounta.Add(New ElementResolverParameter("Arg1", ExcelRangeType.Id, False))
-        action_worksheetfunction_dcounta.Add(New ElementResolverParameter(" Arg2", ObjectType.Id, False))
-        action_worksheetfunction_dcounta.Add(New ElementResolverParameter(" Arg3", ObjectType.Id, False))
+        action_worksheetfunction_dcounta.Add(New ElementResolverParameter("Arg2", ObjectType.Id, False))
+        action_worksheetfunction_dcounta.Add(New ElementResolverParameter("Arg3", ObjectType.Id, False))
         _actions.Add(action_worksheetfunction_dcounta)
     End Sub
 

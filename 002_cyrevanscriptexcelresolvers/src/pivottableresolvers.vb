@@ -130,9 +130,9 @@ Public Class VLookupResolver : Inherits AbstractExcelResolver
         ' them.
         Dim param1 As New ElementResolverParameter("Arg1", ObjectType.Id, False)
         resolver.Add(param1)
-        Dim param2 As New ElementResolverParameter(" Arg2", ObjectType.Id, False)
+        Dim param2 As New ElementResolverParameter("Arg2", ObjectType.Id, False)
         resolver.Add(param2)
-        Dim param3 As New ElementResolverParameter(" Arg3", ObjectType.Id, False)
+        Dim param3 As New ElementResolverParameter("Arg3", ObjectType.Id, False)
         resolver.Add(param3)
         Dim param4 As New ElementResolverParameter("Arg4", ObjectType.Id, False)
         resolver.Add(param4)
