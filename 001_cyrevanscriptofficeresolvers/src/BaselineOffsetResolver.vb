@@ -96,7 +96,7 @@ Public Class BaselineOffsetResolver
             If accessor.isSettingValue Then
                 ' The new value is taken from DoubleVal, matching the DoubleType result of the
                 ' getter.
-                Dim value = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim value = accessor.value.DoubleVal
                 Dim obj = accessor.prev.result.Obj
                 obj.BaselineOffset = value
                 ' After a set, the result is the font object itself, so a following element

@@ -72,9 +72,8 @@ Public Class DefaultSpacingResolver
         Public Overloads Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             ' One action serves both reading and writing; isSettingValue chooses the branch.
             If accessor.isSettingValue Then
-                ' The double becomes text before assignment; CStr uses the current culture, so
-                ' 36.5 becomes "36,5" where the decimal separator is a comma.
-                Dim _value As String = ScriptUtils.UndoubleQuotes(CStr(accessor.value.DoubleVal))
+                ' The double is assigned as a number, so the current culture plays no part.
+                Dim _value As Double = accessor.value.DoubleVal
                 Dim _office As Object = accessor.prev.result.Obj
                 _office.DefaultSpacing = _value
                 ' A write returns the TabStops2 object itself, not the new value, so a script

@@ -82,9 +82,8 @@ Public Class FirstLineIndentResolver
 		''' </summary>
 		Public Overrides Function Execute( resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
                If accessor.isSettingValue Then
-		        ' The double is turned into text with CStr and passed through UndoubleQuotes.
-		        ' The late-bound property receives that string.
-		        Dim valRHS = UndoubleQuotes(CStr(accessor.value.DoubleVal))
+		        ' The late-bound property receives the double as a number.
+		        Dim valRHS = accessor.value.DoubleVal
 		        Dim subjectObj = accessor.prev.result.Obj
 		        subjectObj.FirstLineIndent = valRHS
 		        ' After a set, the step yields the paragraph format itself rather than the new

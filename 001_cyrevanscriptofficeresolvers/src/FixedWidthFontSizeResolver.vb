@@ -38,7 +38,7 @@ Public Class FixedWidthFontSizeResolver
 			' When setting, the result is the font object itself rather than the new size, so
 			' the chain continues on the same font.
 			If accessor.isSettingValue Then
-				Dim value = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+				Dim value = accessor.value.DoubleVal
 				' get $this value
 				Dim m_this = accessor.prev.result.Obj
 				m_this.FixedWidthFontSize = value

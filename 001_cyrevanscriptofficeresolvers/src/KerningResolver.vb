@@ -85,7 +85,7 @@ Public Class KerningResolver
             ' On assignment the step's result stays the Font2 itself, not the new value, so a
             ' chained step still works on the same font.
             If accessor.isSettingValue Then
-                Dim value = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim value = accessor.value.DoubleVal
                 Dim subject = accessor.prev.result.Obj
                 subject.Kerning = value
                 accessor.result = accessor.prev.result

@@ -87,7 +87,7 @@ Public Class LeftIndentResolver
             ' When setting, the value comes from DoubleVal. Afterwards the result stays the
             ' ParagraphFormat2, so later steps can keep editing the same format.
             If accessor.isSettingValue Then
-                Dim value = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim value = accessor.value.DoubleVal
                 Dim subject = accessor.prev.result.Obj
                 subject.LeftIndent = value
                 accessor.result = accessor.prev.result

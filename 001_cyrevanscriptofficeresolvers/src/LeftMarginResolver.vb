@@ -87,7 +87,7 @@ Public Class LeftMarginResolver
             ' When setting, the value comes from DoubleVal. Afterwards the result stays the
             ' RulerLevel2, so a chain keeps working on the same ruler level.
             If accessor.isSettingValue Then
-                Dim value = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim value = accessor.value.DoubleVal
                 Dim subject = accessor.prev.result.Obj
                 subject.LeftMargin = value
                 accessor.result = accessor.prev.result

@@ -196,11 +196,9 @@ Public Class RightIndentResolver
             ' One action serves both reading and writing. isSettingValue picks the branch, and
             ' accessor.value is read only when setting.
             If (accessor.isSettingValue) Then
-                ' The double reaches RightIndent as text. CStr formats it with the current
-                ' culture, so 12.5 becomes "12.5" under a culture that uses a period and
-                ' "12,5" under one that uses a comma. The late-bound assignment below then
-                ' converts that text to whatever type the member takes.
-                Dim param0 As String = ScriptUtils.UndoubleQuotes(CStr(accessor.value.DoubleVal))
+                ' The double reaches RightIndent as a number, so the current culture plays no
+                ' part. The late-bound assignment below converts it to the member's type.
+                Dim param0 As Double = accessor.value.DoubleVal
 
                 Dim param1 As Object = CType(accessor.prev.result.Obj, Object)
                 param1.RightIndent = param0
@@ -216,7 +214,7 @@ Public Class RightIndentResolver
                 Dim ret As Object = param0.RightIndent
 
                 ' The getter hands the raw late-bound value to DoubleType.Result. No
-                ' conversion happens here, unlike the setter, which converts through text.
+                ' conversion happens here, as in the setter.
                 accessor.result = DoubleType.Result(ret)
                 accessor.resolved = True
             End If

@@ -130,7 +130,7 @@ Public Class PositionResolver
         ''' </summary>
         Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             If accessor.isSettingValue Then
-                Dim setting_value = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim setting_value = accessor.value.DoubleVal
                 With accessor.prev.result.Obj
                     .Position = setting_value
                 End With
@@ -169,7 +169,7 @@ Public Class PositionResolver
         ''' </summary>
         Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             If accessor.isSettingValue Then
-                Dim setting_value = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim setting_value = accessor.value.DoubleVal
                 With accessor.prev.result.Obj
                     .Position = setting_value
                 End With

@@ -74,9 +74,8 @@ Public Class RelativeSizeResolver
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             ' One action serves both reading and assigning; isSettingValue picks the branch.
             If accessor.isSettingValue Then
-                ' The Double is turned into text with CStr and handed to the late-bound setter
-                ' as a String.
-                Dim v1 As String = ScriptUtils.UndoubleQuotes(CStr(accessor.value.DoubleVal))
+                ' The Double is handed to the late-bound setter as a number.
+                Dim v1 As Double = accessor.value.DoubleVal
                 Dim subject As Object = accessor.prev.result.Obj
                 subject.RelativeSize = v1
                 ' After an assignment the result is the unchanged previous result, not the new

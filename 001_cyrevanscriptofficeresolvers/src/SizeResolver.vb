@@ -66,7 +66,7 @@ Public Class SizeResolver
             ' Set and read both depend on CanHandle having matched the font type id.
             If accessor.isSettingValue Then
                 ' The assigned value is taken from DoubleVal before it is stored as Size.
-                Dim value = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim value = accessor.value.DoubleVal
                 Dim obj = accessor.prev.result.Obj
                 obj.Size = value
                 ' After a set, the result is the font object, not the new size.

@@ -35,7 +35,7 @@ Public Class SpaceAfterResolver
         End Function
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             If accessor.isSettingValue Then
-                Dim arg1 As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim arg1 As Double = accessor.value.DoubleVal
                 Dim obj = accessor.prev.result.Obj
                 obj.SpaceAfter = arg1
                 ' After an assignment the result is the ParagraphFormat2 subject, so the new value

@@ -35,7 +35,7 @@ Public Class SpaceBeforeResolver
         End Function
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             If accessor.isSettingValue Then
-                Dim arg1 As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim arg1 As Double = accessor.value.DoubleVal
                 Dim obj = accessor.prev.result.Obj
                 obj.SpaceBefore = arg1
                 ' After an assignment the result stays the ParagraphFormat2 subject rather than

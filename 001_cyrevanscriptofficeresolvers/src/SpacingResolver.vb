@@ -39,7 +39,7 @@ Public Class SpacingResolver
         End Function
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             If accessor.isSettingValue Then
-                Dim arg1 As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim arg1 As Double = accessor.value.DoubleVal
                 Dim obj = accessor.prev.result.Obj
                 obj.Spacing = arg1
                 ' The result stays the Font2 subject after an assignment, not the new spacing.
@@ -72,7 +72,7 @@ Public Class SpacingResolver
         End Function
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             If accessor.isSettingValue Then
-                Dim arg1 As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim arg1 As Double = accessor.value.DoubleVal
                 Dim obj = accessor.prev.result.Obj
                 obj.Spacing = arg1
                 ' The result stays the TextColumn2 subject after an assignment.

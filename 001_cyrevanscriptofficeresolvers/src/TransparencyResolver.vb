@@ -73,9 +73,9 @@ Public Class TransparencyResolver
 
         Public Overrides Function [Execute](ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             If accessor.isSettingValue = True Then
-                ' v is a String. The late-bound assignment converts it to the type of the
+                ' v is a Double. The late-bound assignment converts it to the type of the
                 ' Transparency property at run time.
-                Dim v As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim v As Double = accessor.value.DoubleVal
                 With accessor.prev.result.Obj
                     .Transparency = v
                 End With

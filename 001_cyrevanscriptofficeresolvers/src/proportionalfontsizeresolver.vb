@@ -31,7 +31,7 @@ Public Class ProportionalFontSizeResolver
             ' Assignment and reads share this one entry point, and isSettingValue chooses the
             ' branch.
             If accessor.isSettingValue Then
-                Dim value As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim value As Double = accessor.value.DoubleVal
 
                 Dim nativeSubject = accessor.prev.result.Obj
                 nativeSubject.ProportionalFontSize = value

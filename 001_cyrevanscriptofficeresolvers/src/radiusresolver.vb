@@ -25,7 +25,7 @@ Public Class RadiusResolver
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             ' Setting and reading share this method, and isSettingValue decides which branch runs.
             If accessor.isSettingValue Then
-                Dim value As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim value As Double = accessor.value.DoubleVal
 
                 Dim nativeSubject = accessor.prev.result.Obj
                 nativeSubject.Radius = value

@@ -75,7 +75,7 @@ Public Class BevelBottomDepthResolver
          If accessor.isSettingValue Then
             ' The new value is read through DoubleVal and then assigned to the late-bound COM
             ' property.
-            Dim value = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+            Dim value = accessor.value.DoubleVal
             Dim prce As Object = accessor.prev.result.Obj
             prce.BevelBottomDepth = value
             ' A set yields the ThreeDFormat result it was applied to, not the new value. Later

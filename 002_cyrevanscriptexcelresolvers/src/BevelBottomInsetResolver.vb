@@ -75,7 +75,7 @@ Public Class BevelBottomInsetResolver
          If accessor.isSettingValue Then
             ' The value is taken through DoubleVal before being assigned to the late-bound COM
             ' property.
-            Dim value = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+            Dim value = accessor.value.DoubleVal
             Dim prce As Object = accessor.prev.result.Obj
             prce.BevelBottomInset = value
             ' Setting returns the same ThreeDFormat result rather than the value set, so chained

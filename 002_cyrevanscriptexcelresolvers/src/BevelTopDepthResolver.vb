@@ -73,9 +73,9 @@ Public Class BevelTopDepthResolver
         Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
 
             If accessor.isSettingValue Then
-                ' CStr formats the Double with the current culture, so 2.5 becomes "2.5" or
-                ' "2,5" depending on it. The property is assigned that text.
-                Dim param = ScriptUtils.UndoubleQuotes(CStr(accessor.value.DoubleVal))
+                ' The property is assigned the Double itself, so the current culture plays no
+                ' part.
+                Dim param = accessor.value.DoubleVal
                 Dim owner = accessor.prev.result.Obj
                 owner.BevelTopDepth = param
                 ' An assignment returns the ThreeDFormat object rather than the value, so

@@ -73,9 +73,9 @@ Public Class BevelTopInsetResolver
         Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
 
             If accessor.isSettingValue Then
-                ' CStr formats the Double using the current culture, so 1.5 may become "1.5"
-                ' or "1,5". That text is what gets assigned.
-                Dim param = ScriptUtils.UndoubleQuotes(CStr(accessor.value.DoubleVal))
+                ' The property is assigned the Double itself, so the current culture plays no
+                ' part.
+                Dim param = accessor.value.DoubleVal
                 Dim owner = accessor.prev.result.Obj
                 owner.BevelTopInset = param
                 ' An assignment yields the ThreeDFormat object itself, so further access

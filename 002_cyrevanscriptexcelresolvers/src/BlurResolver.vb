@@ -76,9 +76,8 @@ Public Class BlurResolver : Inherits AbstractExcelResolver
 		                                    accessor As cyrevan.script.common.ElementAccessor) As Object
 			
 			If accessor.isSettingValue Then
-				' The value is read as a double and then converted to a string before assignment.
-				' The late-bound Blur property receives that string, not the double.
-				Dim value = ScriptUtils.UndoubleQuotes( CStr(accessor.value.DoubleVal))
+				' The value is read as a double, and the late-bound Blur property receives it as such.
+				Dim value = accessor.value.DoubleVal
 				Dim shadowformat = accessor.prev.result.Obj
 				shadowformat.Blur = value
 				' A set yields the shadow format itself, so the accessor stays on the subject.

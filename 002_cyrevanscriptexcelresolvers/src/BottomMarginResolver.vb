@@ -67,10 +67,10 @@ Public Class BottomMarginResolver
 
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             ' After an assignment the result is the page setup itself, so a chain continues on
-            ' it. The value is read with DoubleVal, passed through ScriptUtils.UndoubleQuotes
-            ' into a String, and that String reaches the late-bound BottomMargin setter.
+            ' it. The value is read with DoubleVal, and that Double reaches the late-bound
+            ' BottomMargin setter.
             If accessor.isSettingValue Then
-                Dim value As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim value As Double = accessor.value.DoubleVal
                 Dim prev As Object = accessor.prev.result.Obj
                 prev.BottomMargin = value
                 accessor.result = accessor.prev.result

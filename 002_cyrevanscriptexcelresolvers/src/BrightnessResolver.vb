@@ -84,7 +84,7 @@ Public Class BrightnessResolver
             ' On assignment the subject itself becomes the result, so a chained access
             ' continues on the same object, not on the assigned value.
             If accessor.isSettingValue Then
-                Dim val As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim val As Double = accessor.value.DoubleVal
                 Dim v1 As Object = accessor.prev.result.Obj()
                 ' v1 is typed as Object, so this member is bound by name at run time. A
                 ' subject without Brightness fails only when this line runs.
@@ -118,7 +118,7 @@ Public Class BrightnessResolver
         End Function
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             If accessor.isSettingValue Then
-                Dim val As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim val As Double = accessor.value.DoubleVal
                 Dim v1 As Object = accessor.prev.result.Obj()
                 v1.Brightness = val
                 accessor.result = accessor.prev.result

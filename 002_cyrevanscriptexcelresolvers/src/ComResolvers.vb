@@ -613,10 +613,9 @@ Public Class ZResolver
             ' result.z
             If accessor.isSettingValue Then
                 ' Set the value for the object/property using the input value passed in
-                Dim param1 As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim param1 As Double = accessor.value.DoubleVal
                 Dim objTmp As Object = accessor.prev.result.Obj
-                ' Late-bound. param1 holds DoubleVal, converted to a String when it was
-                ' declared on the line above.
+                ' Late-bound. param1 holds DoubleVal as a Double.
                 objTmp.Z = param1
                 ' A set returns the ThreeDFormat itself, so members can chain after the
                 ' assignment.

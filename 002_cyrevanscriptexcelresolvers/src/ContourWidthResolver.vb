@@ -60,10 +60,9 @@ Public Class ContourWidthResolver
         End Function
         Public Overrides Function Execute(ByVal resolver As common.IElementResolver, ByVal scope As common.Scope, ByVal context As common.ElementContext, ByVal accessor As common.ElementAccessor) As Object
             If accessor.isSettingValue Then
-                ' The script value is read as a Double and turned into text. For example,
-                ' CStr(2.5) gives "2.5" where the current culture uses a dot. The late-bound
-                ' assignment then converts the text back to the property's type.
-                Dim argStr As String = ScriptUtils.UndoubleQuotes(CStr(accessor.value.DoubleVal))
+                ' The script value is read as a Double and passed as a number, so the current
+                ' culture plays no part. Late binding converts it to the property's type.
+                Dim argStr As Double = accessor.value.DoubleVal
                 Dim subj As Object = accessor.prev.result.Obj
                 subj.ContourWidth = argStr
                 ' After a set, the step result is the 3-D format itself, not the new width. A

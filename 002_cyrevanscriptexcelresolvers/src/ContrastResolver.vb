@@ -70,9 +70,8 @@ Public Class ContrastResolver
         End Function
         Public Overrides Function Execute(ByVal resolver As common.IElementResolver, ByVal scope As common.Scope, ByVal context As common.ElementContext, ByVal accessor As common.ElementAccessor) As Object
             If accessor.isSettingValue Then
-                ' The Double is passed as text. For example, CStr(0.5) gives "0.5" with a dot
-                ' decimal separator, and late binding converts it back on assignment.
-                Dim argStr As String = ScriptUtils.UndoubleQuotes(CStr(accessor.value.DoubleVal))
+                ' The Double is passed as a number, so the current culture plays no part.
+                Dim argStr As Double = accessor.value.DoubleVal
                 Dim subj As Object = accessor.prev.result.Obj
                 subj.Contrast = argStr
                 ' A set returns the graphic itself, so chaining continues on the subject rather
@@ -106,9 +105,8 @@ Public Class ContrastResolver
         End Function
         Public Overrides Function Execute(ByVal resolver As common.IElementResolver, ByVal scope As common.Scope, ByVal context As common.ElementContext, ByVal accessor As common.ElementAccessor) As Object
             If accessor.isSettingValue Then
-                ' Text conversion as above. For example, 0.75 becomes "0.75" before the late-bound
-                ' assignment.
-                Dim argStr As String = ScriptUtils.UndoubleQuotes(CStr(accessor.value.DoubleVal))
+                ' Passed as a number, as above.
+                Dim argStr As Double = accessor.value.DoubleVal
                 Dim subj As Object = accessor.prev.result.Obj
                 subj.Contrast = argStr
                 ' After a set, the result stays the picture format, not the value written.

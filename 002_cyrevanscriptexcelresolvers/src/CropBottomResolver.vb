@@ -78,9 +78,8 @@ Public Class CropBottomResolver
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             
             If (accessor.isSettingValue) Then
-                ' The script value is taken as a double, passed through UndoubleQuotes and held as
-                ' a String before it is assigned.
-                Dim valobj As String = common.ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                ' The script value is taken as a double and assigned as such.
+                Dim valobj As Double = accessor.value.DoubleVal
                 
                 With accessor.prev.result.Obj
                     .CropBottom = valobj
@@ -124,7 +123,7 @@ Public Class CropBottomResolver
             ' This is the same set and get path as the graphic action. Only the accepted subject
             ' type differs.
             If (accessor.isSettingValue) Then
-                Dim valobj As String = common.ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim valobj As Double = accessor.value.DoubleVal
                 
                 With accessor.prev.result.Obj
                     .CropBottom = valobj

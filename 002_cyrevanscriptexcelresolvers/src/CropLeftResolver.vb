@@ -76,9 +76,8 @@ Public Class CropLeftResolver
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             
             If (accessor.isSettingValue) Then
-                ' The double value goes through UndoubleQuotes and is kept as a String for the
-                ' assignment.
-                Dim valobj As String = common.ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                ' The double value is kept as a Double for the assignment.
+                Dim valobj As Double = accessor.value.DoubleVal
                 
                 With accessor.prev.result.Obj
                     .CropLeft = valobj
@@ -123,7 +122,7 @@ Public Class CropLeftResolver
             ' This mirrors the graphic action: a set returns the picture format itself, and a get
             ' returns a script double.
             If (accessor.isSettingValue) Then
-                Dim valobj As String = common.ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim valobj As Double = accessor.value.DoubleVal
                 
                 With accessor.prev.result.Obj
                     .CropLeft = valobj

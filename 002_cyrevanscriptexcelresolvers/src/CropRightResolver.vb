@@ -78,9 +78,8 @@ Public Class CropRightResolver
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             
             If (accessor.isSettingValue) Then
-                ' The incoming value is read as a double, run through UndoubleQuotes and stored in
-                ' a String before assignment.
-                Dim valobj As String = common.ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                ' The incoming value is read as a double and assigned as such.
+                Dim valobj As Double = accessor.value.DoubleVal
                 
                 With accessor.prev.result.Obj
                     .CropRight = valobj
@@ -126,7 +125,7 @@ Public Class CropRightResolver
             ' This is the same set and get logic as the graphic action, applied to a picture
             ' format subject.
             If (accessor.isSettingValue) Then
-                Dim valobj As String = common.ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim valobj As Double = accessor.value.DoubleVal
                 
                 With accessor.prev.result.Obj
                     .CropRight = valobj

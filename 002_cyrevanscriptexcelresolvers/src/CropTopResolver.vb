@@ -78,9 +78,8 @@ Public Class CropTopResolver
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             
             If (accessor.isSettingValue) Then
-                ' The double value passes through UndoubleQuotes and is held as a String when it
-                ' is assigned.
-                Dim valobj As String = common.ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                ' The double value is held as a Double when it is assigned.
+                Dim valobj As Double = accessor.value.DoubleVal
                 
                 With accessor.prev.result.Obj
                     .CropTop = valobj
@@ -125,7 +124,7 @@ Public Class CropTopResolver
             ' This follows the graphic action exactly. Only the subject type checked in CanHandle
             ' differs.
             If (accessor.isSettingValue) Then
-                Dim valobj As String = common.ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim valobj As Double = accessor.value.DoubleVal
                 
                 With accessor.prev.result.Obj
                     .CropTop = valobj

@@ -71,9 +71,8 @@ Public Class CrossesAtResolver
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             
             If (accessor.isSettingValue) Then
-                ' The crossing point arrives as a double, passes through UndoubleQuotes and is
-                ' held as a String for the assignment.
-                Dim valobj As String = common.ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                ' The crossing point arrives as a double and is assigned as such.
+                Dim valobj As Double = accessor.value.DoubleVal
                 
                 With accessor.prev.result.Obj
                     .CrossesAt = valobj

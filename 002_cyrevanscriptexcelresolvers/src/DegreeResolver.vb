@@ -74,9 +74,8 @@ Public Class DegreeResolver
 
         Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             If accessor.isSettingValue Then
-                ' CStr turns the Double into text before assignment, so the COM property
-                ' receives a string, not a Double.
-                Dim str As String = ScriptUtils.UndoubleQuotes(CStr(accessor.value.DoubleVal))
+                ' The COM property receives the Double itself, not text.
+                Dim str As Double = accessor.value.DoubleVal
                 Dim obj3 As Object = accessor.prev.result.Obj
                 obj3.Degree = str
                 ' A set returns the gradient itself rather than the new angle, so later steps

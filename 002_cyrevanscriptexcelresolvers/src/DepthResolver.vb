@@ -78,10 +78,8 @@ Public Class DepthResolver
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             If (accessor.isSettingValue) Then
                 Dim av = accessor.prev.result.Obj
-                ' The double is converted to text and passed through UndoubleQuotes, so the
-                ' property receives a string rather than the number.
-                Dim ax = CType(accessor.value.DoubleVal, String)
-                ax = ScriptUtils.UndoubleQuotes(ax)
+                ' The property receives the double itself rather than text.
+                Dim ax = accessor.value.DoubleVal
                 av.Depth = ax
                 ' A set returns the 3-D format itself so further members can be chained on it.
                 accessor.result = accessor.prev.result

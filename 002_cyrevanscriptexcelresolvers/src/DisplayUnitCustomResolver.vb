@@ -38,7 +38,7 @@ Public Class DisplayUnitCustomResolver
         Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             If accessor.isSettingValue Then
                 ' The script value is taken as a double before it is assigned.
-                Dim value = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim value = accessor.value.DoubleVal
                 accessor.prev.result.Obj.DisplayUnitCustom = value
                 ' A set yields the axis itself, not the new value, so further members can
                 ' chain off it.

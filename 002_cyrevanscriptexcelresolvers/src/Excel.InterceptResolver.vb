@@ -90,9 +90,9 @@ Public Class InterceptResolver
 
         Public Overrides Function Execute(resolver As common.IElementResolver, scope As common.Scope, context As common.ElementContext, accessor As common.ElementAccessor) As Object
             If accessor.isSettingValue Then
-                ' CStr formats the Double under the current culture, so the late-bound set
-                ' receives that text rather than the number itself.
-                Dim v = ScriptUtils.UndoubleQuotes(CStr(accessor.value.DoubleVal))
+                ' The Double is passed as a number so the late-bound set does not
+                ' depend on the current culture.
+                Dim v = accessor.value.DoubleVal
                 Dim instance = accessor.prev.result.Obj
                 instance.Intercept = v
                 ' A set returns the trendline so the chain keeps its subject.

@@ -80,10 +80,9 @@ Public Class TabRatioResolver
             ' isSettingValue chooses between writing and reading. Parameters are ignored in
             ' both paths.
             If (accessor.isSettingValue) Then
-                ' CStr formats the double with the current culture, so 0.6 becomes "0.6" or
-                ' "0,6" where comma is the decimal separator. The COM property therefore
-                ' receives a String, not a Double.
-                Dim value = ScriptUtils.UndoubleQuotes(CStr(accessor.value.DoubleVal))
+                ' The COM property receives the double itself, so the current culture plays no
+                ' part.
+                Dim value = accessor.value.DoubleVal
                 Dim prev_result_obj = accessor.prev.result.Obj
                 prev_result_obj.TabRatio = value
                 ' A set returns the window itself, so chained steps keep working on the same

@@ -515,7 +515,7 @@ Public Class RightMarginResolver
 			If accessor.isSettingValue then
 			' The assigned value is taken from the script value's DoubleVal before it is
 			' written. The page setup remains the result for chaining.
-			Dim  	v = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+			Dim  	v = accessor.value.DoubleVal
 			Dim 	subj = accessor.prev.result.Obj
 			subj.RightMargin = v 			
 			accessor.result = accessor.prev.result

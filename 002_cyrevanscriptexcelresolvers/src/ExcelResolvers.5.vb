@@ -359,7 +359,7 @@ Public Class StandardFontSizeResolver
             ' Writes take the script value's DoubleVal, so the size is handled as a number,
             ' and reads come back as a double.
             If (accessor.isSettingValue) Then
-                Dim ar0 = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim ar0 = accessor.value.DoubleVal
                 Dim o = accessor.prev.result.Obj
                 o.StandardFontSize = ar0
 
@@ -801,7 +801,7 @@ Public Class StandardWidthResolver
             ' Writes take the script value's DoubleVal, so the width is handled as a number.
             ' Reads return it as a double.
             If (accessor.isSettingValue) Then
-                Dim ar0 = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim ar0 = accessor.value.DoubleVal
                 Dim o = accessor.prev.result.Obj
                 o.StandardWidth = ar0
 

@@ -23,7 +23,7 @@ Public Class FieldOfViewResolver
 
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As [Object]
             If accessor.isSettingValue Then
-                Dim fieldofview As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim fieldofview As Double = accessor.value.DoubleVal
                 Dim oo1 As Object = accessor.prev.result.Obj
                 oo1.FieldOfView = fieldofview
                 ' A write returns the 3-D format itself, so a chain can continue on it.

@@ -77,10 +77,9 @@ Public Class FontSizeResolver
         Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             'obj.FontSize
             If accessor.isSettingValue Then
-                ' The Double from DoubleVal goes through ScriptUtils.UndoubleQuotes and is
-                ' held as a String. FontSize therefore receives a String, and the conversion
+                ' FontSize receives the Double from DoubleVal as a number, and any conversion
                 ' happens at run time.
-                Dim prop As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim prop As Double = accessor.value.DoubleVal
                 Dim prev = accessor.prev.result.Obj
                 prev.FontSize = prop
                 ' An assignment returns the text effect format itself, so a chain continues on

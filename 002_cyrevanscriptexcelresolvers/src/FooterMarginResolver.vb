@@ -69,7 +69,7 @@ Public Class FooterMarginResolver
 		Public Overrides Function [Execute](ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
 			Dim oSrc As Object
 			If accessor.isSettingValue Then
-				Dim value1 As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+				Dim value1 As Double = accessor.value.DoubleVal
 				oSrc = accessor.prev.result.Obj
 				oSrc.FooterMargin = value1
 				' After an assignment the result stays the page setup from the previous step,

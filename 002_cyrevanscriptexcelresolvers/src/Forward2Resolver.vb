@@ -69,9 +69,8 @@ Public Class Forward2Resolver
 
         Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             If accessor.isSettingValue Then
-                ' CStr uses the current culture, so 2.5 becomes "2.5" or "2,5" depending on
-                ' the culture. UndoubleQuotes then strips any surrounding quotes.
-                Dim val = ScriptUtils.UndoubleQuotes(CStr(accessor.value.DoubleVal))
+                ' The Double is passed as a number, so the current culture plays no part.
+                Dim val = accessor.value.DoubleVal
                 accessor.prev.result.Obj.Forward2 = val
                 ' A set returns the trendline itself, not the new value, so the script keeps
                 ' working on the same object.

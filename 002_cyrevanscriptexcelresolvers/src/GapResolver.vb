@@ -90,10 +90,8 @@ Public Class GapResolver
         ''' <returns></returns>
         Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             If accessor.isSettingValue Then
-                ' The double reaches Gap as text. CStr formats it with the current culture,
-                ' and the late-bound assignment leaves the conversion back to a number to the
-                ' target object.
-                Dim val As String = ScriptUtils.UndoubleQuotes(CStr(accessor.value.DoubleVal))
+                ' The double reaches Gap as a number, so the current culture plays no part.
+                Dim val As Double = accessor.value.DoubleVal
                 With accessor.prev.result.Obj
                     .Gap = val
                 End With

@@ -72,7 +72,7 @@ Public Class HeaderMarginResolver
 
         Public Overrides Function Execute(resolver As IElementResolver, scope As cyrevan.script.common.Scope, context As ElementContext, accessor As cyrevan.script.common.ElementAccessor) As Object
             If accessor.isSettingValue Then
-                Dim value = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim value = accessor.value.DoubleVal
                 Dim pagesetup As Object = accessor.Prev.Result.Obj
                 ' This is a late-bound write on an Object reference, and the member is found only
                 ' at run time.

@@ -143,9 +143,8 @@ ExcelWindowType.Id
             ' Write path. The subject object is returned instead of the new height, so a chained
             ' access continues on the same object.
             If accessor.isSettingValue = True Then
-                ' The double is passed through UndoubleQuotes and held as a String. Conversion
-                ' back to a number is left to the Height assignment below.
-                Dim paramValue As String = cyrevan.script.common.ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                ' The double is held as a Double for the Height assignment below.
+                Dim paramValue As Double = accessor.value.DoubleVal
                 Dim target = accessor.prev.result.Obj
                 ' target is declared without a type. When Obj is typed Object, Height is bound at
                 ' run time, which needs Option Strict Off. Any COM error raised by the object
@@ -220,7 +219,7 @@ ExcelWindowType.Id
 
         Public Overrides Function Execute(ByVal resolver As cyrevan.script.common.IElementResolver, ByVal scope As cyrevan.script.common.Scope, ByVal context As cyrevan.script.common.ElementContext, ByVal accessor As cyrevan.script.common.ElementAccessor) As Object
             If accessor.isSettingValue = True Then
-                Dim paramValue As String = cyrevan.script.common.ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim paramValue As Double = accessor.value.DoubleVal
                 Dim target = accessor.prev.result.Obj
                 target.Height = paramValue
                 accessor.result = accessor.prev.result
@@ -256,7 +255,7 @@ ExcelWindowType.Id
 
         Public Overrides Function Execute(ByVal resolver As cyrevan.script.common.IElementResolver, ByVal scope As cyrevan.script.common.Scope, ByVal context As cyrevan.script.common.ElementContext, ByVal accessor As cyrevan.script.common.ElementAccessor) As Object
             If accessor.isSettingValue = True Then
-                Dim paramValue As String = cyrevan.script.common.ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim paramValue As Double = accessor.value.DoubleVal
                 Dim target = accessor.prev.result.Obj
                 target.Height = paramValue
                 accessor.result = accessor.prev.result
@@ -293,7 +292,7 @@ ExcelWindowType.Id
 
         Public Overrides Function Execute(ByVal resolver As cyrevan.script.common.IElementResolver, ByVal scope As cyrevan.script.common.Scope, ByVal context As cyrevan.script.common.ElementContext, ByVal accessor As cyrevan.script.common.ElementAccessor) As Object
             If accessor.isSettingValue = True Then
-                Dim paramValue As String = cyrevan.script.common.ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim paramValue As Double = accessor.value.DoubleVal
                 Dim target = accessor.prev.result.Obj
                 target.Height = paramValue
                 accessor.result = accessor.prev.result
@@ -329,7 +328,7 @@ ExcelWindowType.Id
 
         Public Overrides Function Execute(ByVal resolver As cyrevan.script.common.IElementResolver, ByVal scope As cyrevan.script.common.Scope, ByVal context As cyrevan.script.common.ElementContext, ByVal accessor As cyrevan.script.common.ElementAccessor) As Object
             If accessor.isSettingValue = True Then
-                Dim paramValue As String = cyrevan.script.common.ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim paramValue As Double = accessor.value.DoubleVal
                 Dim target = accessor.prev.result.Obj
                 target.Height = paramValue
                 accessor.result = accessor.prev.result
@@ -365,7 +364,7 @@ ExcelWindowType.Id
 
         Public Overrides Function Execute(ByVal resolver As cyrevan.script.common.IElementResolver, ByVal scope As cyrevan.script.common.Scope, ByVal context As cyrevan.script.common.ElementContext, ByVal accessor As cyrevan.script.common.ElementAccessor) As Object
             If accessor.isSettingValue = True Then
-                Dim paramValue As String = cyrevan.script.common.ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim paramValue As Double = accessor.value.DoubleVal
                 Dim target = accessor.prev.result.Obj
                 target.Height = paramValue
                 accessor.result = accessor.prev.result
@@ -462,7 +461,7 @@ ExcelWindowType.Id
 
         Public Overrides Function Execute(ByVal resolver As cyrevan.script.common.IElementResolver, ByVal scope As cyrevan.script.common.Scope, ByVal context As cyrevan.script.common.ElementContext, ByVal accessor As cyrevan.script.common.ElementAccessor) As Object
             If accessor.isSettingValue = True Then
-                Dim paramValue As String = cyrevan.script.common.ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim paramValue As Double = accessor.value.DoubleVal
                 Dim target = accessor.prev.result.Obj
                 target.Height = paramValue
                 accessor.result = accessor.prev.result
@@ -498,7 +497,7 @@ ExcelWindowType.Id
 
         Public Overrides Function Execute(ByVal resolver As cyrevan.script.common.IElementResolver, ByVal scope As cyrevan.script.common.Scope, ByVal context As cyrevan.script.common.ElementContext, ByVal accessor As cyrevan.script.common.ElementAccessor) As Object
             If accessor.isSettingValue = True Then
-                Dim paramValue As String = cyrevan.script.common.ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim paramValue As Double = accessor.value.DoubleVal
                 Dim target = accessor.prev.result.Obj
                 target.Height = paramValue
                 accessor.result = accessor.prev.result
@@ -534,7 +533,7 @@ ExcelWindowType.Id
 
         Public Overrides Function Execute(ByVal resolver As cyrevan.script.common.IElementResolver, ByVal scope As cyrevan.script.common.Scope, ByVal context As cyrevan.script.common.ElementContext, ByVal accessor As cyrevan.script.common.ElementAccessor) As Object
             If accessor.isSettingValue = True Then
-                Dim paramValue As String = cyrevan.script.common.ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim paramValue As Double = accessor.value.DoubleVal
                 Dim target = accessor.prev.result.Obj
                 target.Height = paramValue
                 accessor.result = accessor.prev.result
@@ -607,7 +606,7 @@ ExcelWindowType.Id
 
         Public Overrides Function Execute(ByVal resolver As cyrevan.script.common.IElementResolver, ByVal scope As cyrevan.script.common.Scope, ByVal context As cyrevan.script.common.ElementContext, ByVal accessor As cyrevan.script.common.ElementAccessor) As Object
             If accessor.isSettingValue = True Then
-                Dim paramValue As String = cyrevan.script.common.ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim paramValue As Double = accessor.value.DoubleVal
                 Dim target = accessor.prev.result.Obj
                 target.Height = paramValue
                 accessor.result = accessor.prev.result
@@ -644,7 +643,7 @@ ExcelWindowType.Id
 
         Public Overrides Function Execute(ByVal resolver As cyrevan.script.common.IElementResolver, ByVal scope As cyrevan.script.common.Scope, ByVal context As cyrevan.script.common.ElementContext, ByVal accessor As cyrevan.script.common.ElementAccessor) As Object
             If accessor.isSettingValue = True Then
-                Dim paramValue As String = cyrevan.script.common.ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim paramValue As Double = accessor.value.DoubleVal
                 Dim target = accessor.prev.result.Obj
                 target.Height = paramValue
                 accessor.result = accessor.prev.result
@@ -680,7 +679,7 @@ ExcelWindowType.Id
 
         Public Overrides Function Execute(ByVal resolver As cyrevan.script.common.IElementResolver, ByVal scope As cyrevan.script.common.Scope, ByVal context As cyrevan.script.common.ElementContext, ByVal accessor As cyrevan.script.common.ElementAccessor) As Object
             If accessor.isSettingValue = True Then
-                Dim paramValue As String = cyrevan.script.common.ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim paramValue As Double = accessor.value.DoubleVal
                 Dim target = accessor.prev.result.Obj
                 target.Height = paramValue
                 accessor.result = accessor.prev.result

@@ -62,9 +62,8 @@ Public Class InsideHeightResolver : Inherits AbstractExcelResolver
             ' One action serves both read and write, and isSettingValue picks the assignment
             ' path.
             If accessor.isSettingValue Then
-                ' The double becomes text via CStr, which formats with the current culture.
-                ' For example, 150.5 gives "150.5" where '.' is the decimal separator.
-                Dim value As String = ScriptUtils.UndoubleQuotes(CStr(accessor.value.DoubleVal))
+                ' The Double is passed as a number, so the current culture plays no part.
+                Dim value As Double = accessor.value.DoubleVal
                 Dim nativeSubject = accessor.prev.result.Obj
                 nativeSubject.InsideHeight = value
                 ' A set returns the plot area itself rather than the new value, so further

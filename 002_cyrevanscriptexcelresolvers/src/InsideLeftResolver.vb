@@ -62,10 +62,8 @@ Public Class InsideLeftResolver : Inherits AbstractExcelResolver
             ' Reading and writing share this action, and isSettingValue decides which path
             ' runs.
             If accessor.isSettingValue Then
-                ' CStr formats the double with the current culture. For example, 72.25 gives
-                ' "72.25" where '.' is the decimal separator, and UndoubleQuotes is applied to
-                ' that text.
-                Dim value As String = ScriptUtils.UndoubleQuotes(CStr(accessor.value.DoubleVal))
+                ' The Double is passed as a number, so the current culture plays no part.
+                Dim value As Double = accessor.value.DoubleVal
                 Dim nativeSubject = accessor.prev.result.Obj
                 nativeSubject.InsideLeft = value
                 ' A set yields the plot area again, not the value, so the next step keeps the

@@ -62,10 +62,8 @@ Public Class InsideTopResolver : Inherits AbstractExcelResolver
             ' Both get and set go through this action, and isSettingValue selects the
             ' assignment.
             If accessor.isSettingValue Then
-                ' CStr uses the current culture to format the double. For example, 36.5 gives
-                ' "36.5" where '.' is the decimal separator, and UndoubleQuotes is applied to
-                ' that text.
-                Dim value As String = ScriptUtils.UndoubleQuotes(CStr(accessor.value.DoubleVal))
+                ' The Double is passed as a number, so the current culture plays no part.
+                Dim value As Double = accessor.value.DoubleVal
                 Dim nativeSubject = accessor.prev.result.Obj
                 nativeSubject.InsideTop = value
                 ' Setting returns the plot area itself, so chained steps continue on the same

@@ -309,10 +309,8 @@ Partial Public Class ItemResolver
             ' The only action here that can write. A write stores into the shape's Adjustments
             ' collection, and a read returns the stored number as a double.
             If accessor.isSettingValue Then
-                ' The right-hand side is read as DoubleVal and then passed through
-                ' UndoubleQuotes before it is assigned. Whatever UndoubleQuotes returns is
-                ' what Item receives.
-                Dim value = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                ' The right-hand side is read as DoubleVal, and Item receives that Double.
+                Dim value = accessor.value.DoubleVal
 
                 Dim prevResult = accessor.prev.result.Obj
                 Dim param1 = ScriptUtils.ParseAccessorParam(accessor.param1)

@@ -30,10 +30,8 @@ Public Class LeftMarginResolver
         Public Overrides Function Execute(ByVal resolver As cyrevan.script.common.IElementResolver, ByVal scope As cyrevan.script.common.Scope, ByVal context As cyrevan.script.common.ElementContext, ByVal accessor As cyrevan.script.common.ElementAccessor) As Object
             ' A script assignment arrives with isSettingValue set. Otherwise this is a read.
             If accessor.isSettingValue Then
-                ' CStr formats the double using the current culture, so 36.5 becomes "36.5"
-                ' under en-US. UndoubleQuotes then runs on that text, and COM receives a
-                ' string.
-                Dim val As String = ScriptUtils.UndoubleQuotes(CStr(accessor.value.DoubleVal))
+                ' COM receives the double itself, so the current culture plays no part.
+                Dim val As Double = accessor.value.DoubleVal
                 Dim obj As Object = accessor.prev.result.Obj
                 obj.LeftMargin = val
                 ' After a set, the result stays the page-setup object itself, so the chain

@@ -143,9 +143,9 @@ Public Class LeftResolver
         ''' </summary>
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
 			If accessor.isSettingValue Then
-				' The script value reaches Left as a String. Converting it to the property's type
+				' The script value reaches Left as a Double. Converting it to the property's type
 				' is left to the late-bound assignment.
-				Dim val As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+				Dim val As Double = accessor.value.DoubleVal
                 Dim o As Object = accessor.prev.result.Obj
                 ' Left is bound late, so the member is found on the COM object at run time. An
                 ' object without a Left member, or a Nothing in Obj, fails only here, when the
@@ -217,7 +217,7 @@ Public Class LeftResolver
 
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
 			If accessor.isSettingValue Then
-				Dim val As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+				Dim val As Double = accessor.value.DoubleVal
                 Dim o As Object = accessor.prev.result.Obj
                 o.Left = val
 				accessor.result = accessor.prev.result
@@ -251,7 +251,7 @@ Public Class LeftResolver
 
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
 			If accessor.isSettingValue Then
-				Dim val As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+				Dim val As Double = accessor.value.DoubleVal
                 Dim o As Object = accessor.prev.result.Obj
                 o.Left = val
 				accessor.result = accessor.prev.result
@@ -285,7 +285,7 @@ Public Class LeftResolver
 
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
 			If accessor.isSettingValue Then
-				Dim val As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+				Dim val As Double = accessor.value.DoubleVal
                 Dim o As Object = accessor.prev.result.Obj
                 o.Left = val
 				accessor.result = accessor.prev.result
@@ -320,7 +320,7 @@ Public Class LeftResolver
 
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
 			If accessor.isSettingValue Then
-				Dim val As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+				Dim val As Double = accessor.value.DoubleVal
                 Dim o As Object = accessor.prev.result.Obj
                 o.Left = val
 				accessor.result = accessor.prev.result
@@ -354,7 +354,7 @@ Public Class LeftResolver
 
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
 			If accessor.isSettingValue Then
-				Dim val As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+				Dim val As Double = accessor.value.DoubleVal
                 Dim o As Object = accessor.prev.result.Obj
                 o.Left = val
 				accessor.result = accessor.prev.result
@@ -388,7 +388,7 @@ Public Class LeftResolver
 
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
 			If accessor.isSettingValue Then
-				Dim val As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+				Dim val As Double = accessor.value.DoubleVal
                 Dim o As Object = accessor.prev.result.Obj
                 o.Left = val
 				accessor.result = accessor.prev.result
@@ -422,7 +422,7 @@ Public Class LeftResolver
 
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
 			If accessor.isSettingValue Then
-				Dim val As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+				Dim val As Double = accessor.value.DoubleVal
                 Dim o As Object = accessor.prev.result.Obj
                 o.Left = val
 				accessor.result = accessor.prev.result
@@ -456,7 +456,7 @@ Public Class LeftResolver
 
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
 			If accessor.isSettingValue Then
-				Dim val As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+				Dim val As Double = accessor.value.DoubleVal
                 Dim o As Object = accessor.prev.result.Obj
                 o.Left = val
 				accessor.result = accessor.prev.result
@@ -550,7 +550,7 @@ Public Class LeftResolver
 
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
 			If accessor.isSettingValue Then
-				Dim val As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+				Dim val As Double = accessor.value.DoubleVal
                 Dim o As Object = accessor.prev.result.Obj
                 o.Left = val
 				accessor.result = accessor.prev.result
@@ -585,7 +585,7 @@ Public Class LeftResolver
 
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
 			If accessor.isSettingValue Then
-				Dim val As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+				Dim val As Double = accessor.value.DoubleVal
                 Dim o As Object = accessor.prev.result.Obj
                 o.Left = val
 				accessor.result = accessor.prev.result
@@ -619,7 +619,7 @@ Public Class LeftResolver
 
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
 			If accessor.isSettingValue Then
-				Dim val As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+				Dim val As Double = accessor.value.DoubleVal
                 Dim o As Object = accessor.prev.result.Obj
                 o.Left = val
 				accessor.result = accessor.prev.result
@@ -687,7 +687,7 @@ Public Class LeftResolver
 
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
 			If accessor.isSettingValue Then
-				Dim val As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+				Dim val As Double = accessor.value.DoubleVal
                 Dim o As Object = accessor.prev.result.Obj
                 o.Left = val
 				accessor.result = accessor.prev.result
@@ -722,7 +722,7 @@ Public Class LeftResolver
 
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
 			If accessor.isSettingValue Then
-				Dim val As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+				Dim val As Double = accessor.value.DoubleVal
                 Dim o As Object = accessor.prev.result.Obj
                 o.Left = val
 				accessor.result = accessor.prev.result
@@ -756,7 +756,7 @@ Public Class LeftResolver
 
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
 			If accessor.isSettingValue Then
-				Dim val As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+				Dim val As Double = accessor.value.DoubleVal
                 Dim o As Object = accessor.prev.result.Obj
                 o.Left = val
 				accessor.result = accessor.prev.result

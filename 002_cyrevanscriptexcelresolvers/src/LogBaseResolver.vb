@@ -71,10 +71,10 @@ Public Class LogBaseResolver
 
         Public Overrides Function Execute(resolver As cyrevan.script.common.IElementResolver, scope As cyrevan.script.common.Scope, context As cyrevan.script.common.ElementContext, accessor As cyrevan.script.common.ElementAccessor) As [Object]
 
-            ' Assignment path: the script's Double is turned into text and handed to the axis
+            ' Assignment path: the script's Double is handed to the axis
             ' property through late binding.
             If accessor.isSettingValue Then
-                Dim strP1 As String = cyrevan.script.common.ScriptUtils.UndoubleQuotes(CStr(accessor.value.DoubleVal))
+                Dim strP1 As Double = accessor.value.DoubleVal
 
                 Dim target As Object = accessor.prev.result.Obj
                 target.LogBase = strP1

@@ -78,7 +78,7 @@ Public Class MarginBottomResolver
 
         Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             If accessor.isSettingValue Then
-                Dim doubleVal = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim doubleVal = accessor.value.DoubleVal
                 Dim obj = accessor.prev.result.Obj
                 obj.MarginBottom = doubleVal
                 ' A set returns the frame, not the new margin, as the step's result.
@@ -116,7 +116,7 @@ Public Class MarginBottomResolver
 
         Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             If accessor.isSettingValue Then
-                Dim doubleVal = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim doubleVal = accessor.value.DoubleVal
                 Dim obj = accessor.prev.result.Obj
                 obj.MarginBottom = doubleVal
                 ' As in the TextFrame action, a set yields the frame rather than the double.

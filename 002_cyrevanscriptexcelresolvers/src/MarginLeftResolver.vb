@@ -78,7 +78,7 @@ Public Class MarginLeftResolver
 
         Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             If accessor.isSettingValue Then
-                Dim doubleVal = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim doubleVal = accessor.value.DoubleVal
                 Dim obj = accessor.prev.result.Obj
                 obj.MarginLeft = doubleVal
                 ' After a set, the step's result is the frame itself, not the assigned margin.
@@ -117,7 +117,7 @@ Public Class MarginLeftResolver
 
         Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             If accessor.isSettingValue Then
-                Dim doubleVal = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim doubleVal = accessor.value.DoubleVal
                 Dim obj = accessor.prev.result.Obj
                 obj.MarginLeft = doubleVal
                 ' Mirrors the TextFrame action: a set returns the frame rather than the

@@ -76,7 +76,7 @@ Public Class MarginRightResolver
 
         Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             If accessor.isSettingValue Then
-                Dim doubleVal = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim doubleVal = accessor.value.DoubleVal
                 Dim obj = accessor.prev.result.Obj
                 obj.MarginRight = doubleVal
                 ' A set returns the frame as the step's result, not the margin just written.
@@ -114,7 +114,7 @@ Public Class MarginRightResolver
 
         Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             If accessor.isSettingValue Then
-                Dim doubleVal = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim doubleVal = accessor.value.DoubleVal
                 Dim obj = accessor.prev.result.Obj
                 obj.MarginRight = doubleVal
                 ' As with the TextFrame action, a set yields the frame rather than the double.

@@ -66,9 +66,8 @@ Public Class MaxChangeResolver
             ' On assignment the chain result stays the subject object, so the expression yields
             ' the application and not the new value.
             If accessor.isSettingValue Then
-                ' CStr formats the Double with the current culture, e.g. 0.001 becomes "0.001" or
-                ' "0,001". The late-bound assignment receives that string, not the number.
-                Dim z = ScriptUtils.UndoubleQuotes(CStr(accessor.value.DoubleVal))
+                ' The late-bound assignment receives the Double itself, not formatted text.
+                Dim z = accessor.value.DoubleVal
                 Dim x = DirectCast(accessor.prev.result.Obj, Object)
                 x.MaxChange = z
                 accessor.result = accessor.prev.result

@@ -69,9 +69,8 @@ Public Class MaximumScaleResolver
             ' On assignment the chain result stays the axis object, so the expression yields the
             ' axis rather than the new scale.
             If accessor.isSettingValue Then
-                ' CStr uses the current culture, e.g. 2.5 becomes "2.5" or "2,5". The late-bound
-                ' assignment receives that string.
-                Dim z = ScriptUtils.UndoubleQuotes(CStr(accessor.value.DoubleVal))
+                ' The late-bound assignment receives the Double itself, not formatted text.
+                Dim z = accessor.value.DoubleVal
                 Dim x = DirectCast(accessor.prev.result.Obj, Object)
                 x.MaximumScale = z
                 accessor.result = accessor.prev.result

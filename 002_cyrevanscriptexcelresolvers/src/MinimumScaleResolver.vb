@@ -73,10 +73,9 @@ Public Class MinimumScaleResolver
         Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             If accessor.isSettingValue Then
                 ' for assign value to a member, ex: workbook.title = "test"
-                Dim val As String = ScriptUtils.UndoubleQuotes(CStr(accessor.value.DoubleVal))
+                Dim val As Double = accessor.value.DoubleVal
 
-                ' The double is turned into text by CStr using the current culture, so 2.5
-                ' arrives as "2.5" or "2,5". MinimumScale always gets a String.
+                ' MinimumScale gets the double itself, not culture-formatted text.
                 accessor.prev.result.Obj.MinimumScale = val
                 ' The axis remains the result, so a following member applies to it rather than
                 ' to the number.

@@ -72,11 +72,9 @@ Public Class MinorUnitResolver
         Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             If accessor.isSettingValue Then
                 ' for assign value to a member, ex: workbook.title = "test"
-                Dim val As String = ScriptUtils.UndoubleQuotes(CStr(accessor.value.DoubleVal))
+                Dim val As Double = accessor.value.DoubleVal
 
-                ' CStr formats the double with the current culture. For example, 0.5 becomes
-                ' "0.5", or "0,5" under a comma-decimal culture, and that text is what
-                ' MinorUnit receives.
+                ' MinorUnit receives the double itself, not culture-formatted text.
                 accessor.prev.result.Obj.MinorUnit = val
                 ' After an assignment the axis stays the result, not the number.
                 accessor.result = accessor.prev.result

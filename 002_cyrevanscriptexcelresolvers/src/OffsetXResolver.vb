@@ -31,7 +31,7 @@ Public Class OffsetXResolver
             ' value as a double.
             If accessor.isSettingValue Then
                 ' setting the value for this property
-                Dim valueStr = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim valueStr = accessor.value.DoubleVal
                 Dim dataLabelObj = accessor.prev.result.Obj
                 dataLabelObj.OffsetX = valueStr
                 ' The setter yields the shadow object rather than the assigned value, so

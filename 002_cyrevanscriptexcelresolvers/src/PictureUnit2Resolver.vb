@@ -99,9 +99,8 @@ Public Class PictureUnit2Resolver
             ' The set path runs when the script assigns to PictureUnit2 rather than reading it.
             If accessor.isSettingValue Then
 
-                ' The double value goes through UndoubleQuotes and is held as a String before the
-                ' late-bound assignment.
-                Dim val As String = ScriptUtils.UndoubleQuotes( accessor.value.DoubleVal )
+                ' The double value is held as a Double for the late-bound assignment.
+                Dim val As Double = accessor.value.DoubleVal
                 Dim obj As Object = accessor.prev.result.Obj
                 ' Late-bound through Object, so a missing member raises at run time, not at
                 ' compile time.
@@ -155,7 +154,7 @@ Public Class PictureUnit2Resolver
 
             If accessor.isSettingValue Then
 
-                Dim val As String = ScriptUtils.UndoubleQuotes( accessor.value.DoubleVal )
+                Dim val As Double = accessor.value.DoubleVal
                 Dim obj As Object = accessor.prev.result.Obj
                 obj.PictureUnit2 = val
                 accessor.result = accessor.prev.result
@@ -204,7 +203,7 @@ Public Class PictureUnit2Resolver
 
             If accessor.isSettingValue Then
 
-                Dim val As String = ScriptUtils.UndoubleQuotes( accessor.value.DoubleVal )
+                Dim val As Double = accessor.value.DoubleVal
                 Dim obj As Object = accessor.prev.result.Obj
                 obj.PictureUnit2 = val
                 accessor.result = accessor.prev.result

@@ -68,10 +68,8 @@ Public Class RectangleBottomResolver
         End Function
         Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             If accessor.isSettingValue Then
-                ' The number is read through DoubleVal, turned into a String by
-                ' UndoubleQuotes, and assigned as that String. The late-bound property
-                ' therefore receives a String, not a Double.
-                Dim val As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                ' The number is read through DoubleVal and assigned as a Double.
+                Dim val As Double = accessor.value.DoubleVal
                 Dim o = accessor.prev.result.Obj
                 o.RectangleBottom = val
                 ' After a set, the result is the gradient itself, so the script can chain

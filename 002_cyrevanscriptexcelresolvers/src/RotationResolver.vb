@@ -88,8 +88,8 @@ Public Class RotationResolver
 
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             If accessor.isSettingValue Then
-                ' The chart action reads AnyVal, while the shape actions read DoubleVal. In both
-                ' cases the value becomes a String before it is assigned.
+                ' The chart action reads AnyVal, while the shape actions read DoubleVal. Here
+                ' the value becomes a String before it is assigned.
                 Dim value As String = ScriptUtils.UndoubleQuotes(accessor.value.AnyVal)
 
                 Dim obj As Object = accessor.prev.result.Obj
@@ -126,9 +126,8 @@ Public Class RotationResolver
 
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             If accessor.isSettingValue Then
-                ' The double is passed through UndoubleQuotes as a String, and late binding
-                ' converts it back for the property.
-                Dim value As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                ' The double is passed as such, and late binding converts it for the property.
+                Dim value As Double = accessor.value.DoubleVal
 
                 Dim obj As Object = accessor.prev.result.Obj
                 obj.Rotation = value
@@ -165,7 +164,7 @@ Public Class RotationResolver
 
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             If accessor.isSettingValue Then
-                Dim value As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim value As Double = accessor.value.DoubleVal
 
                 Dim obj As Object = accessor.prev.result.Obj
                 obj.Rotation = value

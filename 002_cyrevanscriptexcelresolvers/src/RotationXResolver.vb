@@ -74,9 +74,8 @@ Public Class RotationXResolver
 
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             If accessor.isSettingValue Then
-                ' The double is turned into a String here, so the numeric conversion is done by
-                ' late binding at assignment.
-                Dim value As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                ' The double is passed as such; late binding converts it at assignment.
+                Dim value As Double = accessor.value.DoubleVal
 
                 Dim obj As Object = accessor.prev.result.Obj
                 ' This call is late-bound; a subject lacking RotationX fails only when executed.

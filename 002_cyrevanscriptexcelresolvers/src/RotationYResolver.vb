@@ -74,9 +74,9 @@ Public Class RotationYResolver
 
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             If accessor.isSettingValue Then
-                ' The value is read as a double, then passed on as a String. Late binding converts
+                ' The value is read as a double and passed on as such. Late binding converts
                 ' it when RotationY is assigned.
-                Dim value As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim value As Double = accessor.value.DoubleVal
 
                 Dim obj As Object = accessor.prev.result.Obj
                 ' This call is late-bound; a missing RotationY member surfaces only at run time.

@@ -74,9 +74,9 @@ Public Class RotationZResolver
 
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             If accessor.isSettingValue Then
-                ' The double becomes a String before assignment, and late binding converts it for
+                ' The double is passed as such, and late binding converts it for
                 ' RotationZ.
-                Dim value As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim value As Double = accessor.value.DoubleVal
 
                 Dim obj As Object = accessor.prev.result.Obj
                 ' This call is late-bound; a subject without RotationZ fails only when this line

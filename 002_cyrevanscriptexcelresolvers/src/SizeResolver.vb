@@ -146,9 +146,8 @@ Public Class SizeResolver
             If accessor.isSettingValue Then
 
 
-                ' The Double is still routed through UndoubleQuotes and stored in a String
-                ' before assignment.
-                Dim value As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                ' The Double is assigned as such.
+                Dim value As Double = accessor.value.DoubleVal
                 Dim this = accessor.prev.result.Obj
 
                 this.Size = value

@@ -76,7 +76,7 @@ Public Class SplitHorizontalResolver
             ' isSettingValue selects between assigning SplitHorizontal and reading it.
             If accessor.isSettingValue Then
                 ' The double form of the script value is used, matching the declared DoubleType.
-                Dim v = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim v = accessor.value.DoubleVal
                 Dim window = accessor.prev.result.Obj
                 window.SplitHorizontal = v
                 ' Assignment yields the window as the result rather than the assigned number.

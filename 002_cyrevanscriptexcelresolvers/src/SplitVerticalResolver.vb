@@ -75,7 +75,7 @@ Public Class SplitVerticalResolver
             ' isSettingValue chooses between assigning SplitVertical and reading it.
             If accessor.isSettingValue Then
                 ' The double form of the script value is used, matching the declared DoubleType.
-                Dim v = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim v = accessor.value.DoubleVal
                 Dim window = accessor.prev.result.Obj
                 window.SplitVertical = v
                 ' Assignment leaves the window as the result, not the assigned number.

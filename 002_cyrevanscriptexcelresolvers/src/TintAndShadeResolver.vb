@@ -190,7 +190,7 @@ ExcelTabType.Id
             If accessor.isSettingValue Then
                 ' Taken with DoubleVal rather than AnyVal, so this path reads the script value
                 ' through its double accessor.
-                Dim value = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim value = accessor.value.DoubleVal
                 Dim colorformat = accessor.prev.result.Obj
                 colorformat.TintAndShade = value
                 accessor.result = accessor.prev.result

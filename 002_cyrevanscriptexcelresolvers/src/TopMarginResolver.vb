@@ -77,7 +77,7 @@ Public Class TopMarginResolver
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             ' isSettingValue chooses between assigning TopMargin and reading it back.
             If accessor.isSettingValue Then
-                Dim value As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim value As Double = accessor.value.DoubleVal
 
                 Dim subject = accessor.prev.result.Obj
                 subject.TopMargin = value

@@ -34,10 +34,9 @@ Public Class TopResolver
             ' isSettingValue selects between writing accessor.value into Top and reading Top.
             ' resolved is set to True in both branches.
             If accessor.isSettingValue Then
-                ' The number is passed through UndoubleQuotes and held as a String. The
-                ' assignment to Top below then relies on that String converting back to a
-                ' number when it is assigned. Every settable action below uses this same path.
-                Dim val As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                ' The number is held as a Double for the assignment to Top below. Every
+                ' settable action below uses this same path.
+                Dim val As Double = accessor.value.DoubleVal
                 ' obj is whatever the previous step of the access produced. Apart from the
                 ' type id test in CanHandle, nothing checks what it is before Top is used on
                 ' it.
@@ -109,7 +108,7 @@ Public Class TopResolver
 
         Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             If accessor.isSettingValue Then
-                Dim val As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim val As Double = accessor.value.DoubleVal
                 Dim obj = accessor.prev.result.Obj
                 obj.Top = val
                 accessor.result = accessor.prev.result
@@ -144,7 +143,7 @@ Public Class TopResolver
 
         Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             If accessor.isSettingValue Then
-                Dim val As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim val As Double = accessor.value.DoubleVal
                 Dim obj = accessor.prev.result.Obj
                 obj.Top = val
                 accessor.result = accessor.prev.result
@@ -178,7 +177,7 @@ Public Class TopResolver
 
         Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             If accessor.isSettingValue Then
-                Dim val As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim val As Double = accessor.value.DoubleVal
                 Dim obj = accessor.prev.result.Obj
                 obj.Top = val
                 accessor.result = accessor.prev.result
@@ -213,7 +212,7 @@ Public Class TopResolver
 
         Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             If accessor.isSettingValue Then
-                Dim val As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim val As Double = accessor.value.DoubleVal
                 Dim obj = accessor.prev.result.Obj
                 obj.Top = val
                 accessor.result = accessor.prev.result
@@ -247,7 +246,7 @@ Public Class TopResolver
 
         Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             If accessor.isSettingValue Then
-                Dim val As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim val As Double = accessor.value.DoubleVal
                 Dim obj = accessor.prev.result.Obj
                 obj.Top = val
                 accessor.result = accessor.prev.result
@@ -281,7 +280,7 @@ Public Class TopResolver
 
         Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             If accessor.isSettingValue Then
-                Dim val As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim val As Double = accessor.value.DoubleVal
                 Dim obj = accessor.prev.result.Obj
                 obj.Top = val
                 accessor.result = accessor.prev.result
@@ -315,7 +314,7 @@ Public Class TopResolver
 
         Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             If accessor.isSettingValue Then
-                Dim val As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim val As Double = accessor.value.DoubleVal
                 Dim obj = accessor.prev.result.Obj
                 obj.Top = val
                 accessor.result = accessor.prev.result
@@ -349,7 +348,7 @@ Public Class TopResolver
 
         Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             If accessor.isSettingValue Then
-                Dim val As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim val As Double = accessor.value.DoubleVal
                 Dim obj = accessor.prev.result.Obj
                 obj.Top = val
                 accessor.result = accessor.prev.result
@@ -443,7 +442,7 @@ Public Class TopResolver
 
         Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             If accessor.isSettingValue Then
-                Dim val As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim val As Double = accessor.value.DoubleVal
                 Dim obj = accessor.prev.result.Obj
                 obj.Top = val
                 accessor.result = accessor.prev.result
@@ -478,7 +477,7 @@ Public Class TopResolver
 
         Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             If accessor.isSettingValue Then
-                Dim val As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim val As Double = accessor.value.DoubleVal
                 Dim obj = accessor.prev.result.Obj
                 obj.Top = val
                 accessor.result = accessor.prev.result
@@ -512,7 +511,7 @@ Public Class TopResolver
 
         Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             If accessor.isSettingValue Then
-                Dim val As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim val As Double = accessor.value.DoubleVal
                 Dim obj = accessor.prev.result.Obj
                 obj.Top = val
                 accessor.result = accessor.prev.result
@@ -582,7 +581,7 @@ Public Class TopResolver
 
         Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             If accessor.isSettingValue Then
-                Dim val As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim val As Double = accessor.value.DoubleVal
                 Dim obj = accessor.prev.result.Obj
                 obj.Top = val
                 accessor.result = accessor.prev.result
@@ -616,7 +615,7 @@ Public Class TopResolver
 
         Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             If accessor.isSettingValue Then
-                Dim val As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim val As Double = accessor.value.DoubleVal
                 Dim obj = accessor.prev.result.Obj
                 obj.Top = val
                 accessor.result = accessor.prev.result
@@ -650,7 +649,7 @@ Public Class TopResolver
 
         Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             If accessor.isSettingValue Then
-                Dim val As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim val As Double = accessor.value.DoubleVal
                 Dim obj = accessor.prev.result.Obj
                 obj.Top = val
                 accessor.result = accessor.prev.result

@@ -61,7 +61,7 @@ Public Class TrackingResolver : Inherits AbstractExcelResolver
             If (accessor.isSettingValue) Then
                 ' The set path takes the double form of the script value, matching the DoubleType
                 ' result the read path returns.
-                Dim valueAny = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim valueAny = accessor.value.DoubleVal
                 Dim objpart = accessor.prev.result.Obj
                 objpart.Tracking = valueAny
                 ' Returns the format object, not the number, so a chained step continues on the

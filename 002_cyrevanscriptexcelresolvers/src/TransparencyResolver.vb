@@ -84,7 +84,7 @@ Public Class TransparencyResolver
 
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             If accessor.isSettingValue Then
-                Dim set_prop = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim set_prop = accessor.value.DoubleVal
                 Dim src_obj = accessor.prev.result.Obj
                 src_obj.Transparency = set_prop
                 ' After an assignment the fill format object stays the result, so the chain can go
@@ -122,7 +122,7 @@ Public Class TransparencyResolver
 
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             If accessor.isSettingValue Then
-                Dim set_prop = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim set_prop = accessor.value.DoubleVal
                 Dim src_obj = accessor.prev.result.Obj
                 src_obj.Transparency = set_prop
                 ' An assignment leaves the line format object as the result, not the number set.
@@ -159,7 +159,7 @@ Public Class TransparencyResolver
 
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             If accessor.isSettingValue Then
-                Dim set_prop = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim set_prop = accessor.value.DoubleVal
                 Dim src_obj = accessor.prev.result.Obj
                 src_obj.Transparency = set_prop
                 ' An assignment leaves the shadow format object as the result for the next step.

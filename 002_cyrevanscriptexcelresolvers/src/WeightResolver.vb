@@ -151,9 +151,9 @@ Public Class WeightResolver
 
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             If accessor.isSettingValue Then
-                ' DoubleVal is read here, yet like the other setters it passes through
-                ' UndoubleQuotes and a String before assignment.
-                Dim nValue As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                ' DoubleVal is read here and assigned as a Double, unlike the other setters,
+                ' which pass a String.
+                Dim nValue As Double = accessor.value.DoubleVal
                 Dim lf As Object = accessor.prev.result.Obj
                 lf.Weight = nValue
                 accessor.result = accessor.prev.result

@@ -163,10 +163,9 @@ Public Class WidthResolver
             ' application object itself, instead of the new width. A script can therefore keep
             ' working on the same object after the assignment.
             If accessor.isSettingValue Then
-                ' The incoming value is taken from DoubleVal and held as a String before the
-                ' assignment. Any conversion to a number is left to the late-bound property
-                ' set on the next line.
-                Dim value As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                ' The incoming value is taken from DoubleVal and held as a Double for the
+                ' late-bound property set on the next line.
+                Dim value As Double = accessor.value.DoubleVal
                 Dim obj As Object = accessor.prev.result.Obj
                 ' obj is typed Object, so Width is bound at run time. An object without a
                 ' settable Width property fails on this line rather than at compile time.
@@ -252,7 +251,7 @@ Public Class WidthResolver
           As Object
 
             If accessor.isSettingValue Then
-                Dim value As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim value As Double = accessor.value.DoubleVal
                 Dim obj As Object = accessor.prev.result.Obj
                 obj.Width = value
                 accessor.result = accessor.prev.result
@@ -295,7 +294,7 @@ Public Class WidthResolver
           As Object
 
             If accessor.isSettingValue Then
-                Dim value As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim value As Double = accessor.value.DoubleVal
                 Dim obj As Object = accessor.prev.result.Obj
                 obj.Width = value
                 accessor.result = accessor.prev.result
@@ -338,7 +337,7 @@ Public Class WidthResolver
           As Object
 
             If accessor.isSettingValue Then
-                Dim value As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim value As Double = accessor.value.DoubleVal
                 Dim obj As Object = accessor.prev.result.Obj
                 obj.Width = value
                 accessor.result = accessor.prev.result
@@ -381,7 +380,7 @@ Public Class WidthResolver
           As Object
 
             If accessor.isSettingValue Then
-                Dim value As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim value As Double = accessor.value.DoubleVal
                 Dim obj As Object = accessor.prev.result.Obj
                 obj.Width = value
                 accessor.result = accessor.prev.result
@@ -424,7 +423,7 @@ Public Class WidthResolver
           As Object
 
             If accessor.isSettingValue Then
-                Dim value As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim value As Double = accessor.value.DoubleVal
                 Dim obj As Object = accessor.prev.result.Obj
                 obj.Width = value
                 accessor.result = accessor.prev.result
@@ -540,7 +539,7 @@ Public Class WidthResolver
           As Object
 
             If accessor.isSettingValue Then
-                Dim value As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim value As Double = accessor.value.DoubleVal
                 Dim obj As Object = accessor.prev.result.Obj
                 obj.Width = value
                 accessor.result = accessor.prev.result
@@ -583,7 +582,7 @@ Public Class WidthResolver
           As Object
 
             If accessor.isSettingValue Then
-                Dim value As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim value As Double = accessor.value.DoubleVal
                 Dim obj As Object = accessor.prev.result.Obj
                 obj.Width = value
                 accessor.result = accessor.prev.result
@@ -625,7 +624,7 @@ Public Class WidthResolver
           As Object
 
             If accessor.isSettingValue Then
-                Dim value As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim value As Double = accessor.value.DoubleVal
                 Dim obj As Object = accessor.prev.result.Obj
                 obj.Width = value
                 accessor.result = accessor.prev.result
@@ -709,7 +708,7 @@ Public Class WidthResolver
           As Object
 
             If accessor.isSettingValue Then
-                Dim value As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim value As Double = accessor.value.DoubleVal
                 Dim obj As Object = accessor.prev.result.Obj
                 obj.Width = value
                 accessor.result = accessor.prev.result
@@ -752,7 +751,7 @@ Public Class WidthResolver
           As Object
 
             If accessor.isSettingValue Then
-                Dim value As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim value As Double = accessor.value.DoubleVal
                 Dim obj As Object = accessor.prev.result.Obj
                 obj.Width = value
                 accessor.result = accessor.prev.result
@@ -795,7 +794,7 @@ Public Class WidthResolver
           As Object
 
             If accessor.isSettingValue Then
-                Dim value As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                Dim value As Double = accessor.value.DoubleVal
                 Dim obj As Object = accessor.prev.result.Obj
                 obj.Width = value
                 accessor.result = accessor.prev.result

@@ -133,10 +133,8 @@ Public Class MajorUnitResolver
                                           ByVal accessor As ElementAccessor) As Object
 
             If (accessor.isSettingValue) Then
-                ' DoubleVal is read and then carried as a string. The late-bound assignment
-                ' converts it back to a number, so the string form must be one that conversion
-                ' accepts.
-                Dim val As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                ' DoubleVal is read and carried as a Double to the late-bound assignment.
+                Dim val As Double = accessor.value.DoubleVal
                 Dim srcObj As Object = accessor.prev.result.Obj
                 srcObj.MajorUnit = val
                 ' A set returns the axis, not the assigned unit.

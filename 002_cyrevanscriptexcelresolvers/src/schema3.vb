@@ -584,9 +584,8 @@ Public Class Backward2Resolver
 
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             If (accessor.isSettingValue) Then
-                ' DoubleVal is run through UndoubleQuotes and kept as a String. No parse to Double
-                ' happens here, and the late-bound set does any conversion.
-                Dim val2 As String = ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                ' DoubleVal is kept as a Double, and the late-bound set does any conversion.
+                Dim val2 As Double = accessor.value.DoubleVal
                 'Lets set value for backward2
                 Dim obj As Object = accessor.prev.result.Obj
                 ' A value the trendline cannot take fails in this call. On success the trendline

@@ -88,11 +88,10 @@ Public Class TextureOffsetXResolver
 
         Public Overrides Function Execute(ByVal resolver As common.IElementResolver, ByVal scope As common.Scope, ByVal context As common.ElementContext, ByVal accessor As common.ElementAccessor) As Object
             If accessor.isSettingValue Then
-                ' The double is passed through UndoubleQuotes and held as a string. It becomes a
-                ' number again only when the late-bound property is assigned.
-                Dim value As String = common.ScriptUtils.UndoubleQuotes(accessor.value.DoubleVal)
+                ' The double is held as a Double for the late-bound property assignment.
+                Dim value As Double = accessor.value.DoubleVal
                 Dim obj As Object = accessor.prev.result.Obj
-                ' This is a late-bound set, so the string is converted to the property's type at
+                ' This is a late-bound set, so the value is converted to the property's type at
                 ' run time. A value that cannot convert throws here.
                 obj.TextureOffsetX = value
                 ' A set passes the fill format on, so chained steps keep acting on it.

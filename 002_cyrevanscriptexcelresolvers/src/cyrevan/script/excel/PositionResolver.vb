@@ -168,9 +168,8 @@ Public Class PositionResolver
     End Function
     Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
       If accessor.isSettingValue Then
-        ' The double goes through CStr before assignment, so Position receives text such as "0.5"
-        ' rather than a number.
-        Dim val As String = ScriptUtils.UndoubleQuotes(CStr(accessor.value.DoubleVal))
+        ' Position receives the double itself rather than text.
+        Dim val As Double = accessor.value.DoubleVal
         Dim prev As Object = accessor.prev.result.Obj
         prev.Position = val
         accessor.result = accessor.prev.result
