@@ -95,7 +95,7 @@ Public Class CaptionResolver
             If accessor.isSettingValue Then
                 ' The setter reads StrVal, the string field of the script value, where the
                 ' Caps resolver takes AnyVal.
-                Dim v As String = ScriptUtils.UndoubleQuotes(CStr(accessor.value.StrVal))
+                Dim v As String = ScriptUtils.UndoubleQuotes(accessor.value.StrVal)
 
                 ' Obj is late-bound, so Caption is looked up on the Office object at run time.
                 ' A missing member fails only when the script runs.
@@ -143,7 +143,7 @@ Public Class CaptionResolver
 
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             If accessor.isSettingValue Then
-                Dim v As String = ScriptUtils.UndoubleQuotes(CStr(accessor.value.StrVal))
+                Dim v As String = ScriptUtils.UndoubleQuotes(accessor.value.StrVal)
 
                 With accessor.prev.result.Obj
                     ' Same late-bound assignment as in the button action. The four Execute
@@ -187,7 +187,7 @@ Public Class CaptionResolver
 
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             If accessor.isSettingValue Then
-                Dim v As String = ScriptUtils.UndoubleQuotes(CStr(accessor.value.StrVal))
+                Dim v As String = ScriptUtils.UndoubleQuotes(accessor.value.StrVal)
 
                 With accessor.prev.result.Obj
                     .Caption = v
@@ -229,7 +229,7 @@ Public Class CaptionResolver
 
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             If accessor.isSettingValue Then
-                Dim v As String = ScriptUtils.UndoubleQuotes(CStr(accessor.value.StrVal))
+                Dim v As String = ScriptUtils.UndoubleQuotes(accessor.value.StrVal)
 
                 With accessor.prev.result.Obj
                     .Caption = v

@@ -297,9 +297,9 @@ Public Class ItemResolver
             ' for accessors, obj can be provided in param list
             '
             Dim target As Object = accessor.prev.result.Obj
-            ' CType to Object only widens param1. Any turning of the script value into a
+            ' param1 is passed on as it came. Any turning of the script value into a
             ' number or key is left to ParseAccessorParam.
-            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(CType(accessor.param1, Object))
+            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
             ' Late-bound call on the collection, resolved at run time, which compiles only
             ' with Option Strict Off. An index out of range or an unknown key makes Item
             ' throw. In that case this method sets neither accessor.result nor
@@ -356,7 +356,7 @@ Public Class ItemResolver
             ' for accessors, obj can be provided in param list
             '
             Dim target As Object = accessor.prev.result.Obj
-            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(CType(accessor.param1, Object))
+            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
             ' Late-bound Item on the controls collection. A bad index or key throws, and then
             ' neither result nor resolved is set.
             Dim result As Object = target.Item(m_Index)
@@ -410,7 +410,7 @@ Public Class ItemResolver
             ' for accessors, obj can be provided in param list
             '
             Dim target As Object = accessor.prev.result.Obj
-            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(CType(accessor.param1, Object))
+            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
             ' The index can be a number or a key, because it was registered as ObjectType. A
             ' failed lookup throws from Item.
             Dim result As Object = target.Item(m_Index)
@@ -464,7 +464,7 @@ Public Class ItemResolver
             Dim target As Object = accessor.prev.result.Obj
             ' The raw parameter is turned into the index by ParseAccessorParam. It was
             ' registered as IntegerType for a Long index.
-            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(CType(accessor.param1, Object))
+            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
             ' Late-bound Item. An index outside the node list throws, leaving the accessor
             ' unchanged by this method.
             Dim result As Object = target.Item(m_Index)
@@ -516,7 +516,7 @@ Public Class ItemResolver
             ' for accessors, obj can be provided in param list
             '
             Dim target As Object = accessor.prev.result.Obj
-            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(CType(accessor.param1, Object))
+            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
             ' A Variant index, registered as ObjectType. An unknown key or position makes Item
             ' throw.
             Dim result As Object = target.Item(m_Index)
@@ -568,7 +568,7 @@ Public Class ItemResolver
             ' for accessors, obj can be provided in param list
             '
             Dim target As Object = accessor.prev.result.Obj
-            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(CType(accessor.param1, Object))
+            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
             ' Late-bound Item with a Variant index. A failed lookup throws before any state is
             ' stored.
             Dim result As Object = target.Item(m_Index)
@@ -621,7 +621,7 @@ Public Class ItemResolver
             ' for accessors, obj can be provided in param list
             '
             Dim target As Object = accessor.prev.result.Obj
-            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(CType(accessor.param1, Object))
+            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
             ' Late-bound Item with a Variant index. A failed lookup throws before any state is
             ' stored.
             Dim result As Object = target.Item(m_Index)
@@ -673,7 +673,7 @@ Public Class ItemResolver
             ' for accessors, obj can be provided in param list
             '
             Dim target As Object = accessor.prev.result.Obj
-            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(CType(accessor.param1, Object))
+            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
             ' A Long index, registered as IntegerType. An index out of range makes Item throw.
             Dim result As Object = target.Item(m_Index)
             ' Wrapped as a CustomXMLValidationError for later actions.
@@ -724,7 +724,7 @@ Public Class ItemResolver
             ' for accessors, obj can be provided in param list
             '
             Dim target As Object = accessor.prev.result.Obj
-            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(CType(accessor.param1, Object))
+            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
             ' A Long index, registered as IntegerType. An index out of range makes Item throw.
             Dim result As Object = target.Item(m_Index)
             ' Wrapped as a DocumentInspector for later actions.
@@ -777,7 +777,7 @@ Public Class ItemResolver
             Dim target As Object = accessor.prev.result.Obj
             ' The local follows the lIndex parameter name, but the value still comes from
             ' param1.
-            Dim m_lIndex As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(CType(accessor.param1, Object))
+            Dim m_lIndex As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
             ' A Long index. A version number outside the collection makes Item throw.
             Dim result As Object = target.Item(m_lIndex)
             ' Wrapped as a DocumentLibraryVersion for later actions.
@@ -828,7 +828,7 @@ Public Class ItemResolver
             ' for accessors, obj can be provided in param list
             '
             Dim target As Object = accessor.prev.result.Obj
-            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(CType(accessor.param1, Object))
+            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
             ' The index can be a position or a property name. An unknown name makes Item
             ' throw, and the accessor is left unset.
             Dim result As Object = target.Item(m_Index)
@@ -938,7 +938,7 @@ Public Class ItemResolver
             ' for accessors, obj can be provided in param list
             '
             Dim target As Object = accessor.prev.result.Obj
-            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(CType(accessor.param1, Object))
+            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
             ' A Long index, registered as IntegerType. An index out of range makes Item throw.
             Dim result As Object = target.Item(m_Index)
             ' Wrapped as a FileDialogFilter for later actions.
@@ -989,7 +989,7 @@ Public Class ItemResolver
             ' for accessors, obj can be provided in param list
             '
             Dim target As Object = accessor.prev.result.Obj
-            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(CType(accessor.param1, Object))
+            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
             ' A Long index into the selected paths. An index out of range makes Item throw.
             Dim result As Object = target.Item(m_Index)
             ' CStr converts the selected item to a String. A value that cannot be converted
@@ -1041,7 +1041,7 @@ Public Class ItemResolver
             ' for accessors, obj can be provided in param list
             '
             Dim target As Object = accessor.prev.result.Obj
-            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(CType(accessor.param1, Object))
+            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
             ' A Long index, registered as IntegerType. An index out of range makes Item throw.
             Dim result As Object = target.Item(m_Index)
             ' Wrapped as a GradientStop for later actions.
@@ -1092,7 +1092,7 @@ Public Class ItemResolver
             ' for accessors, obj can be provided in param list
             '
             Dim target As Object = accessor.prev.result.Obj
-            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(CType(accessor.param1, Object))
+            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
             ' A Variant index, so a number or a key. A failed lookup throws from Item.
             Dim result As Object = target.Item(m_Index)
             ' Wrapped as a MetaProperty for later actions.
@@ -1199,7 +1199,7 @@ Public Class ItemResolver
             '
             Dim target As Object = accessor.prev.result.Obj
             ' The local follows the varIndex name, but the value still comes from param1.
-            Dim m_varIndex As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(CType(accessor.param1, Object))
+            Dim m_varIndex As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
             ' A Variant index, so a number or a column key. A failed lookup throws from Item.
             Dim result As Object = target.Item(m_varIndex)
             ' The column comes back as plain ObjectType, so later steps get no Office-specific
@@ -1250,7 +1250,7 @@ Public Class ItemResolver
             ' for accessors, obj can be provided in param list
             '
             Dim target As Object = accessor.prev.result.Obj
-            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(CType(accessor.param1, Object))
+            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
             ' A Long index, registered as IntegerType. An index out of range makes Item throw.
             Dim result As Object = target.Item(m_Index)
             ' The filter comes back as plain ObjectType, like the odsocolumns result.
@@ -1301,7 +1301,7 @@ Public Class ItemResolver
             ' for accessors, obj can be provided in param list
             '
             Dim target As Object = accessor.prev.result.Obj
-            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(CType(accessor.param1, Object))
+            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
             ' A Variant index, so a number or a key. A failed lookup throws from Item.
             Dim result As Object = target.Item(m_Index)
             ' Wrapped as a UserPermission for later actions.
@@ -1352,7 +1352,7 @@ Public Class ItemResolver
             ' for accessors, obj can be provided in param list
             '
             Dim target As Object = accessor.prev.result.Obj
-            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(CType(accessor.param1, Object))
+            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
             ' A Variant index, registered as ObjectType. A failed lookup throws from Item.
             Dim result As Object = target.Item(m_Index)
             ' Wrapped as a RulerLevel2 for later actions.
@@ -1403,7 +1403,7 @@ Public Class ItemResolver
             ' for accessors, obj can be provided in param list
             '
             Dim target As Object = accessor.prev.result.Obj
-            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(CType(accessor.param1, Object))
+            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
             ' A Long index, registered as IntegerType. An index out of range makes Item throw.
             Dim result As Object = target.Item(m_Index)
             ' Wrapped as a ScopeFolder, the same result type searchfolders produces.
@@ -1454,7 +1454,7 @@ Public Class ItemResolver
             ' for accessors, obj can be provided in param list
             '
             Dim target As Object = accessor.prev.result.Obj
-            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(CType(accessor.param1, Object))
+            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
             ' A Long index, registered as IntegerType. An index out of range makes Item throw.
             Dim result As Object = target.Item(m_Index)
             ' The same wrapper as in action_scopefolders_item, so a search folder and a scope
@@ -1506,7 +1506,7 @@ Public Class ItemResolver
             ' for accessors, obj can be provided in param list
             '
             Dim target As Object = accessor.prev.result.Obj
-            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(CType(accessor.param1, Object))
+            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
             ' A Long index, registered as IntegerType. An index out of range makes Item throw.
             Dim result As Object = target.Item(m_Index)
             ' Wrapped as a SearchScope for later actions.
@@ -1556,7 +1556,7 @@ Public Class ItemResolver
             ' for accessors, obj can be provided in param list
             '
             Dim target As Object = accessor.prev.result.Obj
-            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(CType(accessor.param1, Object))
+            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
             ' A Variant index, so a number or a key. A failed lookup throws from Item.
             Dim result As Object = target.Item(m_Index)
             ' Wrapped as a PolicyItem for later actions.
@@ -1608,7 +1608,7 @@ Public Class ItemResolver
             ' for accessors, obj can be provided in param list
             '
             Dim target As Object = accessor.prev.result.Obj
-            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(CType(accessor.param1, Object))
+            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
             ' A Long index, registered as IntegerType. An index out of range makes Item throw.
             Dim result As Object = target.Item(m_Index)
             ' Wrapped as a SharedWorkspaceFile for later actions.
@@ -1659,7 +1659,7 @@ Public Class ItemResolver
             ' for accessors, obj can be provided in param list
             '
             Dim target As Object = accessor.prev.result.Obj
-            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(CType(accessor.param1, Object))
+            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
             ' A Long index, registered as IntegerType. An index out of range makes Item throw.
             Dim result As Object = target.Item(m_Index)
             ' Wrapped as a SharedWorkspaceFolder for later actions.
@@ -1710,7 +1710,7 @@ Public Class ItemResolver
             ' for accessors, obj can be provided in param list
             '
             Dim target As Object = accessor.prev.result.Obj
-            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(CType(accessor.param1, Object))
+            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
             ' A Long index, registered as IntegerType. An index out of range makes Item throw.
             Dim result As Object = target.Item(m_Index)
             ' Wrapped as a SharedWorkspaceLink for later actions.
@@ -1761,7 +1761,7 @@ Public Class ItemResolver
             ' for accessors, obj can be provided in param list
             '
             Dim target As Object = accessor.prev.result.Obj
-            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(CType(accessor.param1, Object))
+            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
             ' A Long index, registered as IntegerType. An index out of range makes Item throw.
             Dim result As Object = target.Item(m_Index)
             ' Wrapped as a SharedWorkspaceMember for later actions.
@@ -1812,7 +1812,7 @@ Public Class ItemResolver
             ' for accessors, obj can be provided in param list
             '
             Dim target As Object = accessor.prev.result.Obj
-            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(CType(accessor.param1, Object))
+            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
             ' A Long index, registered as IntegerType. An index out of range makes Item throw.
             Dim result As Object = target.Item(m_Index)
             ' Wrapped as a SharedWorkspaceTask for later actions.
@@ -1863,7 +1863,7 @@ Public Class ItemResolver
             '
             Dim target As Object = accessor.prev.result.Obj
             ' The local follows the iSig name, but the value still comes from param1.
-            Dim m_iSig As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(CType(accessor.param1, Object))
+            Dim m_iSig As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
             ' A Long index, registered as IntegerType. An index out of range makes Item throw.
             Dim result As Object = target.Item(m_iSig)
             ' Wrapped as a Signature for later actions.
@@ -1914,7 +1914,7 @@ Public Class ItemResolver
             ' for accessors, obj can be provided in param list
             '
             Dim target As Object = accessor.prev.result.Obj
-            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(CType(accessor.param1, Object))
+            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
             ' A Variant index, registered as ObjectType. A failed lookup throws from Item.
             Dim result As Object = target.Item(m_Index)
             ' Wrapped as a TabStop2 for later actions.
@@ -1966,7 +1966,7 @@ Public Class ItemResolver
             ' for accessors, obj can be provided in param list
             '
             Dim target As Object = accessor.prev.result.Obj
-            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(CType(accessor.param1, Object))
+            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
             ' A Variant index, registered as ObjectType. A failed lookup throws from Item.
             Dim result As Object = target.Item(m_Index)
             ' Wrapping in OfficeTextRange2Type keeps the result a TextRange2, which is the
@@ -2020,7 +2020,7 @@ Public Class ItemResolver
             Dim target As Object = accessor.prev.result.Obj
             ' The parameter was registered with the MsoFontLanguageIndex type id, and its
             ' value reaches Item as ParseAccessorParam returns it.
-            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(CType(accessor.param1, Object))
+            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
             ' Late-bound Item. A language index the collection does not accept makes it throw.
             Dim result As Object = target.Item(m_Index)
             ' Wrapped as a ThemeFont for later actions.
@@ -2073,7 +2073,7 @@ Public Class ItemResolver
             Dim target As Object = accessor.prev.result.Obj
             ' The parameter was registered with the MsoCharacterSet type id, and its value
             ' reaches Item as ParseAccessorParam returns it.
-            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(CType(accessor.param1, Object))
+            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
             ' Late-bound Item. A character set the collection does not accept makes it throw.
             Dim result As Object = target.Item(m_Index)
             ' Wrapped as a WebPageFont for later actions.
@@ -2125,7 +2125,7 @@ Public Class ItemResolver
             ' for accessors, obj can be provided in param list
             '
             Dim target As Object = accessor.prev.result.Obj
-            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(CType(accessor.param1, Object))
+            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
             ' A Long index, registered as IntegerType. An index out of range makes Item throw.
             Dim result As Object = target.Item(m_Index)
             ' Wrapped as a WorkflowTask for later actions.
@@ -2176,7 +2176,7 @@ Public Class ItemResolver
             ' for accessors, obj can be provided in param list
             '
             Dim target As Object = accessor.prev.result.Obj
-            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(CType(accessor.param1, Object))
+            Dim m_Index As Object = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
             ' A Long index, registered as IntegerType. An index out of range makes Item throw.
             Dim result As Object = target.Item(m_Index)
             ' Wrapped as a WorkflowTemplate for later actions.

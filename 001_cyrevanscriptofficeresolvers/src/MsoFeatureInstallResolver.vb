@@ -70,7 +70,7 @@ Public Class msoFeatureInstallOnDemandResolver
         Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             ' Fixed at 1, the Office value of msoFeatureInstallOnDemand. Scripts pass the
             ' number on, so it must match Office.
-            Dim result As Result = IntegerType.Result(CInt(1))
+            Dim result As Result = IntegerType.Result(1)
             accessor.result = result
             accessor.resolved = True
             Return accessor.result
@@ -138,7 +138,7 @@ Public Class msoFeatureInstallOnDemandWithUIResolver
 
         Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             ' Fixed at 2, the Office value of msoFeatureInstallOnDemandWithUI.
-            Dim result As Result = IntegerType.Result(CInt(2))
+            Dim result As Result = IntegerType.Result(2)
             accessor.result = result
             accessor.resolved = True
             Return accessor.result

@@ -73,7 +73,7 @@ Public Class msoFileDialogFilePickerResolver
         Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             ' Fixed at 3, the Office value of msoFileDialogFilePicker. Scripts pass this
             ' integer on unchanged, so it must not drift from Office.
-            Dim result As Result = IntegerType.Result(CInt(3))
+            Dim result As Result = IntegerType.Result(3)
             accessor.result = result
             ' The result and the resolved flag are both set on the accessor before the result
             ' is returned.
@@ -145,7 +145,7 @@ Public Class msoFileDialogFolderPickerResolver
 
         Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             ' Fixed at 4, the Office value of msoFileDialogFolderPicker.
-            Dim result As Result = IntegerType.Result(CInt(4))
+            Dim result As Result = IntegerType.Result(4)
             accessor.result = result
             accessor.resolved = True
             Return accessor.result
@@ -215,7 +215,7 @@ Public Class msoFileDialogOpenResolver
             ' Fixed at 1, the Office value of msoFileDialogOpen. The dialog-type values are
             ' Open 1, SaveAs 2, FilePicker 3 and FolderPicker 4, which is not the order of the
             ' classes here.
-            Dim result As Result = IntegerType.Result(CInt(1))
+            Dim result As Result = IntegerType.Result(1)
             accessor.result = result
             accessor.resolved = True
             Return accessor.result
@@ -283,7 +283,7 @@ Public Class msoFileDialogSaveAsResolver
 
         Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             ' Fixed at 2, the Office value of msoFileDialogSaveAs.
-            Dim result As Result = IntegerType.Result(CInt(2))
+            Dim result As Result = IntegerType.Result(2)
             accessor.result = result
             accessor.resolved = True
             Return accessor.result

@@ -74,7 +74,7 @@ Public Class msoFileDialogViewDetailsResolver
         Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             ' Fixed at 2, the Office value of msoFileDialogViewDetails. Scripts receive the
             ' plain integer, so a change here silently selects another view.
-            Dim result As Result = IntegerType.Result(CInt(2))
+            Dim result As Result = IntegerType.Result(2)
             accessor.result = result
             ' Both the result and the resolved flag are set on the accessor, and the same
             ' result object is returned.
@@ -152,7 +152,7 @@ Public Class msoFileDialogViewLargeIconsResolver
 
         Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             ' Fixed at 6, the Office value of msoFileDialogViewLargeIcons.
-            Dim result As Result = IntegerType.Result(CInt(6))
+            Dim result As Result = IntegerType.Result(6)
             accessor.result = result
             accessor.resolved = True
             Return accessor.result
@@ -225,7 +225,7 @@ Public Class msoFileDialogViewListResolver
             ' Fixed at 1, the value Office assigns to msoFileDialogViewList. The view values
             ' run 1 to 7 (List 1, Details 2, Properties 3, Preview 4, Thumbnail 5, LargeIcons
             ' 6, SmallIcons 7), which is not the order of the classes in this file.
-            Dim result As Result = IntegerType.Result(CInt(1))
+            Dim result As Result = IntegerType.Result(1)
             accessor.result = result
             accessor.resolved = True
             Return accessor.result
@@ -298,7 +298,7 @@ Public Class msoFileDialogViewPreviewResolver
             ' Fixed at 4, the Office value of msoFileDialogViewPreview.
             ' msoFileDialogFolderPicker in the dialog-type set is also 4, and only the subject
             ' type tells them apart.
-            Dim result As Result = IntegerType.Result(CInt(4))
+            Dim result As Result = IntegerType.Result(4)
             accessor.result = result
             accessor.resolved = True
             Return accessor.result
@@ -369,7 +369,7 @@ Public Class msoFileDialogViewPropertiesResolver
 
         Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             ' Fixed at 3, the Office value of msoFileDialogViewProperties.
-            Dim result As Result = IntegerType.Result(CInt(3))
+            Dim result As Result = IntegerType.Result(3)
             accessor.result = result
             accessor.resolved = True
             Return accessor.result
@@ -528,7 +528,7 @@ Public Class msoFileDialogViewSmallIconsResolver
         Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             ' Fixed at 7, the Office value of msoFileDialogViewSmallIcons and the highest in
             ' this set.
-            Dim result As Result = IntegerType.Result(CInt(7))
+            Dim result As Result = IntegerType.Result(7)
             accessor.result = result
             accessor.resolved = True
             Return accessor.result
@@ -599,7 +599,7 @@ Public Class msoFileDialogViewThumbnailResolver
 
         Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             ' Fixed at 5, the Office value of msoFileDialogViewThumbnail.
-            Dim result As Result = IntegerType.Result(CInt(5))
+            Dim result As Result = IntegerType.Result(5)
             accessor.result = result
             accessor.resolved = True
             Return accessor.result

@@ -472,7 +472,7 @@ Public Class AddNonVisibleSignatureResolver
                 Dim obj = accessor.prev.result.Obj
                 Dim arg1 = ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim val = obj.AddNonVisibleSignature(arg1)
-                accessor.result = OfficeSignatureType.Result(CType(val, Object))
+                accessor.result = OfficeSignatureType.Result(val)
                 accessor.resolved = True
             End If
             Return accessor.result

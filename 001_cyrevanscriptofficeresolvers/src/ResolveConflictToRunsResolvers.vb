@@ -28,11 +28,11 @@ Public Class ResolveConflictResolver
             Return False
         End Function
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
-            Dim param0 As Object = CType(accessor.prev.result.Obj, Object)
+            Dim param0 As Object = accessor.prev.result.Obj
 
             ' The script argument goes through ParseAccessorParam, and whatever comes back is
             ' passed on to the member unchanged.
-            Dim param1 As Object = ScriptUtils.ParseAccessorParam(CType(accessor.param1, Object))
+            Dim param1 As Object = ScriptUtils.ParseAccessorParam(accessor.param1)
 
             ' param0 is declared As Object, so ResolveConflict is bound at run time. This
             ' needs Option Strict Off. If the object has no such member, the error appears
@@ -120,7 +120,7 @@ Public Class RestoreResolver
             Return False
         End Function
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
-            Dim param0 As Object = CType(accessor.prev.result.Obj, Object)
+            Dim param0 As Object = accessor.prev.result.Obj
 
             Dim ret As Object = param0.Restore()
 
@@ -200,7 +200,7 @@ Public Class RightIndentResolver
                 ' part. The late-bound assignment below converts it to the member's type.
                 Dim param0 As Double = accessor.value.DoubleVal
 
-                Dim param1 As Object = CType(accessor.prev.result.Obj, Object)
+                Dim param1 As Object = accessor.prev.result.Obj
                 param1.RightIndent = param0
 
                 ' A set returns the previous result, not the assigned value. A chain that
@@ -209,7 +209,7 @@ Public Class RightIndentResolver
                 accessor.result = accessor.prev.result
                 accessor.resolved = True
             Else
-                Dim param0 As Object = CType(accessor.prev.result.Obj, Object)
+                Dim param0 As Object = accessor.prev.result.Obj
 
                 Dim ret As Object = param0.RightIndent
 
@@ -285,25 +285,25 @@ Public Class RotatedBoundsResolver
             Return False
         End Function
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
-            Dim param0 As Object = CType(accessor.prev.result.Obj, Object)
+            Dim param0 As Object = accessor.prev.result.Obj
 
             ' Every coordinate is parsed before the call. A failure in any ParseAccessorParam
             ' call stops the action before RotatedBounds runs.
-            Dim param1 As Object = ScriptUtils.ParseAccessorParam(CType(accessor.param1, Object))
+            Dim param1 As Object = ScriptUtils.ParseAccessorParam(accessor.param1)
 
-            Dim param2 As Object = ScriptUtils.ParseAccessorParam(CType(accessor.param2, Object))
+            Dim param2 As Object = ScriptUtils.ParseAccessorParam(accessor.param2)
 
-            Dim param3 As Object = ScriptUtils.ParseAccessorParam(CType(accessor.param3, Object))
+            Dim param3 As Object = ScriptUtils.ParseAccessorParam(accessor.param3)
 
-            Dim param4 As Object = ScriptUtils.ParseAccessorParam(CType(accessor.param4, Object))
+            Dim param4 As Object = ScriptUtils.ParseAccessorParam(accessor.param4)
 
-            Dim param5 As Object = ScriptUtils.ParseAccessorParam(CType(accessor.param5, Object))
+            Dim param5 As Object = ScriptUtils.ParseAccessorParam(accessor.param5)
 
-            Dim param6 As Object = ScriptUtils.ParseAccessorParam(CType(accessor.param6, Object))
+            Dim param6 As Object = ScriptUtils.ParseAccessorParam(accessor.param6)
 
-            Dim param7 As Object = ScriptUtils.ParseAccessorParam(CType(accessor.param7, Object))
+            Dim param7 As Object = ScriptUtils.ParseAccessorParam(accessor.param7)
 
-            Dim param8 As Object = ScriptUtils.ParseAccessorParam(CType(accessor.param8, Object))
+            Dim param8 As Object = ScriptUtils.ParseAccessorParam(accessor.param8)
 
             ' All eight parsed values go to RotatedBounds positionally. The action reads
             ' nothing back from the call and always reports an empty result.
@@ -399,7 +399,7 @@ Public Class RowCountResolver
             Return False
         End Function
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
-            Dim param0 As Object = CType(accessor.prev.result.Obj, Object)
+            Dim param0 As Object = accessor.prev.result.Obj
 
             ' RowCount is read late-bound as Object and handed to IntegerType.Result without
             ' any conversion in this class.
@@ -483,7 +483,7 @@ Public Class RowIndexResolver
                 ' below converts it back to the member's type.
                 Dim param0 As String = ScriptUtils.UndoubleQuotes(CStr(accessor.value.IntegerVal))
 
-                Dim param1 As Object = CType(accessor.prev.result.Obj, Object)
+                Dim param1 As Object = accessor.prev.result.Obj
                 param1.RowIndex = param0
 
                 ' As with RightIndent, a set passes the command bar on unchanged instead of
@@ -491,7 +491,7 @@ Public Class RowIndexResolver
                 accessor.result = accessor.prev.result
                 accessor.resolved = True
             Else
-                Dim param0 As Object = CType(accessor.prev.result.Obj, Object)
+                Dim param0 As Object = accessor.prev.result.Obj
 
                 Dim ret As Object = param0.RowIndex
 
@@ -565,7 +565,7 @@ Public Class RtlRunResolver
             Return False
         End Function
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
-            Dim param0 As Object = CType(accessor.prev.result.Obj, Object)
+            Dim param0 As Object = accessor.prev.result.Obj
 
             ' RtlRun takes no arguments and returns nothing here. The only requirement is a
             ' TextRange2 subject.
@@ -642,11 +642,11 @@ Public Class RunsResolver
             Return False
         End Function
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
-            Dim param0 As Object = CType(accessor.prev.result.Obj, Object)
+            Dim param0 As Object = accessor.prev.result.Obj
 
-            Dim param1 As Object = ScriptUtils.ParseAccessorParam(CType(accessor.param1, Object))
+            Dim param1 As Object = ScriptUtils.ParseAccessorParam(accessor.param1)
 
-            Dim param2 As Object = ScriptUtils.ParseAccessorParam(CType(accessor.param2, Object))
+            Dim param2 As Object = ScriptUtils.ParseAccessorParam(accessor.param2)
 
             ' Runs is bound at run time, like every member call in this file. Argument types
             ' are checked only by the Office object.

@@ -101,7 +101,7 @@ Public Class msoThemeColorMixedResolver
         Public Overloads Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             ' Mixed resolves to -2. It is the only negative value in this file and no other
             ' resolver here shares it.
-            Dim res = cyrevan.script.common.IntegerType.Result(DirectCast(-2, Integer))
+            Dim res = cyrevan.script.common.IntegerType.Result(-2)
             ' The result is stored on the accessor before resolved is set, and the same object
             ' is then returned. A caller reading either the return value or the accessor
             ' therefore gets one Result.
@@ -182,7 +182,7 @@ Public Class msoThemeColorText1Resolver
         Public Overloads Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             ' Text1 is 13 and Text2 is 15. The two text colours are not consecutive, so
             ' neither value can be derived from the other by adding one.
-            Dim res = cyrevan.script.common.IntegerType.Result(DirectCast(13, Integer))
+            Dim res = cyrevan.script.common.IntegerType.Result(13)
             accessor.result = res
             accessor.resolved = True
             Return accessor.result
@@ -260,7 +260,7 @@ Public Class msoThemeColorText2Resolver
 
         Public Overloads Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             ' Text2 resolves to 15, two above Text1.
-            Dim res = cyrevan.script.common.IntegerType.Result(DirectCast(15, Integer))
+            Dim res = cyrevan.script.common.IntegerType.Result(15)
             accessor.result = res
             accessor.resolved = True
             Return accessor.result
@@ -341,7 +341,7 @@ Public Class msoThemeAccent1Resolver
         Public Overloads Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             ' Accent1 through Accent6 run from 5 to 10 in order, so AccentN resolves to N + 4.
             ' For example, Accent3 gives 7 and Accent6 gives 10.
-            Dim res = cyrevan.script.common.IntegerType.Result(DirectCast(5, Integer))
+            Dim res = cyrevan.script.common.IntegerType.Result(5)
             accessor.result = res
             accessor.resolved = True
             Return accessor.result
@@ -419,7 +419,7 @@ Public Class msoThemeAccent2Resolver
 
         Public Overloads Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             ' Accent2 resolves to 6, one above Accent1.
-            Dim res = cyrevan.script.common.IntegerType.Result(DirectCast(6, Integer))
+            Dim res = cyrevan.script.common.IntegerType.Result(6)
             accessor.result = res
             accessor.resolved = True
             Return accessor.result
@@ -496,7 +496,7 @@ Public Class msoThemeAccent3Resolver
 
         Public Overloads Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             ' Accent3 resolves to 7, which is 3 + 4.
-            Dim res = cyrevan.script.common.IntegerType.Result(DirectCast(7, Integer))
+            Dim res = cyrevan.script.common.IntegerType.Result(7)
             accessor.result = res
             accessor.resolved = True
             Return accessor.result
@@ -573,7 +573,7 @@ Public Class msoThemeAccent4Resolver
 
         Public Overloads Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             ' Accent4 resolves to 8, which is 4 + 4.
-            Dim res = cyrevan.script.common.IntegerType.Result(DirectCast(8, Integer))
+            Dim res = cyrevan.script.common.IntegerType.Result(8)
             accessor.result = res
             accessor.resolved = True
             Return accessor.result
@@ -650,7 +650,7 @@ Public Class msoThemeAccent5Resolver
 
         Public Overloads Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             ' Accent5 resolves to 9, which is 5 + 4.
-            Dim res = cyrevan.script.common.IntegerType.Result(DirectCast(9, Integer))
+            Dim res = cyrevan.script.common.IntegerType.Result(9)
             accessor.result = res
             accessor.resolved = True
             Return accessor.result
@@ -728,7 +728,7 @@ Public Class msoThemeAccent6Resolver
         Public Overloads Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             ' Accent6 resolves to 10, the top of the accent range. Hyperlink follows directly
             ' at 11.
-            Dim res = cyrevan.script.common.IntegerType.Result(DirectCast(10, Integer))
+            Dim res = cyrevan.script.common.IntegerType.Result(10)
             accessor.result = res
             accessor.resolved = True
             Return accessor.result
@@ -906,7 +906,7 @@ Public Class msoThemeDark1Resolver
         Public Overloads Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             ' Dark and light values interleave: Dark1 is 1, Light1 is 2, Dark2 is 3 and Light2
             ' is 4. Dark1 is the lowest value in the scheme-index group.
-            Dim res = cyrevan.script.common.IntegerType.Result(DirectCast(1, Integer))
+            Dim res = cyrevan.script.common.IntegerType.Result(1)
             accessor.result = res
             accessor.resolved = True
             Return accessor.result
@@ -983,7 +983,7 @@ Public Class msoThemeDark2Resolver
 
         Public Overloads Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             ' Dark2 resolves to 3, not 2, because Light1 sits between the two dark values.
-            Dim res = cyrevan.script.common.IntegerType.Result(DirectCast(3, Integer))
+            Dim res = cyrevan.script.common.IntegerType.Result(3)
             accessor.result = res
             accessor.resolved = True
             Return accessor.result
@@ -1061,7 +1061,7 @@ Public Class msoThemeFollowedHyperlinkResolver
 
         Public Overloads Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             ' FollowedHyperlink resolves to 12, one above Hyperlink at 11.
-            Dim res = cyrevan.script.common.IntegerType.Result(DirectCast(12, Integer))
+            Dim res = cyrevan.script.common.IntegerType.Result(12)
             accessor.result = res
             accessor.resolved = True
             Return accessor.result
@@ -1138,7 +1138,7 @@ Public Class msoThemeHyperlinkResolver
 
         Public Overloads Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             ' Hyperlink resolves to 11, directly after Accent6 at 10.
-            Dim res = cyrevan.script.common.IntegerType.Result(DirectCast(11, Integer))
+            Dim res = cyrevan.script.common.IntegerType.Result(11)
             accessor.result = res
             accessor.resolved = True
             Return accessor.result
@@ -1215,7 +1215,7 @@ Public Class msoThemeLight1Resolver
 
         Public Overloads Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             ' Light1 resolves to 2, between Dark1 at 1 and Dark2 at 3.
-            Dim res = cyrevan.script.common.IntegerType.Result(DirectCast(2, Integer))
+            Dim res = cyrevan.script.common.IntegerType.Result(2)
             accessor.result = res
             accessor.resolved = True
             Return accessor.result
@@ -1293,7 +1293,7 @@ Public Class msoThemeLight2Resolver
 
         Public Overloads Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             ' Light2 resolves to 4, the highest value below the accents, which start at 5.
-            Dim res = cyrevan.script.common.IntegerType.Result(DirectCast(4, Integer))
+            Dim res = cyrevan.script.common.IntegerType.Result(4)
             accessor.result = res
             accessor.resolved = True
             Return accessor.result

@@ -83,7 +83,7 @@ Public Class msoAlignMixedResolver
 
             ' Fixed value -2. msoPathTypeMixed returns the same number, so values are unique only
             ' within one enumeration.
-            Dim result = IntegerType.Result(CType(-2, Integer))
+            Dim result = IntegerType.Result(-2)
             accessor.result = result
             accessor.resolved = True
             Return accessor.result

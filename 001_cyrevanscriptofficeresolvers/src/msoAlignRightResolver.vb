@@ -83,7 +83,7 @@ Public Class msoAlignRightResolver
 
             ' Fixed value 3. msoPathType3 and msoPattern20Percent return the same number, so
             ' values are unique only within one enumeration.
-            Dim result = IntegerType.Result(CType(3, Integer))
+            Dim result = IntegerType.Result(3)
             accessor.result = result
             accessor.resolved = True
             Return accessor.result

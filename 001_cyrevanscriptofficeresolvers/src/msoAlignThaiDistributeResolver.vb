@@ -83,7 +83,7 @@ Public Class msoAlignThaiDistributeResolver
 
             ' Fixed value 6. msoPattern40Percent returns the same number, so values are unique
             ' only within one enumeration.
-            Dim result = IntegerType.Result(CType(6, Integer))
+            Dim result = IntegerType.Result(6)
             accessor.result = result
             accessor.resolved = True
             Return accessor.result

@@ -82,7 +82,7 @@ Public Class msoPathType1Resolver
 
             ' Fixed value 1. For msoPathType1 through msoPathType4, the value equals the digit in
             ' the name.
-            Dim result = IntegerType.Result(CType(1, Integer))
+            Dim result = IntegerType.Result(1)
             accessor.result = result
             accessor.resolved = True
             Return accessor.result

@@ -82,7 +82,7 @@ Public Class msoPathType2Resolver
 
             ' Fixed value 2. msoPattern10Percent returns the same number, so values are unique
             ' only within one enumeration.
-            Dim result = IntegerType.Result(CType(2, Integer))
+            Dim result = IntegerType.Result(2)
             accessor.result = result
             accessor.resolved = True
             Return accessor.result

@@ -82,7 +82,7 @@ Public Class msoPathType3Resolver
 
             ' Fixed value 3. msoAlignRight and msoPattern20Percent return the same number, so
             ' values are unique only within one enumeration.
-            Dim result = IntegerType.Result(CType(3, Integer))
+            Dim result = IntegerType.Result(3)
             accessor.result = result
             accessor.resolved = True
             Return accessor.result

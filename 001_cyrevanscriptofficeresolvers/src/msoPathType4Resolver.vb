@@ -82,7 +82,7 @@ Public Class msoPathType4Resolver
 
             ' Fixed value 4. msoPattern25Percent returns the same number, so values are unique
             ' only within one enumeration.
-            Dim result = IntegerType.Result(CType(4, Integer))
+            Dim result = IntegerType.Result(4)
             accessor.result = result
             accessor.resolved = True
             Return accessor.result

@@ -82,7 +82,7 @@ Public Class msoPathTypeMixedResolver
 
             ' Fixed value -2, which is negative and outside the 0 to 4 range of the other path
             ' constants. msoAlignMixed returns the same number.
-            Dim result = IntegerType.Result(CType(-2, Integer))
+            Dim result = IntegerType.Result(-2)
             accessor.result = result
             accessor.resolved = True
             Return accessor.result

@@ -82,7 +82,7 @@ Public Class msoPathTypeNoneResolver
 
             ' Fixed value 0. This is a real constant returned on purpose, and it still marks the
             ' accessor resolved.
-            Dim result = IntegerType.Result(CType(0, Integer))
+            Dim result = IntegerType.Result(0)
             accessor.result = result
             accessor.resolved = True
             Return accessor.result

@@ -82,7 +82,7 @@ Public Class msoPattern10PercentResolver
 
             ' Fixed value 2, which is not derived from the percentage in the name. 20Percent gives
             ' 3 and 25Percent gives 4.
-            Dim result = IntegerType.Result(CType(2, Integer))
+            Dim result = IntegerType.Result(2)
             accessor.result = result
             accessor.resolved = True
             Return accessor.result

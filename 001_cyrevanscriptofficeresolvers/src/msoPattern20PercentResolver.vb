@@ -82,7 +82,7 @@ Public Class msoPattern20PercentResolver
 
             ' Fixed value 3, which is not derived from the percentage in the name. 10Percent gives
             ' 2 and 25Percent gives 4.
-            Dim result = IntegerType.Result(CType(3, Integer))
+            Dim result = IntegerType.Result(3)
             accessor.result = result
             accessor.resolved = True
             Return accessor.result

@@ -82,7 +82,7 @@ Public Class msoPattern25PercentResolver
 
             ' Fixed value 4, which is not derived from the percentage in the name. 20Percent gives
             ' 3 and 30Percent gives 5.
-            Dim result = IntegerType.Result(CType(4, Integer))
+            Dim result = IntegerType.Result(4)
             accessor.result = result
             accessor.resolved = True
             Return accessor.result

@@ -82,7 +82,7 @@ Public Class msoPattern30PercentResolver
 
             ' Fixed value 5, which is not derived from the percentage in the name. 25Percent gives
             ' 4 and 40Percent gives 6.
-            Dim result = IntegerType.Result(CType(5, Integer))
+            Dim result = IntegerType.Result(5)
             accessor.result = result
             accessor.resolved = True
             Return accessor.result

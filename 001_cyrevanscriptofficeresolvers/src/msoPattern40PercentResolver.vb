@@ -82,7 +82,7 @@ Public Class msoPattern40PercentResolver
 
             ' Fixed value 6, not derived from the percentage. msoAlignThaiDistribute returns the
             ' same number, so values are unique only within one enumeration.
-            Dim result = IntegerType.Result(CType(6, Integer))
+            Dim result = IntegerType.Result(6)
             accessor.result = result
             accessor.resolved = True
             Return accessor.result

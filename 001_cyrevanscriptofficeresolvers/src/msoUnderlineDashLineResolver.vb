@@ -74,7 +74,7 @@ Public Class msoUnderlineDashLineResolver
 
         Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             ' Always yields 7, whatever the scope or context.
-            Dim r As Result = IntegerType.Result(DirectCast(7, Integer))
+            Dim r As Result = IntegerType.Result(7)
             accessor.result = r
             accessor.resolved = True
             Return accessor.result

@@ -73,7 +73,7 @@ Public Class msoUnderlineDashLongHeavyLineResolver
 
         Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             ' Always yields 10, independent of scope, context or resolver.
-            Dim r As Result = IntegerType.Result(DirectCast(10, Integer))
+            Dim r As Result = IntegerType.Result(10)
             accessor.result = r
             accessor.resolved = True
             Return accessor.result

@@ -74,7 +74,7 @@ Public Class msoUnderlineDashLongLineResolver
 
         Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             ' Always yields the fixed value 9. Nothing passed in can change it.
-            Dim r As Result = IntegerType.Result(DirectCast(9, Integer))
+            Dim r As Result = IntegerType.Result(9)
             accessor.result = r
             accessor.resolved = True
             Return accessor.result

@@ -73,7 +73,7 @@ Public Class msoUnderlineDotDashHeavyLineResolver
 
         Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             ' Always yields 12, regardless of scope or context.
-            Dim r As Result = IntegerType.Result(DirectCast(12, Integer))
+            Dim r As Result = IntegerType.Result(12)
             accessor.result = r
             accessor.resolved = True
             Return accessor.result

@@ -73,7 +73,7 @@ Public Class msoUnderlineDotDashLineResolver
 
         Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             ' Always yields 11, whatever the caller passes as scope or context.
-            Dim r As Result = IntegerType.Result(DirectCast(11, Integer))
+            Dim r As Result = IntegerType.Result(11)
             accessor.result = r
             accessor.resolved = True
             Return accessor.result

@@ -73,7 +73,7 @@ Public Class msoUnderlineDotDotDashLineResolver
 
         Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             ' Always yields 13, independent of scope, context and resolver.
-            Dim r As Result = IntegerType.Result(DirectCast(13, Integer))
+            Dim r As Result = IntegerType.Result(13)
             accessor.result = r
             accessor.resolved = True
             Return accessor.result

@@ -73,7 +73,7 @@ Public Class msoUnderlineDottedHeavyLineResolver
 
         Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             ' Always yields 6, regardless of what scope or context holds.
-            Dim r As Result = IntegerType.Result(DirectCast(6, Integer))
+            Dim r As Result = IntegerType.Result(6)
             accessor.result = r
             accessor.resolved = True
             Return accessor.result

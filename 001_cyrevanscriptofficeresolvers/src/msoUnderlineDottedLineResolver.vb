@@ -72,7 +72,7 @@ Public Class msoUnderlineDottedLineResolver
 
         Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             ' Always yields the fixed value 5, whatever is passed in.
-            Dim r As Result = IntegerType.Result(DirectCast(5, Integer))
+            Dim r As Result = IntegerType.Result(5)
             accessor.result = r
             accessor.resolved = True
             Return accessor.result

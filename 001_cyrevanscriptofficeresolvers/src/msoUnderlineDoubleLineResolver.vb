@@ -73,7 +73,7 @@ Public Class msoUnderlineDoubleLineResolver
 
         Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             ' Always yields 3, independent of scope and context.
-            Dim r As Result = IntegerType.Result(DirectCast(3, Integer))
+            Dim r As Result = IntegerType.Result(3)
             accessor.result = r
             accessor.resolved = True
             Return accessor.result

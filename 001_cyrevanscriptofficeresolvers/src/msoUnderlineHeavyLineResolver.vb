@@ -73,7 +73,7 @@ Public Class msoUnderlineHeavyLineResolver
 
         Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             ' Always yields the fixed value 4, whatever the scope or context.
-            Dim r As Result = IntegerType.Result(DirectCast(4, Integer))
+            Dim r As Result = IntegerType.Result(4)
             accessor.result = r
             accessor.resolved = True
             Return accessor.result

@@ -74,7 +74,7 @@ Public Class msoUnderlineMixedResolver
         Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             ' Always yields -2, the only negative value among these underline constants. Any
             ' code storing it must accept a signed integer.
-            Dim r As Result = IntegerType.Result(DirectCast(-2, Integer))
+            Dim r As Result = IntegerType.Result(-2)
             accessor.result = r
             accessor.resolved = True
             Return accessor.result

@@ -73,7 +73,7 @@ Public Class msoUnderlineSingleLineResolver
 
         Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             ' Always yields 2, whatever scope or context the caller supplies.
-            Dim r As Result = IntegerType.Result(DirectCast(2, Integer))
+            Dim r As Result = IntegerType.Result(2)
             accessor.result = r
             accessor.resolved = True
             Return accessor.result

@@ -73,7 +73,7 @@ Public Class msoUnderlineWavyDoubleLineResolver
 
         Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             ' Always yields the fixed value 17, independent of scope and context.
-            Dim r As Result = IntegerType.Result(DirectCast(17, Integer))
+            Dim r As Result = IntegerType.Result(17)
             accessor.result = r
             accessor.resolved = True
             Return accessor.result

@@ -73,7 +73,7 @@ Public Class msoUnderlineWavyHeavyLineResolver
 
         Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             ' Always yields 16, whatever the scope or context holds.
-            Dim r As Result = IntegerType.Result(DirectCast(16, Integer))
+            Dim r As Result = IntegerType.Result(16)
             accessor.result = r
             accessor.resolved = True
             Return accessor.result

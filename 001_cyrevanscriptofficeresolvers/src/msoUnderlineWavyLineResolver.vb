@@ -73,7 +73,7 @@ Public Class msoUnderlineWavyLineResolver
 
         Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             ' Always yields the fixed value 15, regardless of scope or context.
-            Dim r As Result = IntegerType.Result(DirectCast(15, Integer))
+            Dim r As Result = IntegerType.Result(15)
             accessor.result = r
             accessor.resolved = True
             Return accessor.result

@@ -95,7 +95,7 @@ Public Class AmorDegrcResolver
             If accessor.Has6Params Then
                 ' Typed as Object so AmorDegrc is late bound and dispatched at run time to the
                 ' spreadsheet's worksheet function.
-                Dim obj = CType(accessor.prev.result.Obj, [Object])
+                Dim obj = accessor.prev.result.Obj
                 ' Arguments pass through positionally, so their order must match the worksheet
                 ' function's parameter order.
                 Dim a1 = ScriptUtils.ParseAccessorParam(accessor.param1)
@@ -108,7 +108,7 @@ Public Class AmorDegrcResolver
                 accessor.result = DoubleType.Result(result)
                 accessor.resolved = True
             ElseIf accessor.Has7Params Then
-                Dim obj = CType(accessor.prev.result.Obj, [Object])
+                Dim obj = accessor.prev.result.Obj
                 Dim a1 = ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim a2 = ScriptUtils.ParseAccessorParam(accessor.param2)
                 Dim a3 = ScriptUtils.ParseAccessorParam(accessor.param3)

@@ -95,7 +95,7 @@ Public Class AmorLincResolver
             If accessor.Has6Params Then
                 ' Declared as Object so AmorLinc is resolved at run time against the
                 ' spreadsheet's worksheet function.
-                Dim obj = CType(accessor.prev.result.Obj, [Object])
+                Dim obj = accessor.prev.result.Obj
                 ' Parameters are forwarded by position, so they must follow the worksheet
                 ' function's argument order.
                 Dim a1 = ScriptUtils.ParseAccessorParam(accessor.param1)
@@ -108,7 +108,7 @@ Public Class AmorLincResolver
                 accessor.result = DoubleType.Result(result)
                 accessor.resolved = True
             ElseIf accessor.Has7Params Then
-                Dim obj = CType(accessor.prev.result.Obj, [Object])
+                Dim obj = accessor.prev.result.Obj
                 Dim a1 = ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim a2 = ScriptUtils.ParseAccessorParam(accessor.param2)
                 Dim a3 = ScriptUtils.ParseAccessorParam(accessor.param3)

@@ -108,18 +108,18 @@ Public Class CharactersResolver
                 ' Casting to Object makes the Characters call late-bound. The member is looked
                 ' up at run time on whatever object the previous step produced, so one body
                 ' serves every subject type.
-                Dim _prev = CType(accessor.prev.result.Obj, Object)
+                Dim _prev = accessor.prev.result.Obj
                 Dim _result = _prev.Characters()
                 accessor.result = ExcelCharactersType.Result(_result)
                 accessor.resolved = True
             ElseIf accessor.Has1Params Then
-                Dim _prev = CType(accessor.prev.result.Obj, Object)
+                Dim _prev = accessor.prev.result.Obj
                 Dim _param_Start = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim _result = _prev.Characters(_param_Start)
                 accessor.result = ExcelCharactersType.Result(_result)
                 accessor.resolved = True
             ElseIf accessor.Has2Params Then
-                Dim _prev = CType(accessor.prev.result.Obj, Object)
+                Dim _prev = accessor.prev.result.Obj
                 Dim _param_Start = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim _param_Length = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param2)
                 Dim _result = _prev.Characters(_param_Start, _param_Length)
@@ -155,18 +155,18 @@ Public Class CharactersResolver
         ''' </summary>
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             If accessor.Has0Params Then
-                Dim _prev = CType(accessor.prev.result.Obj, Object)
+                Dim _prev = accessor.prev.result.Obj
                 Dim _result = _prev.Characters()
                 accessor.result = ExcelCharactersType.Result(_result)
                 accessor.resolved = True
             ElseIf accessor.Has1Params Then
-                Dim _prev = CType(accessor.prev.result.Obj, Object)
+                Dim _prev = accessor.prev.result.Obj
                 Dim _param_Start = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim _result = _prev.Characters(_param_Start)
                 accessor.result = ExcelCharactersType.Result(_result)
                 accessor.resolved = True
             ElseIf accessor.Has2Params Then
-                Dim _prev = CType(accessor.prev.result.Obj, Object)
+                Dim _prev = accessor.prev.result.Obj
                 Dim _param_Start = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim _param_Length = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param2)
                 Dim _result = _prev.Characters(_param_Start, _param_Length)
@@ -200,18 +200,18 @@ Public Class CharactersResolver
         ''' </summary>
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             If accessor.Has0Params Then
-                Dim _prev = CType(accessor.prev.result.Obj, Object)
+                Dim _prev = accessor.prev.result.Obj
                 Dim _result = _prev.Characters()
                 accessor.result = ExcelCharactersType.Result(_result)
                 accessor.resolved = True
             ElseIf accessor.Has1Params Then
-                Dim _prev = CType(accessor.prev.result.Obj, Object)
+                Dim _prev = accessor.prev.result.Obj
                 Dim _param_Start = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim _result = _prev.Characters(_param_Start)
                 accessor.result = ExcelCharactersType.Result(_result)
                 accessor.resolved = True
             ElseIf accessor.Has2Params Then
-                Dim _prev = CType(accessor.prev.result.Obj, Object)
+                Dim _prev = accessor.prev.result.Obj
                 Dim _param_Start = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim _param_Length = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param2)
                 Dim _result = _prev.Characters(_param_Start, _param_Length)
@@ -244,18 +244,18 @@ Public Class CharactersResolver
         ''' </summary>
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             If accessor.Has0Params Then
-                Dim _prev = CType(accessor.prev.result.Obj, Object)
+                Dim _prev = accessor.prev.result.Obj
                 Dim _result = _prev.Characters()
                 accessor.result = ExcelCharactersType.Result(_result)
                 accessor.resolved = True
             ElseIf accessor.Has1Params Then
-                Dim _prev = CType(accessor.prev.result.Obj, Object)
+                Dim _prev = accessor.prev.result.Obj
                 Dim _param_Start = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim _result = _prev.Characters(_param_Start)
                 accessor.result = ExcelCharactersType.Result(_result)
                 accessor.resolved = True
             ElseIf accessor.Has2Params Then
-                Dim _prev = CType(accessor.prev.result.Obj, Object)
+                Dim _prev = accessor.prev.result.Obj
                 Dim _param_Start = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim _param_Length = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param2)
                 Dim _result = _prev.Characters(_param_Start, _param_Length)
@@ -289,18 +289,18 @@ Public Class CharactersResolver
         ''' </summary>
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             If accessor.Has0Params Then
-                Dim _prev = CType(accessor.prev.result.Obj, Object)
+                Dim _prev = accessor.prev.result.Obj
                 Dim _result = _prev.Characters()
                 accessor.result = ExcelCharactersType.Result(_result)
                 accessor.resolved = True
             ElseIf accessor.Has1Params Then
-                Dim _prev = CType(accessor.prev.result.Obj, Object)
+                Dim _prev = accessor.prev.result.Obj
                 Dim _param_Start = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim _result = _prev.Characters(_param_Start)
                 accessor.result = ExcelCharactersType.Result(_result)
                 accessor.resolved = True
             ElseIf accessor.Has2Params Then
-                Dim _prev = CType(accessor.prev.result.Obj, Object)
+                Dim _prev = accessor.prev.result.Obj
                 Dim _param_Start = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim _param_Length = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param2)
                 Dim _result = _prev.Characters(_param_Start, _param_Length)
@@ -334,18 +334,18 @@ Public Class CharactersResolver
         ''' </summary>
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             If accessor.Has0Params Then
-                Dim _prev = CType(accessor.prev.result.Obj, Object)
+                Dim _prev = accessor.prev.result.Obj
                 Dim _result = _prev.Characters()
                 accessor.result = ExcelCharactersType.Result(_result)
                 accessor.resolved = True
             ElseIf accessor.Has1Params Then
-                Dim _prev = CType(accessor.prev.result.Obj, Object)
+                Dim _prev = accessor.prev.result.Obj
                 Dim _param_Start = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim _result = _prev.Characters(_param_Start)
                 accessor.result = ExcelCharactersType.Result(_result)
                 accessor.resolved = True
             ElseIf accessor.Has2Params Then
-                Dim _prev = CType(accessor.prev.result.Obj, Object)
+                Dim _prev = accessor.prev.result.Obj
                 Dim _param_Start = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim _param_Length = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param2)
                 Dim _result = _prev.Characters(_param_Start, _param_Length)

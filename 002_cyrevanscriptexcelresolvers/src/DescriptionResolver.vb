@@ -104,7 +104,7 @@ Public Class DescriptionResolver
             ' Unlike pivot filters, workbook connection descriptions can be both read and written.
             If (accessor.isSettingValue) Then
                 Dim av = accessor.prev.result.Obj
-                Dim ax = CType(accessor.value.StrVal, String)
+                Dim ax = accessor.value.StrVal
                 ' The text goes through UndoubleQuotes first, so a quoted script literal is stored
                 ' in its stripped form.
                 ax = ScriptUtils.UndoubleQuotes(ax)

@@ -74,7 +74,7 @@ Public Class LabelRangeResolver
     Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
       ' Casting to Object makes the member call late-bound, so LabelRange is looked up on the
       ' COM object at run time and a wrong subject fails there, not at compile time.
-      Dim obj = CType(accessor.prev.result.Obj, Object)
+      Dim obj = accessor.prev.result.Obj
       Dim objResult = obj.LabelRange
       accessor.result = ExcelRangeType.Result(objResult)
       accessor.resolved = True
@@ -98,7 +98,7 @@ Public Class LabelRangeResolver
 
     Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
       ' Same body as the pivot-field action; only CanHandle tells the two apart.
-      Dim obj = CType(accessor.prev.result.Obj, Object)
+      Dim obj = accessor.prev.result.Obj
       Dim objResult = obj.LabelRange
       accessor.result = ExcelRangeType.Result(objResult)
       accessor.resolved = True

@@ -73,7 +73,7 @@ Public Class LanguageSettingsResolver
     ''' </summary>
     Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
       ' Late-bound call: LanguageSettings is resolved on the COM object at run time.
-      Dim obj = CType(accessor.prev.result.Obj, Object)
+      Dim obj = accessor.prev.result.Obj
       Dim objResult = obj.LanguageSettings
       accessor.result = OfficeLanguageSettingsType.Result(objResult)
       accessor.resolved = True

@@ -69,7 +69,7 @@ Public Class LargeChangeResolver
       If accessor.isSettingValue Then
         'set value
         Dim valueString = ScriptUtils.UndoubleQuotes(accessor.value.IntegerVal)
-        Dim obj = CType(accessor.prev.result.Obj, Object)
+        Dim obj = accessor.prev.result.Obj
         ' Late-bound assignment: the value is converted to the property's type at run time, and
         ' the call fails there if it cannot be converted.
         obj.LargeChange = valueString
@@ -77,7 +77,7 @@ Public Class LargeChangeResolver
         accessor.resolved = True
 
       Else
-        Dim obj = CType(accessor.prev.result.Obj, Object)
+        Dim obj = accessor.prev.result.Obj
         Dim objResult = obj.LargeChange
         ' The read value is wrapped as an integer result, matching ResultTypeIds.
         accessor.result = IntegerType.Result(objResult)

@@ -69,7 +69,7 @@ Public Class LargeOperationCellThousandCountResolver
       If accessor.isSettingValue Then
         'set value
         Dim valueString = ScriptUtils.UndoubleQuotes(accessor.value.IntegerVal)
-        Dim obj = CType(accessor.prev.result.Obj, Object)
+        Dim obj = accessor.prev.result.Obj
         ' Late-bound assignment to the application: the value is converted at run time, and the
         ' call fails there if it cannot be converted.
         obj.LargeOperationCellThousandCount = valueString
@@ -77,7 +77,7 @@ Public Class LargeOperationCellThousandCountResolver
         accessor.resolved = True
 
       Else
-        Dim obj = CType(accessor.prev.result.Obj, Object)
+        Dim obj = accessor.prev.result.Obj
         Dim objResult = obj.LargeOperationCellThousandCount
         ' The read value is wrapped as an integer result, matching ResultTypeIds.
         accessor.result = IntegerType.Result(objResult)

@@ -68,7 +68,7 @@ Public Class LargeResolver
     End Function
 
     Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
-      Dim obj = CType(accessor.prev.result.Obj, Object)
+      Dim obj = accessor.prev.result.Obj
       ' Both parameters are parsed before the call, so Large receives values rather than raw
       ' accessor parameters.
       Dim p1 = ScriptUtils.ParseAccessorParam(accessor.param1)

@@ -80,16 +80,16 @@ Public Class MatchResolver
             ' Two parameters call Match without its optional third argument. With neither two nor
             ' three, nothing is resolved and the current accessor.result is returned unchanged.
             If accessor.Has2Params Then
-                ' The Object cast makes x.Match late-bound, so it is resolved by name on the COM
+                ' x is an Object, so x.Match is late-bound and resolved by name on the COM
                 ' object at run time.
-                Dim x = DirectCast(accessor.prev.result.Obj, Object)
+                Dim x = accessor.prev.result.Obj
                 Dim Arg1 = ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim Arg2 = ScriptUtils.ParseAccessorParam(accessor.param2)
                 Dim y = x.Match(Arg1, Arg2)
                 accessor.result = DoubleType.Result(y)
                 accessor.resolved = True
             ElseIf accessor.Has3Params Then
-                Dim x = DirectCast(accessor.prev.result.Obj, Object)
+                Dim x = accessor.prev.result.Obj
                 Dim Arg1 = ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim Arg2 = ScriptUtils.ParseAccessorParam(accessor.param2)
                 Dim Arg3 = ScriptUtils.ParseAccessorParam(accessor.param3)

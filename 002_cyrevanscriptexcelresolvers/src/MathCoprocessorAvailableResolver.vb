@@ -70,9 +70,9 @@ Public Class MathCoprocessorAvailableResolver
         ''' does not write the property.
         ''' </summary>
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
-            ' The Object cast makes the property read late-bound, resolved on the COM application
+            ' x is an Object, so the property read is late-bound, resolved on the COM application
             ' object at run time.
-            Dim x = DirectCast(accessor.prev.result.Obj, Object)
+            Dim x = accessor.prev.result.Obj
             Dim y = x.MathCoprocessorAvailable
             accessor.result = BooleanType.Result(y)
             accessor.resolved = True

@@ -68,12 +68,12 @@ Public Class MaxChangeResolver
             If accessor.isSettingValue Then
                 ' The late-bound assignment receives the Double itself, not formatted text.
                 Dim z = accessor.value.DoubleVal
-                Dim x = DirectCast(accessor.prev.result.Obj, Object)
+                Dim x = accessor.prev.result.Obj
                 x.MaxChange = z
                 accessor.result = accessor.prev.result
                 accessor.resolved = True
             Else
-                Dim x = DirectCast(accessor.prev.result.Obj, Object)
+                Dim x = accessor.prev.result.Obj
                 ' Read branch: late-bound get on the COM object, wrapped as a Double result.
                 Dim y = x.MaxChange
                 accessor.result = DoubleType.Result(y)

@@ -71,7 +71,7 @@ Public Class MaxCharactersResolver
         ''' </summary>
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             ' Late-bound read through Object, resolved by name at run time.
-            Dim x = DirectCast(accessor.prev.result.Obj, Object)
+            Dim x = accessor.prev.result.Obj
             Dim y = x.MaxCharacters
             accessor.result = IntegerType.Result(y)
             accessor.resolved = True

@@ -71,12 +71,12 @@ Public Class MaxDrillthroughRecordsResolver
                 ' CStr turns the Integer into text, e.g. 500 becomes "500". The late-bound
                 ' assignment gets that string and not an Integer.
                 Dim z = ScriptUtils.UndoubleQuotes(CStr(accessor.value.IntegerVal))
-                Dim x = DirectCast(accessor.prev.result.Obj, Object)
+                Dim x = accessor.prev.result.Obj
                 x.MaxDrillthroughRecords = z
                 accessor.result = accessor.prev.result
                 accessor.resolved = True
             Else
-                Dim x = DirectCast(accessor.prev.result.Obj, Object)
+                Dim x = accessor.prev.result.Obj
                 ' Read branch: late-bound get wrapped as an Integer result.
                 Dim y = x.MaxDrillthroughRecords
                 accessor.result = IntegerType.Result(y)

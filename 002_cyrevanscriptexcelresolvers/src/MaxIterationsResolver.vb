@@ -72,12 +72,12 @@ Public Class MaxIterationsResolver
                 ' CStr turns the Integer into text, e.g. 100 becomes "100". The late-bound
                 ' property receives that string, not an Integer.
                 Dim z = ScriptUtils.UndoubleQuotes(CStr(accessor.value.IntegerVal))
-                Dim x = DirectCast(accessor.prev.result.Obj, Object)
+                Dim x = accessor.prev.result.Obj
                 x.MaxIterations = z
                 accessor.result = accessor.prev.result
                 accessor.resolved = True
             Else
-                Dim x = DirectCast(accessor.prev.result.Obj, Object)
+                Dim x = accessor.prev.result.Obj
                 ' Late-bound read resolved by name at run time, wrapped as an Integer result.
                 Dim y = x.MaxIterations
                 accessor.result = IntegerType.Result(y)

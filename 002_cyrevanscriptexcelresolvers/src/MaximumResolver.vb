@@ -72,12 +72,12 @@ Public Class MaximumResolver
                 ' CStr turns the Integer into text, e.g. 9 becomes "9". The late-bound property
                 ' receives that string, not the number.
                 Dim z = ScriptUtils.UndoubleQuotes(CStr(accessor.value.IntegerVal))
-                Dim x = DirectCast(accessor.prev.result.Obj, Object)
+                Dim x = accessor.prev.result.Obj
                 x.Maximum = z
                 accessor.result = accessor.prev.result
                 accessor.resolved = True
             Else
-                Dim x = DirectCast(accessor.prev.result.Obj, Object)
+                Dim x = accessor.prev.result.Obj
                 ' Late-bound read, resolved by name on the COM object at run time.
                 Dim y = x.Maximum
                 accessor.result = IntegerType.Result(y)

@@ -72,12 +72,12 @@ Public Class MaximumScaleIsAutoResolver
                 ' CStr turns the Boolean into "True" or "False". The late-bound property receives
                 ' that string, not a Boolean.
                 Dim z = ScriptUtils.UndoubleQuotes(CStr(accessor.value.BooleanVal))
-                Dim x = DirectCast(accessor.prev.result.Obj, Object)
+                Dim x = accessor.prev.result.Obj
                 x.MaximumScaleIsAuto = z
                 accessor.result = accessor.prev.result
                 accessor.resolved = True
             Else
-                Dim x = DirectCast(accessor.prev.result.Obj, Object)
+                Dim x = accessor.prev.result.Obj
                 ' Late-bound read through Object, wrapped as a Boolean result.
                 Dim y = x.MaximumScaleIsAuto
                 accessor.result = BooleanType.Result(y)

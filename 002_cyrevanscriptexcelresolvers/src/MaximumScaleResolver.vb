@@ -71,12 +71,12 @@ Public Class MaximumScaleResolver
             If accessor.isSettingValue Then
                 ' The late-bound assignment receives the Double itself, not formatted text.
                 Dim z = accessor.value.DoubleVal
-                Dim x = DirectCast(accessor.prev.result.Obj, Object)
+                Dim x = accessor.prev.result.Obj
                 x.MaximumScale = z
                 accessor.result = accessor.prev.result
                 accessor.resolved = True
             Else
-                Dim x = DirectCast(accessor.prev.result.Obj, Object)
+                Dim x = accessor.prev.result.Obj
                 ' Late-bound read on the COM axis, wrapped as a Double result.
                 Dim y = x.MaximumScale
                 accessor.result = DoubleType.Result(y)

@@ -70,31 +70,31 @@ Public Class ModifyAppliesToRangeResolver
             ' Add the parameter before calling ToImmutable, because the action that gets
             ' registered is the object ToImmutable returns.
             .Add(New ElementResolverParameter("Range", ExcelRangeType.Id, False))
-            _actions.Add(CType(.ToImmutable(), IElementResolverAction))
+            _actions.Add(.ToImmutable())
         End With
         With New action_colorscale_modifyappliestorange(CType(0, ResolverActionAttributes))
             .Add(New ElementResolverParameter("Range", ExcelRangeType.Id, False))
-            _actions.Add(CType(.ToImmutable(), IElementResolverAction))
+            _actions.Add(.ToImmutable())
         End With
         With New action_databar_modifyappliestorange(CType(0, ResolverActionAttributes))
             .Add(New ElementResolverParameter("Range", ExcelRangeType.Id, False))
-            _actions.Add(CType(.ToImmutable(), IElementResolverAction))
+            _actions.Add(.ToImmutable())
         End With
         With New action_formatcondition_modifyappliestorange(CType(0, ResolverActionAttributes))
             .Add(New ElementResolverParameter("Range", ExcelRangeType.Id, False))
-            _actions.Add(CType(.ToImmutable(), IElementResolverAction))
+            _actions.Add(.ToImmutable())
         End With
         With New action_iconsetcondition_modifyappliestorange(CType(0, ResolverActionAttributes))
             .Add(New ElementResolverParameter("Range", ExcelRangeType.Id, False))
-            _actions.Add(CType(.ToImmutable(), IElementResolverAction))
+            _actions.Add(.ToImmutable())
         End With
         With New action_top10_modifyappliestorange(CType(0, ResolverActionAttributes))
             .Add(New ElementResolverParameter("Range", ExcelRangeType.Id, False))
-            _actions.Add(CType(.ToImmutable(), IElementResolverAction))
+            _actions.Add(.ToImmutable())
         End With
         With New action_uniquevalues_modifyappliestorange(CType(0, ResolverActionAttributes))
             .Add(New ElementResolverParameter("Range", ExcelRangeType.Id, False))
-            _actions.Add(CType(.ToImmutable(), IElementResolverAction))
+            _actions.Add(.ToImmutable())
         End With
     End Sub
 

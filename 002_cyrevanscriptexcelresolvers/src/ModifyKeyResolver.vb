@@ -46,7 +46,7 @@ Public Class ModifyKeyResolver
         With New action_sortfield_modifykey(CType(0, ResolverActionAttributes))
             ' The parameter is named Key but is typed as a range. Execute reads it from param1.
             .Add(New ElementResolverParameter("Key", ExcelRangeType.Id, False))
-            _actions.Add(CType(.ToImmutable(), IElementResolverAction))
+            _actions.Add(.ToImmutable())
         End With
     End Sub
 

@@ -29,7 +29,7 @@ Partial Public Class NpvResolver
                 ' Basic runtime looks the member up on the run-time object, which must expose
                 ' Npv with this many arguments, or the call throws instead of returning. Late
                 ' binding compiles only with Option Strict off for this file.
-                Dim target = DirectCast(accessor.prev.result.Obj, Object)
+                Dim target = accessor.prev.result.Obj
                 ' Arguments are parsed in order, param1 first. If any parse throws, nothing
                 ' after it runs: Npv is not called and the accessor stays unresolved.
                 Dim arg1 = ScriptUtils.ParseAccessorParam(accessor.param1)
@@ -50,7 +50,7 @@ Partial Public Class NpvResolver
                 ' Every branch repeats the same steps in the same order: read the target,
                 ' parse the arguments from param1 upward, call Npv, then set result and
                 ' resolved. A change to one branch has to be made in all twenty-nine.
-                Dim target = DirectCast(accessor.prev.result.Obj, Object)
+                Dim target = accessor.prev.result.Obj
                 Dim arg1 = ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim arg2 = ScriptUtils.ParseAccessorParam(accessor.param2)
                 Dim arg3 = ScriptUtils.ParseAccessorParam(accessor.param3)
@@ -60,7 +60,7 @@ Partial Public Class NpvResolver
                 accessor.result = DoubleType.Result(value)
                 accessor.resolved = True
             ElseIf accessor.Has4Params() Then
-                Dim target = DirectCast(accessor.prev.result.Obj, Object)
+                Dim target = accessor.prev.result.Obj
                 Dim arg1 = ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim arg2 = ScriptUtils.ParseAccessorParam(accessor.param2)
                 Dim arg3 = ScriptUtils.ParseAccessorParam(accessor.param3)
@@ -71,7 +71,7 @@ Partial Public Class NpvResolver
                 accessor.result = DoubleType.Result(value)
                 accessor.resolved = True
             ElseIf accessor.Has5Params() Then
-                Dim target = DirectCast(accessor.prev.result.Obj, Object)
+                Dim target = accessor.prev.result.Obj
                 Dim arg1 = ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim arg2 = ScriptUtils.ParseAccessorParam(accessor.param2)
                 Dim arg3 = ScriptUtils.ParseAccessorParam(accessor.param3)
@@ -83,7 +83,7 @@ Partial Public Class NpvResolver
                 accessor.result = DoubleType.Result(value)
                 accessor.resolved = True
             ElseIf accessor.Has6Params() Then
-                Dim target = DirectCast(accessor.prev.result.Obj, Object)
+                Dim target = accessor.prev.result.Obj
                 Dim arg1 = ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim arg2 = ScriptUtils.ParseAccessorParam(accessor.param2)
                 Dim arg3 = ScriptUtils.ParseAccessorParam(accessor.param3)
@@ -97,7 +97,7 @@ Partial Public Class NpvResolver
                 accessor.result = DoubleType.Result(value)
                 accessor.resolved = True
             ElseIf accessor.Has7Params() Then
-                Dim target = DirectCast(accessor.prev.result.Obj, Object)
+                Dim target = accessor.prev.result.Obj
                 Dim arg1 = ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim arg2 = ScriptUtils.ParseAccessorParam(accessor.param2)
                 Dim arg3 = ScriptUtils.ParseAccessorParam(accessor.param3)
@@ -112,7 +112,7 @@ Partial Public Class NpvResolver
                 accessor.result = DoubleType.Result(value)
                 accessor.resolved = True
             ElseIf accessor.Has8Params() Then
-                Dim target = DirectCast(accessor.prev.result.Obj, Object)
+                Dim target = accessor.prev.result.Obj
                 Dim arg1 = ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim arg2 = ScriptUtils.ParseAccessorParam(accessor.param2)
                 Dim arg3 = ScriptUtils.ParseAccessorParam(accessor.param3)
@@ -128,7 +128,7 @@ Partial Public Class NpvResolver
                 accessor.result = DoubleType.Result(value)
                 accessor.resolved = True
             ElseIf accessor.Has9Params() Then
-                Dim target = DirectCast(accessor.prev.result.Obj, Object)
+                Dim target = accessor.prev.result.Obj
                 Dim arg1 = ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim arg2 = ScriptUtils.ParseAccessorParam(accessor.param2)
                 Dim arg3 = ScriptUtils.ParseAccessorParam(accessor.param3)
@@ -144,7 +144,7 @@ Partial Public Class NpvResolver
                 accessor.result = DoubleType.Result(value)
                 accessor.resolved = True
             ElseIf accessor.Has10Params() Then
-                Dim target = DirectCast(accessor.prev.result.Obj, Object)
+                Dim target = accessor.prev.result.Obj
                 Dim arg1 = ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim arg2 = ScriptUtils.ParseAccessorParam(accessor.param2)
                 Dim arg3 = ScriptUtils.ParseAccessorParam(accessor.param3)
@@ -161,7 +161,7 @@ Partial Public Class NpvResolver
                 accessor.result = DoubleType.Result(value)
                 accessor.resolved = True
             ElseIf accessor.Has11Params() Then
-                Dim target = DirectCast(accessor.prev.result.Obj, Object)
+                Dim target = accessor.prev.result.Obj
                 Dim arg1 = ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim arg2 = ScriptUtils.ParseAccessorParam(accessor.param2)
                 Dim arg3 = ScriptUtils.ParseAccessorParam(accessor.param3)
@@ -181,7 +181,7 @@ Partial Public Class NpvResolver
                 accessor.result = DoubleType.Result(value)
                 accessor.resolved = True
             ElseIf accessor.Has12Params() Then
-                Dim target = DirectCast(accessor.prev.result.Obj, Object)
+                Dim target = accessor.prev.result.Obj
                 Dim arg1 = ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim arg2 = ScriptUtils.ParseAccessorParam(accessor.param2)
                 Dim arg3 = ScriptUtils.ParseAccessorParam(accessor.param3)
@@ -202,7 +202,7 @@ Partial Public Class NpvResolver
                 accessor.result = DoubleType.Result(value)
                 accessor.resolved = True
             ElseIf accessor.Has13Params() Then
-                Dim target = DirectCast(accessor.prev.result.Obj, Object)
+                Dim target = accessor.prev.result.Obj
                 Dim arg1 = ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim arg2 = ScriptUtils.ParseAccessorParam(accessor.param2)
                 Dim arg3 = ScriptUtils.ParseAccessorParam(accessor.param3)
@@ -224,7 +224,7 @@ Partial Public Class NpvResolver
                 accessor.result = DoubleType.Result(value)
                 accessor.resolved = True
             ElseIf accessor.Has14Params() Then
-                Dim target = DirectCast(accessor.prev.result.Obj, Object)
+                Dim target = accessor.prev.result.Obj
                 Dim arg1 = ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim arg2 = ScriptUtils.ParseAccessorParam(accessor.param2)
                 Dim arg3 = ScriptUtils.ParseAccessorParam(accessor.param3)
@@ -247,7 +247,7 @@ Partial Public Class NpvResolver
                 accessor.result = DoubleType.Result(value)
                 accessor.resolved = True
             ElseIf accessor.Has15Params() Then
-                Dim target = DirectCast(accessor.prev.result.Obj, Object)
+                Dim target = accessor.prev.result.Obj
                 Dim arg1 = ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim arg2 = ScriptUtils.ParseAccessorParam(accessor.param2)
                 Dim arg3 = ScriptUtils.ParseAccessorParam(accessor.param3)
@@ -270,7 +270,7 @@ Partial Public Class NpvResolver
                 accessor.result = DoubleType.Result(value)
                 accessor.resolved = True
             ElseIf accessor.Has16Params() Then
-                Dim target = DirectCast(accessor.prev.result.Obj, Object)
+                Dim target = accessor.prev.result.Obj
                 Dim arg1 = ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim arg2 = ScriptUtils.ParseAccessorParam(accessor.param2)
                 Dim arg3 = ScriptUtils.ParseAccessorParam(accessor.param3)
@@ -295,7 +295,7 @@ Partial Public Class NpvResolver
                 accessor.result = DoubleType.Result(value)
                 accessor.resolved = True
             ElseIf accessor.Has17Params() Then
-                Dim target = DirectCast(accessor.prev.result.Obj, Object)
+                Dim target = accessor.prev.result.Obj
                 Dim arg1 = ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim arg2 = ScriptUtils.ParseAccessorParam(accessor.param2)
                 Dim arg3 = ScriptUtils.ParseAccessorParam(accessor.param3)
@@ -321,7 +321,7 @@ Partial Public Class NpvResolver
                 accessor.result = DoubleType.Result(value)
                 accessor.resolved = True
             ElseIf accessor.Has18Params() Then
-                Dim target = DirectCast(accessor.prev.result.Obj, Object)
+                Dim target = accessor.prev.result.Obj
                 Dim arg1 = ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim arg2 = ScriptUtils.ParseAccessorParam(accessor.param2)
                 Dim arg3 = ScriptUtils.ParseAccessorParam(accessor.param3)
@@ -348,7 +348,7 @@ Partial Public Class NpvResolver
                 accessor.result = DoubleType.Result(value)
                 accessor.resolved = True
             ElseIf accessor.Has19Params() Then
-                Dim target = DirectCast(accessor.prev.result.Obj, Object)
+                Dim target = accessor.prev.result.Obj
                 Dim arg1 = ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim arg2 = ScriptUtils.ParseAccessorParam(accessor.param2)
                 Dim arg3 = ScriptUtils.ParseAccessorParam(accessor.param3)
@@ -376,7 +376,7 @@ Partial Public Class NpvResolver
                 accessor.result = DoubleType.Result(value)
                 accessor.resolved = True
             ElseIf accessor.Has20Params() Then
-                Dim target = DirectCast(accessor.prev.result.Obj, Object)
+                Dim target = accessor.prev.result.Obj
                 Dim arg1 = ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim arg2 = ScriptUtils.ParseAccessorParam(accessor.param2)
                 Dim arg3 = ScriptUtils.ParseAccessorParam(accessor.param3)
@@ -405,7 +405,7 @@ Partial Public Class NpvResolver
                 accessor.result = DoubleType.Result(value)
                 accessor.resolved = True
             ElseIf accessor.Has21Params() Then
-                Dim target = DirectCast(accessor.prev.result.Obj, Object)
+                Dim target = accessor.prev.result.Obj
                 Dim arg1 = ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim arg2 = ScriptUtils.ParseAccessorParam(accessor.param2)
                 Dim arg3 = ScriptUtils.ParseAccessorParam(accessor.param3)
@@ -436,7 +436,7 @@ Partial Public Class NpvResolver
                 accessor.result = DoubleType.Result(value)
                 accessor.resolved = True
             ElseIf accessor.Has22Params() Then
-                Dim target = DirectCast(accessor.prev.result.Obj, Object)
+                Dim target = accessor.prev.result.Obj
                 Dim arg1 = ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim arg2 = ScriptUtils.ParseAccessorParam(accessor.param2)
                 Dim arg3 = ScriptUtils.ParseAccessorParam(accessor.param3)
@@ -468,7 +468,7 @@ Partial Public Class NpvResolver
                 accessor.result = DoubleType.Result(value)
                 accessor.resolved = True
             ElseIf accessor.Has23Params() Then
-                Dim target = DirectCast(accessor.prev.result.Obj, Object)
+                Dim target = accessor.prev.result.Obj
                 Dim arg1 = ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim arg2 = ScriptUtils.ParseAccessorParam(accessor.param2)
                 Dim arg3 = ScriptUtils.ParseAccessorParam(accessor.param3)
@@ -501,7 +501,7 @@ Partial Public Class NpvResolver
                 accessor.result = DoubleType.Result(value)
                 accessor.resolved = True
             ElseIf accessor.Has24Params() Then
-                Dim target = DirectCast(accessor.prev.result.Obj, Object)
+                Dim target = accessor.prev.result.Obj
                 Dim arg1 = ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim arg2 = ScriptUtils.ParseAccessorParam(accessor.param2)
                 Dim arg3 = ScriptUtils.ParseAccessorParam(accessor.param3)
@@ -535,7 +535,7 @@ Partial Public Class NpvResolver
                 accessor.result = DoubleType.Result(value)
                 accessor.resolved = True
             ElseIf accessor.Has25Params() Then
-                Dim target = DirectCast(accessor.prev.result.Obj, Object)
+                Dim target = accessor.prev.result.Obj
                 Dim arg1 = ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim arg2 = ScriptUtils.ParseAccessorParam(accessor.param2)
                 Dim arg3 = ScriptUtils.ParseAccessorParam(accessor.param3)
@@ -570,7 +570,7 @@ Partial Public Class NpvResolver
                 accessor.result = DoubleType.Result(value)
                 accessor.resolved = True
             ElseIf accessor.Has26Params() Then
-                Dim target = DirectCast(accessor.prev.result.Obj, Object)
+                Dim target = accessor.prev.result.Obj
                 Dim arg1 = ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim arg2 = ScriptUtils.ParseAccessorParam(accessor.param2)
                 Dim arg3 = ScriptUtils.ParseAccessorParam(accessor.param3)
@@ -607,7 +607,7 @@ Partial Public Class NpvResolver
                 accessor.result = DoubleType.Result(value)
                 accessor.resolved = True
             ElseIf accessor.Has27Params() Then
-                Dim target = DirectCast(accessor.prev.result.Obj, Object)
+                Dim target = accessor.prev.result.Obj
                 Dim arg1 = ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim arg2 = ScriptUtils.ParseAccessorParam(accessor.param2)
                 Dim arg3 = ScriptUtils.ParseAccessorParam(accessor.param3)
@@ -645,7 +645,7 @@ Partial Public Class NpvResolver
                 accessor.result = DoubleType.Result(value)
                 accessor.resolved = True
             ElseIf accessor.Has28Params() Then
-                Dim target = DirectCast(accessor.prev.result.Obj, Object)
+                Dim target = accessor.prev.result.Obj
                 Dim arg1 = ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim arg2 = ScriptUtils.ParseAccessorParam(accessor.param2)
                 Dim arg3 = ScriptUtils.ParseAccessorParam(accessor.param3)
@@ -684,7 +684,7 @@ Partial Public Class NpvResolver
                 accessor.result = DoubleType.Result(value)
                 accessor.resolved = True
             ElseIf accessor.Has29Params() Then
-                Dim target = DirectCast(accessor.prev.result.Obj, Object)
+                Dim target = accessor.prev.result.Obj
                 Dim arg1 = ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim arg2 = ScriptUtils.ParseAccessorParam(accessor.param2)
                 Dim arg3 = ScriptUtils.ParseAccessorParam(accessor.param3)
@@ -724,7 +724,7 @@ Partial Public Class NpvResolver
                 accessor.result = DoubleType.Result(value)
                 accessor.resolved = True
             ElseIf accessor.Has30Params() Then
-                Dim target = DirectCast(accessor.prev.result.Obj, Object)
+                Dim target = accessor.prev.result.Obj
                 Dim arg1 = ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim arg2 = ScriptUtils.ParseAccessorParam(accessor.param2)
                 Dim arg3 = ScriptUtils.ParseAccessorParam(accessor.param3)

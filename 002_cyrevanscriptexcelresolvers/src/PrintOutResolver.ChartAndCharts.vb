@@ -31,15 +31,15 @@ Partial Public Class PrintOutResolver
                 Dim obj = accessor.prev.result.Obj
                 ' Each parameter is parsed from its script text first, so the call receives
                 ' the parsed value rather than the raw text.
-                Dim param1 = TryCast(ScriptUtils.ParseAccessorParam(accessor.param1), Object)
+                Dim param1 = ScriptUtils.ParseAccessorParam(accessor.param1)
                 obj.PrintOut(param1)
 
                 accessor.result = accessor.prev.result
                 accessor.resolved = True
             ElseIf accessor.Has2Params Then
                 Dim obj = accessor.prev.result.Obj
-                Dim param1 = TryCast(ScriptUtils.ParseAccessorParam(accessor.param1), Object)
-                Dim param2 = TryCast(ScriptUtils.ParseAccessorParam(accessor.param2), Object)
+                Dim param1 = ScriptUtils.ParseAccessorParam(accessor.param1)
+                Dim param2 = ScriptUtils.ParseAccessorParam(accessor.param2)
                 ' Arguments are positional: a script cannot set a later print setting without
                 ' also giving every earlier one.
                 obj.PrintOut(param1, param2)
@@ -48,69 +48,69 @@ Partial Public Class PrintOutResolver
                 accessor.resolved = True
             ElseIf accessor.Has3Params Then
                 Dim obj = accessor.prev.result.Obj
-                Dim param1 = TryCast(ScriptUtils.ParseAccessorParam(accessor.param1), Object)
-                Dim param2 = TryCast(ScriptUtils.ParseAccessorParam(accessor.param2), Object)
-                Dim param3 = TryCast(ScriptUtils.ParseAccessorParam(accessor.param3), Object)
+                Dim param1 = ScriptUtils.ParseAccessorParam(accessor.param1)
+                Dim param2 = ScriptUtils.ParseAccessorParam(accessor.param2)
+                Dim param3 = ScriptUtils.ParseAccessorParam(accessor.param3)
                 obj.PrintOut(param1, param2, param3)
 
                 accessor.result = accessor.prev.result
                 accessor.resolved = True
             ElseIf accessor.Has4Params Then
                 Dim obj = accessor.prev.result.Obj
-                Dim param1 = TryCast(ScriptUtils.ParseAccessorParam(accessor.param1), Object)
-                Dim param2 = TryCast(ScriptUtils.ParseAccessorParam(accessor.param2), Object)
-                Dim param3 = TryCast(ScriptUtils.ParseAccessorParam(accessor.param3), Object)
-                Dim param4 = TryCast(ScriptUtils.ParseAccessorParam(accessor.param4), Object)
+                Dim param1 = ScriptUtils.ParseAccessorParam(accessor.param1)
+                Dim param2 = ScriptUtils.ParseAccessorParam(accessor.param2)
+                Dim param3 = ScriptUtils.ParseAccessorParam(accessor.param3)
+                Dim param4 = ScriptUtils.ParseAccessorParam(accessor.param4)
                 obj.PrintOut(param1, param2, param3, param4)
 
                 accessor.result = accessor.prev.result
                 accessor.resolved = True
             ElseIf accessor.Has5Params Then
                 Dim obj = accessor.prev.result.Obj
-                Dim param1 = TryCast(ScriptUtils.ParseAccessorParam(accessor.param1), Object)
-                Dim param2 = TryCast(ScriptUtils.ParseAccessorParam(accessor.param2), Object)
-                Dim param3 = TryCast(ScriptUtils.ParseAccessorParam(accessor.param3), Object)
-                Dim param4 = TryCast(ScriptUtils.ParseAccessorParam(accessor.param4), Object)
-                Dim param5 = TryCast(ScriptUtils.ParseAccessorParam(accessor.param5), Object)
+                Dim param1 = ScriptUtils.ParseAccessorParam(accessor.param1)
+                Dim param2 = ScriptUtils.ParseAccessorParam(accessor.param2)
+                Dim param3 = ScriptUtils.ParseAccessorParam(accessor.param3)
+                Dim param4 = ScriptUtils.ParseAccessorParam(accessor.param4)
+                Dim param5 = ScriptUtils.ParseAccessorParam(accessor.param5)
                 obj.PrintOut(param1, param2, param3, param4, param5)
 
                 accessor.result = accessor.prev.result
                 accessor.resolved = True
             ElseIf accessor.Has6Params Then
                 Dim obj = accessor.prev.result.Obj
-                Dim param1 = TryCast(ScriptUtils.ParseAccessorParam(accessor.param1), Object)
-                Dim param2 = TryCast(ScriptUtils.ParseAccessorParam(accessor.param2), Object)
-                Dim param3 = TryCast(ScriptUtils.ParseAccessorParam(accessor.param3), Object)
-                Dim param4 = TryCast(ScriptUtils.ParseAccessorParam(accessor.param4), Object)
-                Dim param5 = TryCast(ScriptUtils.ParseAccessorParam(accessor.param5), Object)
-                Dim param6 = TryCast(ScriptUtils.ParseAccessorParam(accessor.param6), Object)
+                Dim param1 = ScriptUtils.ParseAccessorParam(accessor.param1)
+                Dim param2 = ScriptUtils.ParseAccessorParam(accessor.param2)
+                Dim param3 = ScriptUtils.ParseAccessorParam(accessor.param3)
+                Dim param4 = ScriptUtils.ParseAccessorParam(accessor.param4)
+                Dim param5 = ScriptUtils.ParseAccessorParam(accessor.param5)
+                Dim param6 = ScriptUtils.ParseAccessorParam(accessor.param6)
                 obj.PrintOut(param1, param2, param3, param4, param5, param6)
 
                 accessor.result = accessor.prev.result
                 accessor.resolved = True
             ElseIf accessor.Has7Params Then
                 Dim obj = accessor.prev.result.Obj
-                Dim param1 = TryCast(ScriptUtils.ParseAccessorParam(accessor.param1), Object)
-                Dim param2 = TryCast(ScriptUtils.ParseAccessorParam(accessor.param2), Object)
-                Dim param3 = TryCast(ScriptUtils.ParseAccessorParam(accessor.param3), Object)
-                Dim param4 = TryCast(ScriptUtils.ParseAccessorParam(accessor.param4), Object)
-                Dim param5 = TryCast(ScriptUtils.ParseAccessorParam(accessor.param5), Object)
-                Dim param6 = TryCast(ScriptUtils.ParseAccessorParam(accessor.param6), Object)
-                Dim param7 = TryCast(ScriptUtils.ParseAccessorParam(accessor.param7), Object)
+                Dim param1 = ScriptUtils.ParseAccessorParam(accessor.param1)
+                Dim param2 = ScriptUtils.ParseAccessorParam(accessor.param2)
+                Dim param3 = ScriptUtils.ParseAccessorParam(accessor.param3)
+                Dim param4 = ScriptUtils.ParseAccessorParam(accessor.param4)
+                Dim param5 = ScriptUtils.ParseAccessorParam(accessor.param5)
+                Dim param6 = ScriptUtils.ParseAccessorParam(accessor.param6)
+                Dim param7 = ScriptUtils.ParseAccessorParam(accessor.param7)
                 obj.PrintOut(param1, param2, param3, param4, param5, param6, param7)
 
                 accessor.result = accessor.prev.result
                 accessor.resolved = True
             ElseIf accessor.Has8Params Then
                 Dim obj = accessor.prev.result.Obj
-                Dim param1 = TryCast(ScriptUtils.ParseAccessorParam(accessor.param1), Object)
-                Dim param2 = TryCast(ScriptUtils.ParseAccessorParam(accessor.param2), Object)
-                Dim param3 = TryCast(ScriptUtils.ParseAccessorParam(accessor.param3), Object)
-                Dim param4 = TryCast(ScriptUtils.ParseAccessorParam(accessor.param4), Object)
-                Dim param5 = TryCast(ScriptUtils.ParseAccessorParam(accessor.param5), Object)
-                Dim param6 = TryCast(ScriptUtils.ParseAccessorParam(accessor.param6), Object)
-                Dim param7 = TryCast(ScriptUtils.ParseAccessorParam(accessor.param7), Object)
-                Dim param8 = TryCast(ScriptUtils.ParseAccessorParam(accessor.param8), Object)
+                Dim param1 = ScriptUtils.ParseAccessorParam(accessor.param1)
+                Dim param2 = ScriptUtils.ParseAccessorParam(accessor.param2)
+                Dim param3 = ScriptUtils.ParseAccessorParam(accessor.param3)
+                Dim param4 = ScriptUtils.ParseAccessorParam(accessor.param4)
+                Dim param5 = ScriptUtils.ParseAccessorParam(accessor.param5)
+                Dim param6 = ScriptUtils.ParseAccessorParam(accessor.param6)
+                Dim param7 = ScriptUtils.ParseAccessorParam(accessor.param7)
+                Dim param8 = ScriptUtils.ParseAccessorParam(accessor.param8)
                 obj.PrintOut(param1, param2, param3, param4, param5, param6, param7, param8)
 
                 accessor.result = accessor.prev.result

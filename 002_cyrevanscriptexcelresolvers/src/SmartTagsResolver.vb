@@ -85,10 +85,10 @@ Public Class SmartTagsResolver
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             ' Read only: isSettingValue is not checked, so an assignment still just reads
             ' SmartTags.
-            Dim o = CObj(accessor.prev.result.Obj)
+            Dim o = accessor.prev.result.Obj
             ' SmartTags is looked up late-bound, which is why the range and worksheet actions can
             ' share the same body.
-            Dim value = CObj(o.SmartTags)
+            Dim value = o.SmartTags
             accessor.result = ExcelSmartTagsType.Result(value)
             accessor.resolved = True
             Return accessor.result
@@ -117,8 +117,8 @@ Public Class SmartTagsResolver
 'Start Execute
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             ' Same body as the range action; only the subject type it accepts differs.
-            Dim o = CObj(accessor.prev.result.Obj)
-            Dim value = CObj(o.SmartTags)
+            Dim o = accessor.prev.result.Obj
+            Dim value = o.SmartTags
             accessor.result = ExcelSmartTagsType.Result(value)
             accessor.resolved = True
             Return accessor.result

@@ -87,14 +87,14 @@ Public Class SmoothResolver
                 ' The boolean becomes text first: CStr(True) gives "True", and that string is what
                 ' gets assigned to Smooth, leaving conversion to the late-bound setter.
                 Dim value = ScriptUtils.UndoubleQuotes(CStr(accessor.value.BooleanVal))
-                Dim o = CObj(accessor.prev.result.Obj)
+                Dim o = accessor.prev.result.Obj
                 o.Smooth = value
                 accessor.result = accessor.prev.result
                 accessor.resolved = True
             Else
-                Dim o = CObj(accessor.prev.result.Obj)
+                Dim o = accessor.prev.result.Obj
                 ' Read back as Object and wrapped as a BooleanType result.
-                Dim value = CObj(o.Smooth)
+                Dim value = o.Smooth
                 accessor.result = cyrevan.script.common.BooleanType.Result(value)
                 accessor.resolved = True
             End If
@@ -127,13 +127,13 @@ Public Class SmoothResolver
             If accessor.isSettingValue Then
                 ' CStr(False) gives "False"; the text, not the boolean, is assigned.
                 Dim value = ScriptUtils.UndoubleQuotes(CStr(accessor.value.BooleanVal))
-                Dim o = CObj(accessor.prev.result.Obj)
+                Dim o = accessor.prev.result.Obj
                 o.Smooth = value
                 accessor.result = accessor.prev.result
                 accessor.resolved = True
             Else
-                Dim o = CObj(accessor.prev.result.Obj)
-                Dim value = CObj(o.Smooth)
+                Dim o = accessor.prev.result.Obj
+                Dim value = o.Smooth
                 accessor.result = cyrevan.script.common.BooleanType.Result(value)
                 accessor.resolved = True
             End If

@@ -91,10 +91,10 @@ Public Class SoftEdgeResolver
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             ' Read only: isSettingValue is not consulted, so an assignment in a script still just
             ' reads SoftEdge.
-            Dim o = CObj(accessor.prev.result.Obj)
+            Dim o = accessor.prev.result.Obj
             ' Late-bound: SoftEdge is resolved at run time on whichever object the previous step
             ' produced.
-            Dim value = CObj(o.SoftEdge)
+            Dim value = o.SoftEdge
             accessor.result = cyrevan.script.office.OfficeSoftEdgeFormatType.Result(value)
             accessor.resolved = True
             Return accessor.result
@@ -123,8 +123,8 @@ Public Class SoftEdgeResolver
 'Start Execute
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             ' The same read as the chart format action, for a single shape.
-            Dim o = CObj(accessor.prev.result.Obj)
-            Dim value = CObj(o.SoftEdge)
+            Dim o = accessor.prev.result.Obj
+            Dim value = o.SoftEdge
             accessor.result = cyrevan.script.office.OfficeSoftEdgeFormatType.Result(value)
             accessor.resolved = True
             Return accessor.result
@@ -153,8 +153,8 @@ Public Class SoftEdgeResolver
 'Start Execute
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             ' The same read again, for a shape range.
-            Dim o = CObj(accessor.prev.result.Obj)
-            Dim value = CObj(o.SoftEdge)
+            Dim o = accessor.prev.result.Obj
+            Dim value = o.SoftEdge
             accessor.result = cyrevan.script.office.OfficeSoftEdgeFormatType.Result(value)
             accessor.resolved = True
             Return accessor.result

@@ -81,7 +81,7 @@ Public Class SolidResolver
 'Start Execute
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             ' Late-bound call on the fill format; a missing member shows up only at run time.
-            Dim o = CObj(accessor.prev.result.Obj)
+            Dim o = accessor.prev.result.Obj
             ' Runs the same way whether or not the script is assigning; accessor.value is never
             ' read.
             o.Solid()

@@ -81,10 +81,10 @@ Public Class SolveOrderResolver
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             ' There is no setter branch, so an assignment to SolveOrder from a script reads the
             ' value instead of writing it.
-            Dim o = CObj(accessor.prev.result.Obj)
+            Dim o = accessor.prev.result.Obj
             ' Late-bound read; the value is passed to IntegerType.Result as Object, with no
             ' conversion done here.
-            Dim value = CObj(o.SolveOrder)
+            Dim value = o.SolveOrder
             accessor.result = cyrevan.script.common.IntegerType.Result(value)
             accessor.resolved = True
             Return accessor.result

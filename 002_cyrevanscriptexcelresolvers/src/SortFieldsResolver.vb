@@ -84,8 +84,8 @@ Public Class SortFieldsResolver
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             ' There is no setter branch: the collection is only read, whatever isSettingValue
             ' says.
-            Dim o = CObj(accessor.prev.result.Obj)
-            Dim value = CObj(o.SortFields)
+            Dim o = accessor.prev.result.Obj
+            Dim value = o.SortFields
             ' The wrapped type id is what the next step's CanHandle compares against.
             accessor.result = ExcelSortFieldsType.Result(value)
             accessor.resolved = True

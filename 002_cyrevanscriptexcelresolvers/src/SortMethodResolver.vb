@@ -83,16 +83,16 @@ Public Class SortMethodResolver
             ' which leaves any conversion to the sort object's property.
             If accessor.isSettingValue Then
                 Dim value = ScriptUtils.UndoubleQuotes(CStr(accessor.value.AnyVal))
-                Dim o = CObj(accessor.prev.result.Obj)
+                Dim o = accessor.prev.result.Obj
                 o.SortMethod = value
                 ' Returning the previous result lets a script chain further calls on the same sort
                 ' object.
                 accessor.result = accessor.prev.result
                 accessor.resolved = True
             Else
-                Dim o = CObj(accessor.prev.result.Obj)
+                Dim o = accessor.prev.result.Obj
                 ' The value read back is wrapped as an XlSortMethod result for the next step.
-                Dim value = CObj(o.SortMethod)
+                Dim value = o.SortMethod
                 accessor.result = ExcelXlSortMethodType.Result(value)
                 accessor.resolved = True
             End If

@@ -90,13 +90,13 @@ Public Class SortOnResolver
                 Dim value = ScriptUtils.UndoubleQuotes(CStr(accessor.value.AnyVal))
                 ' Late-bound: SortOn is looked up on the wrapped object at run time, so a wrong
                 ' member name fails only when the script runs.
-                Dim o = CObj(accessor.prev.result.Obj)
+                Dim o = accessor.prev.result.Obj
                 o.SortOn = value
                 accessor.result = accessor.prev.result
                 accessor.resolved = True
             Else
-                Dim o = CObj(accessor.prev.result.Obj)
-                Dim value = CObj(o.SortOn)
+                Dim o = accessor.prev.result.Obj
+                Dim value = o.SortOn
                 accessor.result = ExcelXlSortOnType.Result(value)
                 accessor.resolved = True
             End If

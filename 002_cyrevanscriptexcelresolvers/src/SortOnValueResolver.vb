@@ -84,9 +84,9 @@ Public Class SortOnValueResolver
         Public Overrides Function Execute(ByVal resolver As IElementResolver, ByVal scope As Scope, ByVal context As ElementContext, ByVal accessor As ElementAccessor) As Object
             ' isSettingValue is never checked, so every call, an assignment included, only reads
             ' SortOnValue.
-            Dim o = CObj(accessor.prev.result.Obj)
+            Dim o = accessor.prev.result.Obj
             ' Late-bound read; the member is resolved on the wrapped object at run time.
-            Dim value = CObj(o.SortOnValue)
+            Dim value = o.SortOnValue
             accessor.result = cyrevan.script.common.ObjectType.Result(value)
             accessor.resolved = True
             Return accessor.result

@@ -74,7 +74,7 @@ Public Class UserDictResolver
             If accessor.isSettingValue Then
                 ' The value is read as StrVal and passed through ScriptUtils.UndoubleQuotes
                 ' before it reaches the late-bound property.
-                Dim pval As String = ScriptUtils.UndoubleQuotes(CStr(accessor.value.StrVal))
+                Dim pval As String = ScriptUtils.UndoubleQuotes(accessor.value.StrVal)
                 Dim sj As Object = accessor.prev.result.Obj
                 sj.UserDict = pval
 

@@ -73,7 +73,7 @@ Public Class UserNameResolver
             If accessor.isSettingValue Then
                 ' The string value passes through ScriptUtils.UndoubleQuotes before the
                 ' late-bound assignment.
-                Dim pval As String = ScriptUtils.UndoubleQuotes(CStr(accessor.value.StrVal))
+                Dim pval As String = ScriptUtils.UndoubleQuotes(accessor.value.StrVal)
                 Dim sj As Object = accessor.prev.result.Obj
                 sj.UserName = pval
 

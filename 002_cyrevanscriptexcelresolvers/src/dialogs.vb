@@ -86,12 +86,12 @@ Public Class xlDialogNewResolver
 
             ' The result is stored before resolved is set, so a reader that sees resolved = True
             ' also finds the result in place.
-            CType(accessor, ElementAccessor).result = r
+            accessor.result = r
             accessor.resolved = True
 
             ' This returns the object just stored on the accessor, so the return value and
             ' accessor.result are the same.
-            Return CType(accessor, ElementAccessor).result
+            Return accessor.result
         End Function
     End Class
 
@@ -184,10 +184,10 @@ Public Class xlDialogNewWebQueryResolver
             ' the number instead of the name.
             Dim r As cyrevan.script.common.Result = IntegerType.Result(667)
 
-            CType(accessor, ElementAccessor).result = r
+            accessor.result = r
             accessor.resolved = True
 
-            Return CType(accessor, ElementAccessor).result
+            Return accessor.result
         End Function
     End Class
 
@@ -271,10 +271,10 @@ Public Class xlDialogNoteResolver
             ' 154 must match the spreadsheet's code for this dialog.
             Dim r As cyrevan.script.common.Result = IntegerType.Result(154)
 
-            CType(accessor, ElementAccessor).result = r
+            accessor.result = r
             accessor.resolved = True
 
-            Return CType(accessor, ElementAccessor).result
+            Return accessor.result
         End Function
     End Class
 
@@ -357,10 +357,10 @@ Public Class xlDialogObjectPropertiesResolver
             ' 207 must match the spreadsheet's code for this dialog.
             Dim r As cyrevan.script.common.Result = IntegerType.Result(207)
 
-            CType(accessor, ElementAccessor).result = r
+            accessor.result = r
             accessor.resolved = True
 
-            Return CType(accessor, ElementAccessor).result
+            Return accessor.result
         End Function
     End Class
 
@@ -444,10 +444,10 @@ Public Class xlDialogObjectProtectionResolver
             ' 214 must match the spreadsheet's code for this dialog.
             Dim r As cyrevan.script.common.Result = IntegerType.Result(214)
 
-            CType(accessor, ElementAccessor).result = r
+            accessor.result = r
             accessor.resolved = True
 
-            Return CType(accessor, ElementAccessor).result
+            Return accessor.result
         End Function
     End Class
 
@@ -531,10 +531,10 @@ Public Class xlDialogOpenLinksResolver
             ' xlDialogOpen's 1, so take care not to swap the two.
             Dim r As cyrevan.script.common.Result = IntegerType.Result(2)
 
-            CType(accessor, ElementAccessor).result = r
+            accessor.result = r
             accessor.resolved = True
 
-            Return CType(accessor, ElementAccessor).result
+            Return accessor.result
         End Function
     End Class
 
@@ -617,10 +617,10 @@ Public Class xlDialogOpenMailResolver
             ' 188 must match the spreadsheet's code for this dialog.
             Dim r As cyrevan.script.common.Result = IntegerType.Result(188)
 
-            CType(accessor, ElementAccessor).result = r
+            accessor.result = r
             accessor.resolved = True
 
-            Return CType(accessor, ElementAccessor).result
+            Return accessor.result
         End Function
     End Class
 
@@ -705,10 +705,10 @@ Public Class xlDialogOpenResolver
             ' 1 must match the spreadsheet's code for this dialog.
             Dim r As cyrevan.script.common.Result = IntegerType.Result(1)
 
-            CType(accessor, ElementAccessor).result = r
+            accessor.result = r
             accessor.resolved = True
 
-            Return CType(accessor, ElementAccessor).result
+            Return accessor.result
         End Function
     End Class
 
@@ -792,10 +792,10 @@ Public Class xlDialogOpenTextResolver
             ' 441 must match the spreadsheet's code for this dialog.
             Dim r As cyrevan.script.common.Result = IntegerType.Result(441)
 
-            CType(accessor, ElementAccessor).result = r
+            accessor.result = r
             accessor.resolved = True
 
-            Return CType(accessor, ElementAccessor).result
+            Return accessor.result
         End Function
     End Class
 
@@ -879,10 +879,10 @@ Public Class xlDialogOptionsCalculationResolver
             ' xlDialogOptionsEdit's 319.
             Dim r As cyrevan.script.common.Result = IntegerType.Result(318)
 
-            CType(accessor, ElementAccessor).result = r
+            accessor.result = r
             accessor.resolved = True
 
-            Return CType(accessor, ElementAccessor).result
+            Return accessor.result
         End Function
     End Class
 
@@ -965,10 +965,10 @@ Public Class xlDialogOptionsChartResolver
             ' 325 must match the spreadsheet's code for this dialog.
             Dim r As cyrevan.script.common.Result = IntegerType.Result(325)
 
-            CType(accessor, ElementAccessor).result = r
+            accessor.result = r
             accessor.resolved = True
 
-            Return CType(accessor, ElementAccessor).result
+            Return accessor.result
         End Function
     End Class
 
@@ -1052,10 +1052,10 @@ Public Class xlDialogOptionsEditResolver
             ' xlDialogOptionsCalculation's 318.
             Dim r As cyrevan.script.common.Result = IntegerType.Result(319)
 
-            CType(accessor, ElementAccessor).result = r
+            accessor.result = r
             accessor.resolved = True
 
-            Return CType(accessor, ElementAccessor).result
+            Return accessor.result
         End Function
     End Class
 
@@ -1139,10 +1139,10 @@ Public Class xlDialogOptionsGeneralResolver
             ' xlDialogOptionsTransition's 355.
             Dim r As cyrevan.script.common.Result = IntegerType.Result(356)
 
-            CType(accessor, ElementAccessor).result = r
+            accessor.result = r
             accessor.resolved = True
 
-            Return CType(accessor, ElementAccessor).result
+            Return accessor.result
         End Function
     End Class
 
@@ -1225,10 +1225,10 @@ Public Class xlDialogOptionsListsAddResolver
             ' 458 must match the spreadsheet's code for this dialog.
             Dim r As cyrevan.script.common.Result = IntegerType.Result(458)
 
-            CType(accessor, ElementAccessor).result = r
+            accessor.result = r
             accessor.resolved = True
 
-            Return CType(accessor, ElementAccessor).result
+            Return accessor.result
         End Function
     End Class
 
@@ -1312,10 +1312,10 @@ Public Class xlDialogOptionsMEResolver
             ' 647 must match the spreadsheet's code for this dialog.
             Dim r As cyrevan.script.common.Result = IntegerType.Result(647)
 
-            CType(accessor, ElementAccessor).result = r
+            accessor.result = r
             accessor.resolved = True
 
-            Return CType(accessor, ElementAccessor).result
+            Return accessor.result
         End Function
     End Class
 
@@ -1400,10 +1400,10 @@ Public Class xlDialogOptionsTransitionResolver
             ' xlDialogOptionsGeneral's 356.
             Dim r As cyrevan.script.common.Result = IntegerType.Result(355)
 
-            CType(accessor, ElementAccessor).result = r
+            accessor.result = r
             accessor.resolved = True
 
-            Return CType(accessor, ElementAccessor).result
+            Return accessor.result
         End Function
     End Class
 

@@ -64,7 +64,7 @@ Public Class xlCurrentPlatformTextResolver
     Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
       ' The code for xlCurrentPlatformText is negative, -4158, and is passed on unchanged. It is
       ' boxed because IntegerType.Result takes an Object.
-      Dim data As Object = CType(-4158, Object)
+      Dim data As Object = -4158
       Dim _result As Result = IntegerType.Result(data)
       accessor.result = _result
       accessor.resolved = True

@@ -64,7 +64,7 @@ Public Class xlDBF3Resolver
     End Function
     Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
       ' xlDBF3 always yields 8. The value is boxed because IntegerType.Result takes an Object.
-      Dim data As Object = CType(8, Object)
+      Dim data As Object = 8
       Dim _result As Result = IntegerType.Result(data)
       accessor.result = _result
       accessor.resolved = True

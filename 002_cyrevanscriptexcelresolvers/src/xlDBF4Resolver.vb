@@ -64,7 +64,7 @@ Public Class xlDBF4Resolver
     End Function
     Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
       ' xlDBF4 always yields 11. The value is boxed because IntegerType.Result takes an Object.
-      Dim data As Object = CType(11, Object)
+      Dim data As Object = 11
       Dim _result As Result = IntegerType.Result(data)
       accessor.result = _result
       accessor.resolved = True

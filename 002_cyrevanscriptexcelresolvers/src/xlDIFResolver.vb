@@ -63,7 +63,7 @@ Public Class xlDIFResolver
     End Function
     Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
       ' xlDIF always yields 9. The value is boxed because IntegerType.Result takes an Object.
-      Dim data As Object = CType(9, Object)
+      Dim data As Object = 9
       Dim _result As Result = IntegerType.Result(data)
       accessor.result = _result
       accessor.resolved = True

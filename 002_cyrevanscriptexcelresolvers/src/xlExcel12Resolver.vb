@@ -65,7 +65,7 @@ Public Class xlExcel12Resolver
     Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
       ' xlExcel12 always yields 50. The value is boxed because IntegerType.Result takes an
       ' Object.
-      Dim data As Object = CType(50, Object)
+      Dim data As Object = 50
       Dim _result As Result = IntegerType.Result(data)
       accessor.result = _result
       accessor.resolved = True

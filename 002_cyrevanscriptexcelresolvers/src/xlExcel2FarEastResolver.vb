@@ -65,7 +65,7 @@ Public Class xlExcel2FarEastResolver
     Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
       ' xlExcel2FarEast always yields 27. The value is boxed because IntegerType.Result takes an
       ' Object.
-      Dim data As Object = CType(27, Object)
+      Dim data As Object = 27
       Dim _result As Result = IntegerType.Result(data)
       accessor.result = _result
       accessor.resolved = True

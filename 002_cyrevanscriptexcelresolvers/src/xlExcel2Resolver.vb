@@ -65,7 +65,7 @@ Public Class xlExcel2Resolver
     Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
       ' xlExcel2 always yields 16. The value is boxed because IntegerType.Result takes an
       ' Object.
-      Dim data As Object = CType(16, Object)
+      Dim data As Object = 16
       Dim _result As Result = IntegerType.Result(data)
       accessor.result = _result
       accessor.resolved = True

@@ -65,7 +65,7 @@ Public Class xlExcel3Resolver
     Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
       ' xlExcel3 always yields 29. The value is boxed because IntegerType.Result takes an
       ' Object.
-      Dim data As Object = CType(29, Object)
+      Dim data As Object = 29
       Dim _result As Result = IntegerType.Result(data)
       accessor.result = _result
       accessor.resolved = True

@@ -65,7 +65,7 @@ Public Class xlExcel4Resolver
     Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
       ' xlExcel4 always yields 33. The value is boxed because IntegerType.Result takes an
       ' Object.
-      Dim data As Object = CType(33, Object)
+      Dim data As Object = 33
       Dim _result As Result = IntegerType.Result(data)
       accessor.result = _result
       accessor.resolved = True

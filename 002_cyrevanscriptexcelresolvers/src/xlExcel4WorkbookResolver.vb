@@ -65,7 +65,7 @@ Public Class xlExcel4WorkbookResolver
     Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
       ' xlExcel4Workbook always yields 35. The value is boxed because IntegerType.Result takes
       ' an Object.
-      Dim data As Object = CType(35, Object)
+      Dim data As Object = 35
       Dim _result As Result = IntegerType.Result(data)
       accessor.result = _result
       accessor.resolved = True

@@ -65,7 +65,7 @@ Public Class xlExcel5Resolver
     Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
       ' xlExcel5 yields 39, the same code that xlExcel7 returns, so the number alone does not
       ' tell the two names apart.
-      Dim data As Object = CType(39, Object)
+      Dim data As Object = 39
       Dim _result As Result = IntegerType.Result(data)
       accessor.result = _result
       accessor.resolved = True

@@ -65,7 +65,7 @@ Public Class xlExcel8Resolver
     Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
       ' xlExcel8 always yields 56. The value is boxed because IntegerType.Result takes an
       ' Object.
-      Dim data As Object = CType(56, Object)
+      Dim data As Object = 56
       Dim _result As Result = IntegerType.Result(data)
       accessor.result = _result
       accessor.resolved = True

@@ -65,7 +65,7 @@ Public Class xlExcel9795Resolver
     Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
       ' xlExcel9795 always yields 43. The value is boxed because IntegerType.Result takes an
       ' Object.
-      Dim data As Object = CType(43, Object)
+      Dim data As Object = 43
       Dim _result As Result = IntegerType.Result(data)
       accessor.result = _result
       accessor.resolved = True

@@ -64,7 +64,7 @@ Public Class xlHtmlResolver
     End Function
     Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
       ' xlHtml always yields 44. The value is boxed because IntegerType.Result takes an Object.
-      Dim data As Object = CType(44, Object)
+      Dim data As Object = 44
       Dim _result As Result = IntegerType.Result(data)
       accessor.result = _result
       accessor.resolved = True
