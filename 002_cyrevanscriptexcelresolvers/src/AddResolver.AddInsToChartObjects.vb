@@ -322,8 +322,8 @@ Partial Public Class AddResolver
         End Function
     End Class
     ''' <summary>
-    ''' Adds a calculated member. It takes two to four arguments: name, formula, type and
-    ''' display folder.
+    ''' Adds a calculated member. It takes two to four arguments: name, formula, solve order and
+    ''' type.
     ''' </summary>
     Public Class action_calculatedmembers_add
         Inherits ElementResolverAction
@@ -352,17 +352,17 @@ Partial Public Class AddResolver
                 Dim co As Object = accessor.prev.result.Obj
                 Dim pName As Object = ParseAccessorParam(accessor.param1)
                 Dim pFormula As Object = ParseAccessorParam(accessor.param2)
-                Dim pType As Object = ParseAccessorParam(accessor.param3)
-                Dim Add = co.Add(pName, pFormula, pType)
+                Dim pSolveOrder As Object = ParseAccessorParam(accessor.param3)
+                Dim Add = co.Add(pName, pFormula, pSolveOrder)
                 accessor.result = ExcelCalculatedMemberType.Result(Add)
                 accessor.resolved = True
             ElseIf accessor.Has4Params Then
                 Dim co As Object = accessor.prev.result.Obj
                 Dim pName As Object = ParseAccessorParam(accessor.param1)
                 Dim pFormula As Object = ParseAccessorParam(accessor.param2)
-                Dim pType As Object = ParseAccessorParam(accessor.param3)
-                Dim pDisplayFolder As Object = ParseAccessorParam(accessor.param4)
-                Dim Add = co.Add(pName, pFormula, pType, pDisplayFolder)
+                Dim pSolveOrder As Object = ParseAccessorParam(accessor.param3)
+                Dim pType As Object = ParseAccessorParam(accessor.param4)
+                Dim Add = co.Add(pName, pFormula, pSolveOrder, pType)
                 accessor.result = ExcelCalculatedMemberType.Result(Add)
                 accessor.resolved = True
             End If

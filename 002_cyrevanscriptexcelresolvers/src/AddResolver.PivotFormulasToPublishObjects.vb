@@ -17,19 +17,19 @@ Partial Public Class AddResolver
                 ' The previous step's object is the pivot formulas collection that Add runs
                 ' against.
                 Dim formulas As Object = accessor.prev.result.Obj
-                Dim rml As Object = ScriptUtils.ParseAccessorParam(accessor.param1)
+                Dim formula As Object = ScriptUtils.ParseAccessorParam(accessor.param1)
 
-                Dim result As Object = formulas.Add(rml)
+                Dim result As Object = formulas.Add(formula)
                 ' The new formula is wrapped so the next step of the script can resolve members on
                 ' it.
                 accessor.result = ExcelPivotFormulaType.Result(result)
                 accessor.resolved = True
             ElseIf accessor.Has2Params Then
                 Dim formulas As Object = accessor.prev.result.Obj
-                Dim rml As Object = ScriptUtils.ParseAccessorParam(accessor.param1)
+                Dim formula As Object = ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim arg As Object = ScriptUtils.ParseAccessorParam(accessor.param2)
 
-                Dim result As Object = formulas.Add(rml, arg)
+                Dim result As Object = formulas.Add(formula, arg)
                 accessor.result = ExcelPivotFormulaType.Result(result)
                 accessor.resolved = True
             End If

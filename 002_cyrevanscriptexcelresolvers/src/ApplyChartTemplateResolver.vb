@@ -26,12 +26,12 @@ Public Class ApplyChartTemplateResolver
         End Function
 
         Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
-            Dim svr As Object = accessor.prev.result.Obj
+            Dim chart As Object = accessor.prev.result.Obj
             Dim p1 As Object = ScriptUtils.ParseAccessorParam(accessor.param1)
 
             ' Late-bound call, resolved at run time: a chart object without this member, or a
             ' failing call, throws here rather than at compile time.
-            svr.ApplyChartTemplate(p1)
+            chart.ApplyChartTemplate(p1)
 
             ' The action yields no value, so the next step sees an empty result.
             accessor.result = EmptyType.Result

@@ -76,15 +76,15 @@ Public Class BevelBottomDepthResolver
             ' The new value is read through DoubleVal and then assigned to the late-bound COM
             ' property.
             Dim value = accessor.value.DoubleVal
-            Dim prce As Object = accessor.prev.result.Obj
-            prce.BevelBottomDepth = value
+            Dim threeDFormat As Object = accessor.prev.result.Obj
+            threeDFormat.BevelBottomDepth = value
             ' A set yields the ThreeDFormat result it was applied to, not the new value. Later
             ' members in the same chain therefore still act on that object.
             accessor.result = accessor.prev.result
             accessor.resolved = True
          Else
-            Dim prce As Object = accessor.prev.result.Obj
-            Dim v = prce.BevelBottomDepth
+            Dim threeDFormat As Object = accessor.prev.result.Obj
+            Dim v = threeDFormat.BevelBottomDepth
             ' The read value is wrapped as a double result for the next step.
             accessor.result = DoubleType.Result(v)
             accessor.resolved = True

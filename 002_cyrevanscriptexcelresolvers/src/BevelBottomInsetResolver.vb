@@ -76,15 +76,15 @@ Public Class BevelBottomInsetResolver
             ' The value is taken through DoubleVal before being assigned to the late-bound COM
             ' property.
             Dim value = accessor.value.DoubleVal
-            Dim prce As Object = accessor.prev.result.Obj
-            prce.BevelBottomInset = value
+            Dim threeDFormat As Object = accessor.prev.result.Obj
+            threeDFormat.BevelBottomInset = value
             ' Setting returns the same ThreeDFormat result rather than the value set, so chained
             ' members keep working on that object.
             accessor.result = accessor.prev.result
             accessor.resolved = True
          Else
-            Dim prce As Object = accessor.prev.result.Obj
-            Dim v = prce.BevelBottomInset
+            Dim threeDFormat As Object = accessor.prev.result.Obj
+            Dim v = threeDFormat.BevelBottomInset
             ' The read inset is passed on as a double result.
             accessor.result = DoubleType.Result(v)
             accessor.resolved = True

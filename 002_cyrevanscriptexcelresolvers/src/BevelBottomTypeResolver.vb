@@ -75,15 +75,15 @@ Public Class BevelBottomTypeResolver
             ' Unlike depth and inset, the value is read through AnyVal and not DoubleVal, because
             ' the bevel type is an enumeration value.
             Dim value = ScriptUtils.UndoubleQuotes(accessor.value.AnyVal)
-            Dim prce As Object = accessor.prev.result.Obj
-            prce.BevelBottomType = value
+            Dim threeDFormat As Object = accessor.prev.result.Obj
+            threeDFormat.BevelBottomType = value
             ' A set returns the ThreeDFormat result it acted on, so the chain continues on that
             ' object.
             accessor.result = accessor.prev.result
             accessor.resolved = True
          Else
-            Dim prce As Object = accessor.prev.result.Obj
-            Dim v = prce.BevelBottomType
+            Dim threeDFormat As Object = accessor.prev.result.Obj
+            Dim v = threeDFormat.BevelBottomType
             ' The read value is wrapped as a bevel type result, matching ResultTypeIds, not as a
             ' double.
             accessor.result = OfficeMsoBevelTypeType.Result(v)

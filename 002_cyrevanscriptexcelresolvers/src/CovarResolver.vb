@@ -7,13 +7,13 @@ Public Class CovarResolver
 
     Protected Overrides Sub InitializeMetadata()
         'Excel Object - Covar
-        Dim aeroute As New action_worksheetfunction_covar(0)
+        Dim action As New action_worksheetfunction_covar(0)
         ' Two positional parameters, matching the two-argument call made in Execute.
         Dim p As New common.ElementResolverParameter("Arg1", common.ObjectType.Id, False)
-        aeroute.Add(p)
+        action.Add(p)
         Dim p7 As New common.ElementResolverParameter("Arg2", common.ObjectType.Id, False)
-        aeroute.Add(p7)
-        _actions.Add(aeroute)
+        action.Add(p7)
+        _actions.Add(action)
     End Sub
 
     Public Overrides ReadOnly Property Name As String

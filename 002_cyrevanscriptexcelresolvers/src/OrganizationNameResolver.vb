@@ -91,11 +91,11 @@ Public Class OrganizationNameResolver
             ByVal context As ElementContext, _
             ByVal accessor As ElementAccessor) As Object
 
-            Dim vtl As Object = accessor.prev.result.Obj
+            Dim application As Object = accessor.prev.result.Obj
             ' This is a late-bound read, so an object without an OrganizationName member
             ' throws at run time. isSettingValue is never consulted, so this action only
             ' reads, even on an assignment.
-            Dim retVal As Object = vtl.OrganizationName
+            Dim retVal As Object = application.OrganizationName
 
             ' The value goes through CStr and is wrapped as a string result. Setting resolved
             ' marks the element as handled.

@@ -110,8 +110,8 @@ Public Class OrganizeInFolderResolver
                 ' CStr turns the Boolean into "True" or "False", and that string, not a
                 ' Boolean, is what gets assigned to the late-bound property.
                 Dim newValue As String = ScriptUtils.UndoubleQuotes(CStr(accessor.value.BooleanVal))
-                Dim vtl As Object = accessor.prev.result.Obj
-                vtl.OrganizeInFolder = newValue
+                Dim webOptions As Object = accessor.prev.result.Obj
+                webOptions.OrganizeInFolder = newValue
 
                 ' A set returns the options object itself, not the new value, so the
                 ' expression keeps its subject as the result.
@@ -119,10 +119,10 @@ Public Class OrganizeInFolderResolver
                 accessor.resolved = True
 
             Else
-                Dim vtl As Object = accessor.prev.result.Obj
+                Dim webOptions As Object = accessor.prev.result.Obj
                 ' Late-bound read, so the raw value is handed to BooleanType.Result without
                 ' any conversion here.
-                Dim retVal As Object = vtl.OrganizeInFolder
+                Dim retVal As Object = webOptions.OrganizeInFolder
 
                 accessor.result = BooleanType.Result(retVal)
                 accessor.resolved = True
@@ -166,15 +166,15 @@ Public Class OrganizeInFolderResolver
                 ' Same string conversion as the defaultweboptions setter, so True is assigned
                 ' as "True".
                 Dim newValue As String = ScriptUtils.UndoubleQuotes(CStr(accessor.value.BooleanVal))
-                Dim vtl As Object = accessor.prev.result.Obj
-                vtl.OrganizeInFolder = newValue
+                Dim webOptions As Object = accessor.prev.result.Obj
+                webOptions.OrganizeInFolder = newValue
 
                 accessor.result = accessor.prev.result
                 accessor.resolved = True
 
             Else
-                Dim vtl As Object = accessor.prev.result.Obj
-                Dim retVal As Object = vtl.OrganizeInFolder
+                Dim webOptions As Object = accessor.prev.result.Obj
+                Dim retVal As Object = webOptions.OrganizeInFolder
 
                 accessor.result = BooleanType.Result(retVal)
                 accessor.resolved = True

@@ -17,10 +17,10 @@ Partial Public Class PrintOutResolver
                 ' The receiver is whatever object the previous step produced. PrintOut is
                 ' called on it directly, so that object must expose a PrintOut member taking
                 ' this many arguments.
-                Dim nav = accessor.prev.result.Obj
+                Dim subject = accessor.prev.result.Obj
 
                 ' With no arguments, every print setting takes PrintOut's own default.
-                Dim result = nav.PrintOut
+                Dim result = subject.PrintOut
 
                 ' Wrapping the return value lets the next step read it. resolved is set only
                 ' after PrintOut returns, so a call that throws leaves the step unresolved.
@@ -29,70 +29,70 @@ Partial Public Class PrintOutResolver
 
             ElseIf accessor.Has1Params Then
 
-                Dim nav = accessor.prev.result.Obj
+                Dim subject = accessor.prev.result.Obj
                 ' Each script argument goes through ParseAccessorParam before the call, and
                 ' every branch repeats this for each position so all arguments are converted
                 ' the same way.
                 Dim param1 = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
 
-                Dim result = nav.PrintOut(param1)
+                Dim result = subject.PrintOut(param1)
 
                 accessor.result = cyrevan.script.common.ObjectType.Result(result)
                 accessor.resolved = True
 
             ElseIf accessor.Has2Params Then
 
-                Dim nav = accessor.prev.result.Obj
+                Dim subject = accessor.prev.result.Obj
                 Dim param1 = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim param2 = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param2)
 
-                Dim result = nav.PrintOut(param1, param2)
+                Dim result = subject.PrintOut(param1, param2)
 
                 accessor.result = cyrevan.script.common.ObjectType.Result(result)
                 accessor.resolved = True
 
             ElseIf accessor.Has3Params Then
 
-                Dim nav = accessor.prev.result.Obj
+                Dim subject = accessor.prev.result.Obj
                 Dim param1 = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim param2 = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param2)
                 Dim param3 = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param3)
 
-                Dim result = nav.PrintOut(param1, param2, param3)
+                Dim result = subject.PrintOut(param1, param2, param3)
 
                 accessor.result = cyrevan.script.common.ObjectType.Result(result)
                 accessor.resolved = True
 
             ElseIf accessor.Has4Params Then
 
-                Dim nav = accessor.prev.result.Obj
+                Dim subject = accessor.prev.result.Obj
                 Dim param1 = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim param2 = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param2)
                 Dim param3 = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param3)
                 Dim param4 = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param4)
 
-                Dim result = nav.PrintOut(param1, param2, param3, param4)
+                Dim result = subject.PrintOut(param1, param2, param3, param4)
 
                 accessor.result = cyrevan.script.common.ObjectType.Result(result)
                 accessor.resolved = True
 
             ElseIf accessor.Has5Params Then
 
-                Dim nav = accessor.prev.result.Obj
+                Dim subject = accessor.prev.result.Obj
                 Dim param1 = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim param2 = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param2)
                 Dim param3 = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param3)
                 Dim param4 = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param4)
                 Dim param5 = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param5)
 
-                Dim result = nav.PrintOut(param1, param2, param3, param4, param5)
+                Dim result = subject.PrintOut(param1, param2, param3, param4, param5)
 
                 accessor.result = cyrevan.script.common.ObjectType.Result(result)
                 accessor.resolved = True
 
             ElseIf accessor.Has6Params Then
 
-                Dim nav = accessor.prev.result.Obj
+                Dim subject = accessor.prev.result.Obj
                 Dim param1 = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim param2 = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param2)
                 Dim param3 = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param3)
@@ -100,14 +100,14 @@ Partial Public Class PrintOutResolver
                 Dim param5 = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param5)
                 Dim param6 = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param6)
 
-                Dim result = nav.PrintOut(param1, param2, param3, param4, param5, param6)
+                Dim result = subject.PrintOut(param1, param2, param3, param4, param5, param6)
 
                 accessor.result = cyrevan.script.common.ObjectType.Result(result)
                 accessor.resolved = True
 
             ElseIf accessor.Has7Params Then
 
-                Dim nav = accessor.prev.result.Obj
+                Dim subject = accessor.prev.result.Obj
                 Dim param1 = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim param2 = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param2)
                 Dim param3 = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param3)
@@ -116,14 +116,14 @@ Partial Public Class PrintOutResolver
                 Dim param6 = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param6)
                 Dim param7 = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param7)
 
-                Dim result = nav.PrintOut(param1, param2, param3, param4, param5, param6, param7)
+                Dim result = subject.PrintOut(param1, param2, param3, param4, param5, param6, param7)
 
                 accessor.result = cyrevan.script.common.ObjectType.Result(result)
                 accessor.resolved = True
 
             ElseIf accessor.Has8Params Then
 
-                Dim nav = accessor.prev.result.Obj
+                Dim subject = accessor.prev.result.Obj
                 Dim param1 = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param1)
                 Dim param2 = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param2)
                 Dim param3 = cyrevan.script.common.ScriptUtils.ParseAccessorParam(accessor.param3)
@@ -135,7 +135,7 @@ Partial Public Class PrintOutResolver
 
                 ' Eight is the largest argument count handled; the position order must match
                 ' PrintOut's own parameter order.
-                Dim result = nav.PrintOut(param1, param2, param3, param4, param5, param6, param7, param8)
+                Dim result = subject.PrintOut(param1, param2, param3, param4, param5, param6, param7, param8)
 
                 accessor.result = cyrevan.script.common.ObjectType.Result(result)
                 accessor.resolved = True

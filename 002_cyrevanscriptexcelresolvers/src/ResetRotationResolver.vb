@@ -21,8 +21,8 @@ Imports cyrevan.script.common
        ''' </summary>
        Protected Overrides Sub InitializeMetadata()
            'mapping actions
-           Dim action_threedformat_resetrotation_A5695BD48AE1487E9437FD4F327831D5 = New action_threedformat_resetrotation(New ResolverActionAttributes())
-           _actions.Add(action_threedformat_resetrotation_A5695BD48AE1487E9437FD4F327831D5)
+           Dim action = New action_threedformat_resetrotation(New ResolverActionAttributes())
+           _actions.Add(action)
        End Sub
 
        Public Overrides ReadOnly Property Name() As String

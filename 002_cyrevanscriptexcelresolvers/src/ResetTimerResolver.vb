@@ -21,11 +21,11 @@ Imports cyrevan.script.common
        ''' </summary>
        Protected Overrides Sub InitializeMetadata()
            'mapping actions
-           Dim action_pivotcache_resettimer_8FF1FCFFBED54205833B0638AB2E85EA = New action_pivotcache_resettimer(New ResolverActionAttributes())
-           _actions.Add(action_pivotcache_resettimer_8FF1FCFFBED54205833B0638AB2E85EA)
+           Dim pivotCacheAction = New action_pivotcache_resettimer(New ResolverActionAttributes())
+           _actions.Add(pivotCacheAction)
 
-           Dim action_querytable_resettimer_F6AC51C3A69948669BED2FA4045AE127 = New action_querytable_resettimer(New ResolverActionAttributes())
-           _actions.Add(action_querytable_resettimer_F6AC51C3A69948669BED2FA4045AE127)
+           Dim queryTableAction = New action_querytable_resettimer(New ResolverActionAttributes())
+           _actions.Add(queryTableAction)
        End Sub
 
        Public Overrides ReadOnly Property Name() As String

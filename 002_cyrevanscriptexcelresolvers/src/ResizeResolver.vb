@@ -17,17 +17,17 @@ Imports cyrevan.script.common
        ''' </summary>
        Protected Overrides Sub InitializeMetadata()
            'mapping actions
-           Dim action_listobject_resize_EA28C6718E1D4216AA5C3BA3EACAF860 = New action_listobject_resize(New ResolverActionAttributes())
-           Dim param1_479E99031C7741A8999C0BB895FCBCB8 = New ElementResolverParameter("Range", ExcelRangeType.Id, False)
-           action_listobject_resize_EA28C6718E1D4216AA5C3BA3EACAF860.Add(param1_479E99031C7741A8999C0BB895FCBCB8)
-           _actions.Add(action_listobject_resize_EA28C6718E1D4216AA5C3BA3EACAF860)
+           Dim listObjectAction = New action_listobject_resize(New ResolverActionAttributes())
+           Dim rangeParam = New ElementResolverParameter("Range", ExcelRangeType.Id, False)
+           listObjectAction.Add(rangeParam)
+           _actions.Add(listObjectAction)
 
-           Dim action_range_resize_49D7949A6B584287B179A6C1BBF91558 = New action_range_resize(New ResolverActionAttributes())
-           Dim param1_423AE0F895AB43BD9C1B76F811229042 = New ElementResolverParameter("RowSize", ObjectType.Id, False)
-           action_range_resize_49D7949A6B584287B179A6C1BBF91558.Add(param1_423AE0F895AB43BD9C1B76F811229042)
-           Dim param2_05575901EDDA40359AD3C4DC00A5D184 = New ElementResolverParameter("ColumnSize", ObjectType.Id, False)
-           action_range_resize_49D7949A6B584287B179A6C1BBF91558.Add(param2_05575901EDDA40359AD3C4DC00A5D184)
-           _actions.Add(action_range_resize_49D7949A6B584287B179A6C1BBF91558)
+           Dim rangeAction = New action_range_resize(New ResolverActionAttributes())
+           Dim rowSizeParam = New ElementResolverParameter("RowSize", ObjectType.Id, False)
+           rangeAction.Add(rowSizeParam)
+           Dim columnSizeParam = New ElementResolverParameter("ColumnSize", ObjectType.Id, False)
+           rangeAction.Add(columnSizeParam)
+           _actions.Add(rangeAction)
        End Sub
 
        Public Overrides ReadOnly Property Name() As String

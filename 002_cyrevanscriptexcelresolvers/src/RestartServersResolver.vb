@@ -20,8 +20,8 @@ Imports cyrevan.script.common
        ''' </summary>
        Protected Overrides Sub InitializeMetadata()
            'mapping actions
-           Dim action_rtd_restartservers_ADE8BCDFE8FB49E78CDF465E2E0D8CCC = New action_rtd_restartservers(New ResolverActionAttributes())
-           _actions.Add(action_rtd_restartservers_ADE8BCDFE8FB49E78CDF465E2E0D8CCC)
+           Dim action = New action_rtd_restartservers(New ResolverActionAttributes())
+           _actions.Add(action)
        End Sub
 
        Public Overrides ReadOnly Property Name() As String

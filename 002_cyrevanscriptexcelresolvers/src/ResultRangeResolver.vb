@@ -16,8 +16,8 @@ Imports cyrevan.script.common
        ''' </summary>
        Protected Overrides Sub InitializeMetadata()
            'mapping actions
-           Dim action_querytable_resultrange_8CE994DC2F1846E3852CE2E35E52F66F = New action_querytable_resultrange(New ResolverActionAttributes())
-           _actions.Add(action_querytable_resultrange_8CE994DC2F1846E3852CE2E35E52F66F)
+           Dim action = New action_querytable_resultrange(New ResolverActionAttributes())
+           _actions.Add(action)
        End Sub
 
        Public Overrides ReadOnly Property Name() As String

@@ -18,8 +18,8 @@ Imports cyrevan.script.common
        ''' </summary>
        Protected Overrides Sub InitializeMetadata()
            'mapping actions
-           Dim action_oledbconnection_retrieveinofficeuilang_29EC9DA2F0B445C79DB822FFF5DF7101 = New action_oledbconnection_retrieveinofficeuilang(New ResolverActionAttributes())
-           _actions.Add(action_oledbconnection_retrieveinofficeuilang_29EC9DA2F0B445C79DB822FFF5DF7101)
+           Dim action = New action_oledbconnection_retrieveinofficeuilang(New ResolverActionAttributes())
+           _actions.Add(action)
        End Sub
 
        Public Overrides ReadOnly Property Name() As String

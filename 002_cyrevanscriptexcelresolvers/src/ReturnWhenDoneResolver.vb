@@ -19,8 +19,8 @@ Imports cyrevan.script.common
        ''' </summary>
        Protected Overrides Sub InitializeMetadata()
            'mapping actions
-           Dim action_routingslip_returnwhendone_AB6EEE5EC84E4A898C863B428D37DEEE = New action_routingslip_returnwhendone(New ResolverActionAttributes())
-           _actions.Add(action_routingslip_returnwhendone_AB6EEE5EC84E4A898C863B428D37DEEE)
+           Dim action = New action_routingslip_returnwhendone(New ResolverActionAttributes())
+           _actions.Add(action)
        End Sub
 
        Public Overrides ReadOnly Property Name() As String

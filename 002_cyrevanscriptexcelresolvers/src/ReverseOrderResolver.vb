@@ -19,8 +19,8 @@ Imports cyrevan.script.common
        ''' </summary>
        Protected Overrides Sub InitializeMetadata()
            'mapping actions
-           Dim action_iconsetcondition_reverseorder_2CB7EF4CB445453DB4DBE2433BE1A81C = New action_iconsetcondition_reverseorder(New ResolverActionAttributes())
-           _actions.Add(action_iconsetcondition_reverseorder_2CB7EF4CB445453DB4DBE2433BE1A81C)
+           Dim action = New action_iconsetcondition_reverseorder(New ResolverActionAttributes())
+           _actions.Add(action)
        End Sub
 
        Public Overrides ReadOnly Property Name() As String

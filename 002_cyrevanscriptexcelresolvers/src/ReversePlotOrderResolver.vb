@@ -19,8 +19,8 @@ Imports cyrevan.script.common
        ''' </summary>
        Protected Overrides Sub InitializeMetadata()
            'mapping actions
-           Dim action_axis_reverseplotorder_071D770CF0D74C17A044CDA8C80BD31A = New action_axis_reverseplotorder(New ResolverActionAttributes())
-           _actions.Add(action_axis_reverseplotorder_071D770CF0D74C17A044CDA8C80BD31A)
+           Dim action = New action_axis_reverseplotorder(New ResolverActionAttributes())
+           _actions.Add(action)
        End Sub
 
        Public Overrides ReadOnly Property Name() As String
