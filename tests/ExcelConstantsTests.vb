@@ -1,8 +1,9 @@
 Imports Xunit
 
 ''' <summary>
-''' Excel constants from the Excel root (J3), and one constant through each kind of mend of the
-''' Excel plug-in's build.
+''' Excel constants from the Excel root (J3), and constants that the Excel plug-in's build
+''' reaches in other ways: from an interop enumeration, through a namespace, or built once from
+''' a class that stands twice.
 ''' </summary>
 Public Class ExcelConstantsTests
 
@@ -16,7 +17,7 @@ Public Class ExcelConstantsTests
     End Sub
 
     <Fact>
-    Public Sub MendedConstantsResolve()
+    Public Sub ConstantsReachedInOtherWaysResolve()
         Dim engine = TestEngine.Create()
         ' an interop enumeration of the Excel stand-in
         Assert.Equal(-4143, CInt(engine.Run("Excel.XlFileFormat.xlWorkbookNormal").Obj))

@@ -72,7 +72,7 @@ Public Class msoMetaPropertyTypeMaxResolver
 
         Public Overrides Function Execute(resolver As IElementResolver, scope As Scope, context As ElementContext, accessor As ElementAccessor) As Object
             ' Fixed value 21, the largest of the property type values resolved here. The next
-            ' lower one is UserMulti (19).
+            ' lower one is BusinessData (20).
             Dim res As Result = IntegerType.Result(21)
             accessor.result = res
             accessor.resolved = True

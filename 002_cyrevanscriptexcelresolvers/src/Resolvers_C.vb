@@ -54,7 +54,6 @@ Public Class ConfidenceResolver
     ''' always agree.
     ''' </summary>
     Public Shared ReadOnly Property Id As String
-        'ticket:1886 - resolver ids rename
         Get
             Return "excel.confidence"
         End Get
@@ -69,7 +68,7 @@ Public Class ConfidenceResolver
 
     Public Overrides ReadOnly Property ImageKeys As String
         Get
-            Return "confidence" 'ticket:1320
+            Return "confidence"
         End Get
     End Property
 
@@ -151,7 +150,6 @@ Public Class ConflictResolutionResolver
     End Property
 
     Public Shared ReadOnly Property Id As String
-        'ticket:1886 - resolver ids rename
         Get
             Return "excel.conflictresolution"
         End Get
@@ -165,7 +163,7 @@ Public Class ConflictResolutionResolver
 
     Public Overrides ReadOnly Property ImageKeys As String
         Get
-            Return "conflictresolution" 'ticket:1320
+            Return "conflictresolution"
         End Get
     End Property
 
@@ -257,7 +255,6 @@ Public Class ConnectDataResolver
     End Property
 
     Public Shared ReadOnly Property Id As String
-        'ticket:1886 - resolver ids rename
         Get
             Return "excel.connectdata"
         End Get
@@ -271,7 +268,7 @@ Public Class ConnectDataResolver
 
     Public Overrides ReadOnly Property ImageKeys As String
         Get
-            Return "connectdata" 'ticket:1320
+            Return "connectdata"
         End Get
     End Property
 
@@ -375,7 +372,6 @@ Public Class ConnectionResolver
     End Property
 
     Public Shared ReadOnly Property Id As String
-        'ticket:1886 - resolver ids rename
         Get
             Return "excel.connection"
         End Get
@@ -389,7 +385,7 @@ Public Class ConnectionResolver
 
     Public Overrides ReadOnly Property ImageKeys As String
         Get
-            Return "connection" 'ticket:1320
+            Return "connection"
         End Get
     End Property
 
@@ -579,7 +575,6 @@ Public Class ConnectionsDisabledResolver
     End Property
 
     Public Shared ReadOnly Property Id As String
-        'ticket:1886 - resolver ids rename
         Get
             Return "excel.connectionsdisabled"
         End Get
@@ -593,7 +588,7 @@ Public Class ConnectionsDisabledResolver
 
     Public Overrides ReadOnly Property ImageKeys As String
         Get
-            Return "connectionsdisabled" 'ticket:1320
+            Return "connectionsdisabled"
         End Get
     End Property
 
@@ -653,7 +648,7 @@ Public Class ConnectionSiteCountResolver
 
     Public Overrides ReadOnly Property Name As String
         Get
-            Return "ConnectionSiteCount" ''ticket:3286 
+            Return "ConnectionSiteCount"
         End Get
     End Property
 
@@ -672,9 +667,8 @@ Public Class ConnectionSiteCountResolver
     End Property
 
     Public Shared ReadOnly Property Id As String
-        'ticket:1886 - resolver ids rename
         Get
-            Return "excel.connectionsitecount" 'ticket:3286 
+            Return "excel.connectionsitecount"
         End Get
     End Property
 
@@ -686,7 +680,7 @@ Public Class ConnectionSiteCountResolver
 
     Public Overrides ReadOnly Property ImageKeys As String
         Get
-            Return "connectionsitecount" 'ticket:1320 'ticket:3286
+            Return "connectionsitecount"
         End Get
     End Property
 
@@ -783,7 +777,6 @@ Public Class ConnectionsResolver
     End Property
 
     Public Shared ReadOnly Property Id As String
-        'ticket:1886 - resolver ids rename
         Get
             Return "excel.connections"
         End Get
@@ -797,7 +790,7 @@ Public Class ConnectionsResolver
 
     Public Overrides ReadOnly Property ImageKeys As String
         Get
-            Return "connections" 'ticket:1320 'ticket:2439 'ticket:3286
+            Return "connections"
         End Get
     End Property
 
