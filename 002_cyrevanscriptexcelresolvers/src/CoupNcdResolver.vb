@@ -8,20 +8,20 @@ Public Class CoupNcdResolver
 
     Protected Overrides Sub InitializeMetadata()
         'Excel WorksheetFunction
-        Dim aeroute As New action_worksheetfunction_coupncd(0)
+        Dim action As New action_worksheetfunction_coupncd(0)
         ' Parameters are declared in call order. The worksheet function takes them by position, so
         ' reordering them changes which value lands in which argument.
         Dim p As New common.ElementResolverParameter("Arg1", common.ObjectType.Id, False)
-        aeroute.Add(p)
+        action.Add(p)
         Dim p7 As New common.ElementResolverParameter("Arg2", common.ObjectType.Id, False)
-        aeroute.Add(p7)
+        action.Add(p7)
         Dim p8 As New common.ElementResolverParameter("Arg3", common.ObjectType.Id, False)
-        aeroute.Add(p8)
+        action.Add(p8)
         Dim p9 As New common.ElementResolverParameter("Arg4", common.ObjectType.Id, False)
-        aeroute.Add(p9)
+        action.Add(p9)
         ' One action serves both the three- and four-argument calls. Execute picks the form from
         ' the number of arguments supplied.
-        _actions.Add(aeroute)
+        _actions.Add(action)
     End Sub
 
     Public Overrides ReadOnly Property Name As String

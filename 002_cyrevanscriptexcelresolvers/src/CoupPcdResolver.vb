@@ -7,18 +7,18 @@ Public Class CoupPcdResolver
 
     Protected Overrides Sub InitializeMetadata()
         'Excel WorksheetFunction
-        Dim aeroute As New action_worksheetfunction_couppcd(0)
+        Dim action As New action_worksheetfunction_couppcd(0)
         ' These map by position onto the worksheet function's arguments. Keep the order when
         ' editing.
         Dim p As New common.ElementResolverParameter("Arg1", common.ObjectType.Id, False)
-        aeroute.Add(p)
+        action.Add(p)
         Dim p7 As New common.ElementResolverParameter("Arg2", common.ObjectType.Id, False)
-        aeroute.Add(p7)
+        action.Add(p7)
         Dim p8 As New common.ElementResolverParameter("Arg3", common.ObjectType.Id, False)
-        aeroute.Add(p8)
+        action.Add(p8)
         Dim p9 As New common.ElementResolverParameter("Arg4", common.ObjectType.Id, False)
-        aeroute.Add(p9)
-        _actions.Add(aeroute)
+        action.Add(p9)
+        _actions.Add(action)
     End Sub
 
     Public Overrides ReadOnly Property Name As String
