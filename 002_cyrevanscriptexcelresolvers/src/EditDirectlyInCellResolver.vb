@@ -51,7 +51,6 @@ Public Class EditDirectlyInCellResolver
     Protected Overrides Sub InitializeMetadata()
 
         Dim action As ElementResolverAction
-        Dim prm As ElementResolverParameter
 
         ' No parameters are registered because this is a property, not a call. The value for a
         ' set arrives through accessor.value.

@@ -41,7 +41,6 @@ Public Class EditingTypeResolver
     Protected Overrides Sub InitializeMetadata()
 
         Dim action As ElementResolverAction
-        Dim prm As ElementResolverParameter
 
         ' No parameters are registered because EditingType is read as a property of the shape
         ' node.

@@ -72,7 +72,7 @@ Public Class IncludeNewItemsInFilterResolver
 
         Public Overrides Function Execute(ByVal resolver As cyrevan.script.common.IElementResolver, ByVal scope As cyrevan.script.common.Scope, context As cyrevan.script.common.ElementContext, accessor As cyrevan.script.common.ElementAccessor) As Object
             If accessor.isSettingValue Then
-                Dim cubefield, retVal As Object
+                Dim cubefield As Object
                 Dim val = cyrevan.script.common.ScriptUtils.UndoubleQuotes(accessor.value.BooleanVal)
 
                 ' The Excel object is held as Object, so the property access is late-bound. A
@@ -116,7 +116,7 @@ Public Class IncludeNewItemsInFilterResolver
 
         Public Overrides Function Execute(ByVal resolver As cyrevan.script.common.IElementResolver, ByVal scope As cyrevan.script.common.Scope, context As cyrevan.script.common.ElementContext, accessor As cyrevan.script.common.ElementAccessor) As Object
             If accessor.isSettingValue Then
-                Dim pivotfield, retVal As Object
+                Dim pivotfield As Object
                 Dim val = cyrevan.script.common.ScriptUtils.UndoubleQuotes(accessor.value.BooleanVal)
 
                 pivotfield = accessor.prev.result.Obj

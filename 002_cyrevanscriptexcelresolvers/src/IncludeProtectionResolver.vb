@@ -67,7 +67,7 @@ Public Class IncludeProtectionResolver
 
         Public Overrides Function Execute(ByVal resolver As cyrevan.script.common.IElementResolver, ByVal scope As cyrevan.script.common.Scope, context As cyrevan.script.common.ElementContext, accessor As cyrevan.script.common.ElementAccessor) As Object
             If accessor.isSettingValue Then
-                Dim style, retVal As Object
+                Dim style As Object
                 Dim val = cyrevan.script.common.ScriptUtils.UndoubleQuotes(accessor.value.BooleanVal)
 
                 style = accessor.prev.result.Obj

@@ -67,7 +67,7 @@ Public Class InconsistentTableFormulaResolver
 
         Public Overrides Function Execute(ByVal resolver As cyrevan.script.common.IElementResolver, ByVal scope As cyrevan.script.common.Scope, context As cyrevan.script.common.ElementContext, accessor As cyrevan.script.common.ElementAccessor) As Object
             If accessor.isSettingValue Then
-                Dim errorcheckingoptions, retVal As Object
+                Dim errorcheckingoptions As Object
                 Dim val = cyrevan.script.common.ScriptUtils.UndoubleQuotes(accessor.value.BooleanVal)
 
                 errorcheckingoptions = accessor.prev.result.Obj
