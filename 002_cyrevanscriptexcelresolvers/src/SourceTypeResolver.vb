@@ -95,12 +95,12 @@ Public Class SourceTypeResolver
                                           ByVal scope As Scope,
                                           ByVal context As ElementContext,
                                           ByVal accessor As ElementAccessor) As Object
-            Dim exceljsObj = accessor.prev.result.Obj
+            Dim obj = accessor.prev.result.Obj
 
             ' The raw Excel value is handed to the wrapper unconverted; the result type comes
             ' from which wrapper is chosen, not from the value.
-            Dim exceljsResult = exceljsObj.SourceType
-            accessor.result = ExcelXlListObjectSourceTypeType.Result(exceljsResult)
+            Dim res = obj.SourceType
+            accessor.result = ExcelXlListObjectSourceTypeType.Result(res)
             ' Marks the step as handled so the returned result is taken as this step's value.
             accessor.resolved = True
             Return accessor.result
@@ -130,12 +130,12 @@ Public Class SourceTypeResolver
                                           ByVal scope As Scope,
                                           ByVal context As ElementContext,
                                           ByVal accessor As ElementAccessor) As Object
-            Dim exceljsObj = accessor.prev.result.Obj
+            Dim obj = accessor.prev.result.Obj
 
-            Dim exceljsResult = exceljsObj.SourceType
+            Dim res = obj.SourceType
             ' Pivot caches report through the pivot-table source enum, not the list-object
             ' one.
-            accessor.result = ExcelXlPivotTableSourceTypeType.Result(exceljsResult)
+            accessor.result = ExcelXlPivotTableSourceTypeType.Result(res)
             accessor.resolved = True
             Return accessor.result
         End Function
@@ -164,11 +164,11 @@ Public Class SourceTypeResolver
                                           ByVal scope As Scope,
                                           ByVal context As ElementContext,
                                           ByVal accessor As ElementAccessor) As Object
-            Dim exceljsObj = accessor.prev.result.Obj
+            Dim obj = accessor.prev.result.Obj
 
-            Dim exceljsResult = exceljsObj.SourceType
+            Dim res = obj.SourceType
             ' Publish objects use the general XlSourceType enum.
-            accessor.result = ExcelXlSourceTypeType.Result(exceljsResult)
+            accessor.result = ExcelXlSourceTypeType.Result(res)
             accessor.resolved = True
             Return accessor.result
         End Function

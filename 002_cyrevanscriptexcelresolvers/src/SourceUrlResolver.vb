@@ -74,12 +74,12 @@ Public Class SourceUrlResolver
                                           ByVal scope As Scope,
                                           ByVal context As ElementContext,
                                           ByVal accessor As ElementAccessor) As Object
-            Dim exceljsObj = accessor.prev.result.Obj
+            Dim obj = accessor.prev.result.Obj
 
             ' No check or trimming is applied before wrapping; whatever Excel returns becomes
             ' the string result.
-            Dim exceljsResult = exceljsObj.SourceUrl
-            accessor.result = StringType.Result(exceljsResult)
+            Dim res = obj.SourceUrl
+            accessor.result = StringType.Result(res)
             accessor.resolved = True
             Return accessor.result
         End Function

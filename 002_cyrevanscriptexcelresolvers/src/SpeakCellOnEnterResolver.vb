@@ -79,17 +79,17 @@ Public Class SpeakCellOnEnterResolver
                 ' The script value goes through ScriptUtils.UndoubleQuotes before it reaches
                 ' Excel, and the property receives whatever that returns.
                 Dim value = ScriptUtils.UndoubleQuotes(accessor.value.BooleanVal)
-                Dim exceljsObj = accessor.prev.result.Obj
-                exceljsObj.SpeakCellOnEnter = value
+                Dim obj = accessor.prev.result.Obj
+                obj.SpeakCellOnEnter = value
                 ' After a write the result is the Speech object itself, not the new Boolean,
                 ' so the subject carries on as the step's value.
                 accessor.result = accessor.prev.result
                 accessor.resolved = True
             Else
-                Dim exceljsObj = accessor.prev.result.Obj
-                Dim exceljsResult = exceljsObj.SpeakCellOnEnter
+                Dim obj = accessor.prev.result.Obj
+                Dim res = obj.SpeakCellOnEnter
                 ' A read gives a Boolean result instead of the subject.
-                accessor.result = BooleanType.Result(exceljsResult)
+                accessor.result = BooleanType.Result(res)
                 accessor.resolved = True
             End If
             Return accessor.result

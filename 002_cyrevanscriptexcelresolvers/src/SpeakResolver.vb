@@ -98,28 +98,28 @@ Public Class SpeakResolver
             ' Branches on argument count alone. With three or more arguments no branch runs,
             ' resolved is left as it was, and accessor.result is returned as it stood.
             If accessor.Has0Params Then
-                Dim exceljsObj = accessor.prev.result.Obj
-                exceljsObj.Speak()
+                Dim obj = accessor.prev.result.Obj
+                obj.Speak()
                 ' Speak gives nothing back, so the range is passed through as the result.
                 accessor.result = accessor.prev.result
                 accessor.resolved = True
 
             ElseIf accessor.Has1Params Then
-                Dim exceljsObj = accessor.prev.result.Obj
+                Dim obj = accessor.prev.result.Obj
                 ' Each argument goes through ScriptUtils.ParseAccessorParam before being
                 ' handed to Excel; the declared ObjectType does not narrow it here.
-                Dim exceljsParam1 = ScriptUtils.ParseAccessorParam(accessor.param1)
+                Dim param1 = ScriptUtils.ParseAccessorParam(accessor.param1)
 
-                exceljsObj.Speak(exceljsParam1)
+                obj.Speak(param1)
                 accessor.result = accessor.prev.result
                 accessor.resolved = True
 
             ElseIf accessor.Has2Params Then
-                Dim exceljsObj = accessor.prev.result.Obj
-                Dim exceljsParam1 = ScriptUtils.ParseAccessorParam(accessor.param1)
-                Dim exceljsParam2 = ScriptUtils.ParseAccessorParam(accessor.param2)
+                Dim obj = accessor.prev.result.Obj
+                Dim param1 = ScriptUtils.ParseAccessorParam(accessor.param1)
+                Dim param2 = ScriptUtils.ParseAccessorParam(accessor.param2)
 
-                exceljsObj.Speak(exceljsParam1, exceljsParam2)
+                obj.Speak(param1, param2)
                 accessor.result = accessor.prev.result
                 accessor.resolved = True
 
@@ -154,41 +154,41 @@ Public Class SpeakResolver
             ' There is no zero-argument branch because Text is always the first argument.
             ' Counts above four match nothing and leave the step unresolved.
             If accessor.Has1Params Then
-                Dim exceljsObj = accessor.prev.result.Obj
-                Dim exceljsParam1 = ScriptUtils.ParseAccessorParam(accessor.param1)
+                Dim obj = accessor.prev.result.Obj
+                Dim param1 = ScriptUtils.ParseAccessorParam(accessor.param1)
 
-                exceljsObj.Speak(exceljsParam1)
+                obj.Speak(param1)
                 ' The Speech object is passed through as the result.
                 accessor.result = accessor.prev.result
                 accessor.resolved = True
 
             ElseIf accessor.Has2Params Then
-                Dim exceljsObj = accessor.prev.result.Obj
-                Dim exceljsParam1 = ScriptUtils.ParseAccessorParam(accessor.param1)
-                Dim exceljsParam2 = ScriptUtils.ParseAccessorParam(accessor.param2)
+                Dim obj = accessor.prev.result.Obj
+                Dim param1 = ScriptUtils.ParseAccessorParam(accessor.param1)
+                Dim param2 = ScriptUtils.ParseAccessorParam(accessor.param2)
 
-                exceljsObj.Speak(exceljsParam1, exceljsParam2)
+                obj.Speak(param1, param2)
                 accessor.result = accessor.prev.result
                 accessor.resolved = True
 
             ElseIf accessor.Has3Params Then
-                Dim exceljsObj = accessor.prev.result.Obj
-                Dim exceljsParam1 = ScriptUtils.ParseAccessorParam(accessor.param1)
-                Dim exceljsParam2 = ScriptUtils.ParseAccessorParam(accessor.param2)
-                Dim exceljsParam3 = ScriptUtils.ParseAccessorParam(accessor.param3)
+                Dim obj = accessor.prev.result.Obj
+                Dim param1 = ScriptUtils.ParseAccessorParam(accessor.param1)
+                Dim param2 = ScriptUtils.ParseAccessorParam(accessor.param2)
+                Dim param3 = ScriptUtils.ParseAccessorParam(accessor.param3)
 
-                exceljsObj.Speak(exceljsParam1, exceljsParam2, exceljsParam3)
+                obj.Speak(param1, param2, param3)
                 accessor.result = accessor.prev.result
                 accessor.resolved = True
 
             ElseIf accessor.Has4Params Then
-                Dim exceljsObj = accessor.prev.result.Obj
-                Dim exceljsParam1 = ScriptUtils.ParseAccessorParam(accessor.param1)
-                Dim exceljsParam2 = ScriptUtils.ParseAccessorParam(accessor.param2)
-                Dim exceljsParam3 = ScriptUtils.ParseAccessorParam(accessor.param3)
-                Dim exceljsParam4 = ScriptUtils.ParseAccessorParam(accessor.param4)
+                Dim obj = accessor.prev.result.Obj
+                Dim param1 = ScriptUtils.ParseAccessorParam(accessor.param1)
+                Dim param2 = ScriptUtils.ParseAccessorParam(accessor.param2)
+                Dim param3 = ScriptUtils.ParseAccessorParam(accessor.param3)
+                Dim param4 = ScriptUtils.ParseAccessorParam(accessor.param4)
 
-                exceljsObj.Speak(exceljsParam1, exceljsParam2, exceljsParam3, exceljsParam4)
+                obj.Speak(param1, param2, param3, param4)
                 accessor.result = accessor.prev.result
                 accessor.resolved = True
 

@@ -82,25 +82,25 @@ Public Class SpecialCellsResolver
             ' Type is always the first argument. With no arguments, or more than two, no
             ' branch runs and the step stays unresolved.
             If accessor.Has1Params Then
-                Dim exceljsObj = accessor.prev.result.Obj
-                Dim exceljsParam1 = ScriptUtils.ParseAccessorParam(accessor.param1)
+                Dim obj = accessor.prev.result.Obj
+                Dim param1 = ScriptUtils.ParseAccessorParam(accessor.param1)
 
                 ' When no cell matches, Excel raises a COM error instead of returning an empty
                 ' range. Nothing here catches it, so it reaches the caller.
-                Dim exceljsResult = exceljsObj.SpecialCells(exceljsParam1)
+                Dim res = obj.SpecialCells(param1)
                 ' The found range replaces the subject as this step's result.
-                accessor.result = ExcelRangeType.Result(exceljsResult)
+                accessor.result = ExcelRangeType.Result(res)
                 accessor.resolved = True
 
             ElseIf accessor.Has2Params Then
-                Dim exceljsObj = accessor.prev.result.Obj
-                Dim exceljsParam1 = ScriptUtils.ParseAccessorParam(accessor.param1)
+                Dim obj = accessor.prev.result.Obj
+                Dim param1 = ScriptUtils.ParseAccessorParam(accessor.param1)
                 ' Value can only be passed after Type, because arguments are forwarded by
                 ' position.
-                Dim exceljsParam2 = ScriptUtils.ParseAccessorParam(accessor.param2)
+                Dim param2 = ScriptUtils.ParseAccessorParam(accessor.param2)
 
-                Dim exceljsResult = exceljsObj.SpecialCells(exceljsParam1, exceljsParam2)
-                accessor.result = ExcelRangeType.Result(exceljsResult)
+                Dim res = obj.SpecialCells(param1, param2)
+                accessor.result = ExcelRangeType.Result(res)
                 accessor.resolved = True
 
             End If
